@@ -1,0 +1,21 @@
+using System;
+using System.ComponentModel;
+
+namespace EvsaRen
+{
+    /// <summary>
+    /// It ensures all object has a inique Id and it also extends the INotifyPropertyChange interface.
+    /// The Guid is the object unique Id
+    /// </summary>
+    public interface ISyncedObject : INotifyPropertyChanged
+    {
+        /// <summary>
+        /// Unique identifier of the object; read-only through this interface, so implementers
+        /// decide how it is assigned.
+        /// </summary>
+        Guid Guid
+        {
+            get;
+        }
+    }
+}
