@@ -164,7 +164,7 @@ namespace EvsaRen
         {
             get
             {
-                return GameActions.OfType<GoalAction>().Count();
+                return GameActions.OfType<GoalAction>().Count(g => g.Team == TeamSide.HOME);
             }
         }
 
@@ -172,7 +172,7 @@ namespace EvsaRen
         {
             get
             {
-                return GameActions.OfType<GoalAction>().Count();
+                return GameActions.OfType<GoalAction>().Count(g => g.Team == TeamSide.AWAY);
             }
         }
 
