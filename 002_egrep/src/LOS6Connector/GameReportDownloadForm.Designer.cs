@@ -12,7 +12,7 @@ using Newtonsoft.Json;
 using System.Text;
 using Newtonsoft.Json.Linq;
 using System.Globalization;
-using TelsaRix;
+using HDCryptTools;
 
 namespace LOS6Connector
 {

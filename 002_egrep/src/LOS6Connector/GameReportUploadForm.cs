@@ -9,7 +9,7 @@ using System.Runtime.Serialization.Formatters.Binary;
 using System.Text;
 using System.Windows.Forms;
 using e_grep;
-using LOSwebservice;
+using e_grep.Gamereport;
 using Newtonsoft.Json.Linq;
 
 namespace LOS6Connector

@@ -47,7 +47,7 @@ namespace LOS6Connector
                 }
                 catch (SocketException sex)
                 {
-                    if (sex.SocketErrorCode == SocketError.TimedOut)
+                    if (sex.SocketErrorCode == SocketError.TimedOut || sex.SocketErrorCode == SocketError.WouldBlock)
                     {
                         continue;
                     }

@@ -143,7 +143,7 @@ namespace LOS6Connector
                             beacon = serializer.Unpack(stream);
                             beaconType = BeaconType.TSR;
                         }
-                        catch (UnpackException)
+                        catch (Exception)
                         {
                             beacon = "ERROR";
                         }

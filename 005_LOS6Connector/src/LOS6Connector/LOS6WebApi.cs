@@ -87,28 +87,29 @@ namespace LOS6Connector
                                 GametimeMMSS = entry.GametimeMMSS,
                                 PlayerNr = entry.PlayerNr,
                                 OpponentPlayerNr = entry.OpponentPlayerNr,
-                                Period = entry.Period
+                                Period = entry.Period,
+                                ActionSubType = entry.ActionSubType
                             });
                             break;
                         case "SHOT":
-                            ShotType sht = ShotType.Shot;
+                            ShotType sht = ShotType.MISS;
                             switch (entry.ActionSubType)
                             {
                                 case "GOAL":
                                 case "GOAL!":
-                                    sht = ShotType.Goal;
+                                    sht = ShotType.GOAL;
                                     break;
                                 case "SAVE":
-                                    sht = ShotType.Save;
+                                    sht = ShotType.GKSAVE;
                                     break;
                                 case "MISS":
-                                    sht = ShotType.Shot;
+                                    sht = ShotType.MISS;
                                     break;
                                 case "BLOCKED":
-                                    sht = ShotType.SavedByBody;
+                                    sht = ShotType.BLOCK;
                                     break;
                                 case "FANNED":
-                                    sht = ShotType.MissedWeak;
+                                    sht = ShotType.FANNED;
                                     break;
                             }
 
@@ -119,7 +120,8 @@ namespace LOS6Connector
                                 PlayerNr = entry.PlayerNr,
                                 OpponentPlayerNr = entry.OpponentPlayerNr,
                                 Period = entry.Period,
-                                ShotType = sht
+                                ShotType = sht,
+                                ActionSubType = entry.ActionSubType
                             });
                             break;
                     }

@@ -422,7 +422,7 @@ namespace e_grep.ui.Controls.Summary
                 // FaceoffAction are neither logged nor counted.
                 if (entry.GetType() == typeof(EvsaRen.ShotAction) && (entry.ActionSubType == "GOAL!" || entry.ActionSubType == "GOAL"))
                 {
-                    if (entry.Team == EvsaRen.TeamSide.Away)
+                    if (entry.Team == EvsaRen.TeamSide.AWAY)
                         liste1.Add(string.Format("{0}/{1}:GOAL scored by #{2} from team {3}.", entry.Period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.AwayTeam.teamName));
                     else liste1.Add(string.Format("{0}/{1}:GOAL scored by #{2} from team {3}.", entry.Period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.HomeTeam.teamName));
                 }
@@ -445,7 +445,7 @@ namespace e_grep.ui.Controls.Summary
 
                     // An away shot is saved by the home keeper (columns 0-2), and a home shot by
                     // the away keeper (columns 3-5).
-                    if (entry.Team == EvsaRen.TeamSide.Away)
+                    if (entry.Team == EvsaRen.TeamSide.AWAY)
                     {
                         var numberFromChange = GetTheGoalkeeperOnIceAtGameTime(true, GameTime.FromSeconds(gametime));
                         if (homeGkPrim != null && homeGkPrim.playerJerseyNr == numberFromChange)
@@ -468,7 +468,7 @@ namespace e_grep.ui.Controls.Summary
 						liste1.Add(string.Format("{0}/{1}:SHOT SAVE taken by #{2} from team {3}, saved by {4}.", period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.AwayTeam.teamName, gk));
 					}
 
-                    if (entry.Team == EvsaRen.TeamSide.Home)
+                    if (entry.Team == EvsaRen.TeamSide.HOME)
                     {
 						var numberFromChange = GetTheGoalkeeperOnIceAtGameTime(false, GameTime.FromSeconds(gametime));
 						if (awayGkPrim != null && awayGkPrim.playerJerseyNr == numberFromChange)
@@ -490,7 +490,7 @@ namespace e_grep.ui.Controls.Summary
                 }
                 else if (entry.GetType() == typeof(EvsaRen.FaceoffAction))
                 {
-                    if (entry.Team == EvsaRen.TeamSide.Home) liste1.Add(string.Format("{0}/{1}:FACEOFF #{2} vs. #{3}, won by {4}", entry.Period, entry.GametimeMMSS, entry.PlayerNr, entry.OpponentPlayerNr, Session.Current.Data.Gamereport.HomeTeam.teamName));
+                    if (entry.Team == EvsaRen.TeamSide.HOME) liste1.Add(string.Format("{0}/{1}:FACEOFF #{2} vs. #{3}, won by {4}", entry.Period, entry.GametimeMMSS, entry.PlayerNr, entry.OpponentPlayerNr, Session.Current.Data.Gamereport.HomeTeam.teamName));
                     else liste1.Add(string.Format("{0}/{1}:FACEOFF #{2} vs. #{3}, won by {4}", entry.Period, entry.GametimeMMSS, entry.PlayerNr, entry.OpponentPlayerNr, Session.Current.Data.Gamereport.AwayTeam.teamName));
                 }
             }
