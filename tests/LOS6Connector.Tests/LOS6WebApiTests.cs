@@ -4,6 +4,7 @@ using System.Linq;
 using e_grep;
 using EvsaRen;
 using Newtonsoft.Json;
+using System.Threading.Tasks;
 using Xunit;
 
 namespace LOS6Connector.Tests
@@ -29,7 +30,7 @@ namespace LOS6Connector.Tests
         }
 
         [Fact]
-        public void GetEmptyGameReport_ReadsReportRulesAndSuspensions()
+        public async Task GetEmptyGameReport_ReadsReportRulesAndSuspensions()
         {
             _server.Answer("/api/GetEmptyGameReportForEgrep", JsonConvert.SerializeObject(new
             {
@@ -41,7 +42,7 @@ namespace LOS6Connector.Tests
                 SuspendedAwayPlayers = new object[0]
             }));
 
-            var report = _api.GetEmptyGameReport(7, true, false).Result;
+            var report = await _api.GetEmptyGameReport(7, true, false);
 
             Assert.Equal("?theCurrentGameId=7&homeIsRegular=True&awayIsRegular=False", _server.NextRequest().Query);
             Assert.Equal("<game><gamedata><creator>x</creator></gamedata></game>", report.XmlData);
@@ -53,11 +54,11 @@ namespace LOS6Connector.Tests
         }
 
         [Fact]
-        public void GetEgrepAdditionalData_ReadsColoursAndPermits()
+        public async Task GetEgrepAdditionalData_ReadsColoursAndPermits()
         {
             _server.Answer("/api/GetAdditionalDataForEgrep", "{\"HomeTeamPrimaryColor\":\"#112233\",\"AwayTeamPrimaryColor\":\"445566\",\"HomeTeamCommercialPermit\":\"yes\",\"AwayTeamCommercialPermit\":\"\"}");
 
-            var data = _api.GetEgrepAdditionalData(9).Result;
+            var data = await _api.GetEgrepAdditionalData(9);
 
             Assert.Equal("?theCurrentGameId=9", _server.NextRequest().Query);
             Assert.Equal("#112233", data.HomeTeamPrimaryColor);
@@ -66,11 +67,11 @@ namespace LOS6Connector.Tests
         }
 
         [Fact]
-        public void GetPresavedGameReportForEgrep_ReadsLineupData()
+        public async Task GetPresavedGameReportForEgrep_ReadsLineupData()
         {
             _server.Answer("/api/GetPresavedGameReportForEgrep", "{\"GameId\":9,\"SavedVersionHomeTimestamp\":\"2026-03-01T18:30:00\",\"SavedVersionAwayTimestamp\":null,\"HomeTeamLongname\":\"Home Club\",\"HomeTeamShortname\":\"HOM\",\"AwayTeamLongname\":\"Away Club\",\"AwayTeamShortname\":\"AWY\"}");
 
-            var lineup = _api.GetPresavedGameReportForEgrep(9).Result;
+            var lineup = await _api.GetPresavedGameReportForEgrep(9);
 
             Assert.Equal("?theCurrentGameId=9", _server.NextRequest().Query);
             Assert.Equal(9, lineup.GameId);
@@ -80,16 +81,16 @@ namespace LOS6Connector.Tests
         }
 
         [Fact]
-        public void GetGameAccessCode_ReturnsTheCode()
+        public async Task GetGameAccessCode_ReturnsTheCode()
         {
             _server.Answer("/api/GetGameAccessCode", "{\"GameAccessCode\":\"ABCD\"}");
 
-            Assert.Equal("ABCD", _api.GetGameAccessCode(12).Result);
+            Assert.Equal("ABCD", await _api.GetGameAccessCode(12));
             Assert.Equal("?gameId=12", _server.NextRequest().Query);
         }
 
         [Fact]
-        public void DownloadGameAddOnActions_MapsShotsAndFaceoffsAndSkipsDeleted()
+        public async Task DownloadGameAddOnActions_MapsShotsAndFaceoffsAndSkipsDeleted()
         {
             _server.Answer("/api/DoGameReportAddOnDownload", JsonConvert.SerializeObject(new
             {
@@ -106,7 +107,7 @@ namespace LOS6Connector.Tests
                 }
             }));
 
-            List<GameAction> actions = _api.DownloadGameAddOnActions(5).Result;
+            List<GameAction> actions = await _api.DownloadGameAddOnActions(5);
 
             Assert.Equal("?gameId=5", _server.NextRequest().Query);
             var shots = actions.OfType<ShotAction>().ToList();
@@ -121,15 +122,15 @@ namespace LOS6Connector.Tests
             Assert.Equal(TeamSide.AWAY, faceoff.Team);
             Assert.Equal(91, faceoff.OpponentPlayerNr);
             Assert.Equal(6, actions.Count);
-            Assert.Null(_api.DownloadGameAddOnActions(0).Result);
+            Assert.Null(await _api.DownloadGameAddOnActions(0));
         }
 
         [Fact]
-        public void GetPlayerbirthdates_SendsTheIdsAndReadsTheDates()
+        public async Task GetPlayerbirthdates_SendsTheIdsAndReadsTheDates()
         {
             _server.Answer("/api/GetBirthdatesFromPlayerIds", "[{\"PersonId\":1,\"Birthdate\":\"2001-02-03T00:00:00\"},{\"PersonId\":2,\"Birthdate\":null}]");
 
-            var infos = _api.GetPlayerbirthdates(new List<int> { 1, 2 }).Result;
+            var infos = await _api.GetPlayerbirthdates(new List<int> { 1, 2 });
 
             Assert.Equal("?playerIds=1%2c2", _server.NextRequest().Query);
             Assert.Equal(new DateTime(2001, 2, 3), infos[0].Birthdate);
@@ -138,15 +139,15 @@ namespace LOS6Connector.Tests
         }
 
         [Fact]
-        public void ServerError_GivesNull()
+        public async Task ServerError_GivesNull()
         {
             _server.Answer("/api/GetGameAccessCode", "oops", 500);
             _server.Answer("/api/DoGameReportAddOnDownload", "oops", 500);
             _server.Answer("/api/GetBirthdatesFromPlayerIds", "oops", 500);
 
-            Assert.Null(_api.GetGameAccessCode(1).Result);
-            Assert.Null(_api.DownloadGameAddOnActions(1).Result);
-            Assert.Null(_api.GetPlayerbirthdates(new List<int> { 1 }).Result);
+            Assert.Null(await _api.GetGameAccessCode(1));
+            Assert.Null(await _api.DownloadGameAddOnActions(1));
+            Assert.Null(await _api.GetPlayerbirthdates(new List<int> { 1 }));
         }
     }
 }

@@ -1,6 +1,7 @@
 using System;
 using EvsaRen;
 using UploadDataLib;
+using System.Threading.Tasks;
 using Xunit;
 
 namespace LOS6Connector.Tests
@@ -20,13 +21,13 @@ namespace LOS6Connector.Tests
         }
 
         [Fact]
-        public void DownloadAsBinarySerialized_ReadsABinaryFormatterAnswer()
+        public async Task DownloadAsBinarySerialized_ReadsABinaryFormatterAnswer()
         {
             using (var server = new LoopbackHttpServer())
             {
                 server.Answer("/api/List", new ListItem { Id = 4, DisplayText = "Game 4" }.Serialize());
 
-                var item = new UriBuilder(server.BaseUrl + "api/List").DownloadAsBinarySerialized<ListItem>().Result;
+                var item = await new UriBuilder(server.BaseUrl + "api/List").DownloadAsBinarySerialized<ListItem>();
 
                 Assert.Equal(4, item.Id);
                 Assert.Equal("Game 4", item.DisplayText);

@@ -1,9 +1,8 @@
-using System.Collections.Generic;
+using System;
 using System.IO;
 using System.Linq;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.Windows.Forms;
-using e_grep;
 using LOS6Connector;
 using Xunit;
 
@@ -27,65 +26,77 @@ namespace egreplibUI.Tests
         [Fact]
         public void LoadedGame_GivesItsGameAndPenaltyRules()
         {
-            using (var server = new LeagueServer())
+            var session = UiTest.CurrentSession(new[] { "248", "346", "347", "348" }.Concat(Enumerable.Range(378, 9).Select(c => c.ToString())));
+            var saved = Tuple.Create(session.Settings.LOS_WEBSERVICE_URL, session.Settings.OUTPUT_FORMAT, session.AdminModeLeagues);
+            try
             {
-                var session = UiTest.CurrentSession(server.BaseUrl + "api", new[] { "248", "346", "347", "348" }
-                    .Concat(Enumerable.Range(378, 9).Select(c => c.ToString())));
-                session.AdminModeLeagues = null;
-                session.Settings.OUTPUT_FORMAT = 2;
-                server.Responses["/api/GetListOfAllLeagues"] = Binary(new EvsaRen.ListItem { Id = 7, DisplayText = "Inline League" });
-                server.Responses["/api/GetAllGamesOfLeague"] = Binary(new EvsaRen.ListItem { Id = 42, DisplayText = "Home - Away" });
-                server.Answer("/api/GetPresavedGameReportForEgrep", "{\"GameId\":42,\"SavedVersionHomeTimestamp\":null,\"SavedVersionAwayTimestamp\":null}");
-                server.Answer("/api/GetEmptyGameReportForEgrep", "{\"XmlData\":\"<game/>\",\"IsIihfLeague\":true," +
-                    "\"GameRuleset\":{\"PeriodLengthSek\":720,\"PeriodNum\":4,\"OvertimeLengthSek\":300,\"OvertimeNum\":1,\"ShootoutShots\":3,\"Name\":\"Inline 4x12\"}," +
-                    "\"PenaltyRuleset\":{\"MinorSeconds\":120,\"MajorSeconds\":300},\"SuspendedHomePlayers\":[],\"SuspendedAwayPlayers\":[]}");
-                server.Answer("/api/GetAdditionalDataForEgrep", "{\"HomeTeamPrimaryColor\":\"FFFF00\",\"AwayTeamPrimaryColor\":\"#000080\"}");
-
-                // The league password is typed into the password dialog as soon as it opens.
-                var typePassword = new Timer { Interval = 50 };
-                typePassword.Tick += (s, e) =>
+                using (var server = new LeagueServer())
+                using (new GameRules())
+                using (var typePassword = new Timer { Interval = 50 })
                 {
-                    var ask = Application.OpenForms.OfType<PasswordInputForm>().FirstOrDefault();
-                    if (ask == null) return;
-                    UiTest.Find<TextBox>(ask, "txtPassword").Text = "puck";
-                    UiTest.Find<Button>(ask, "btnOK").PerformClick();
-                };
-                using (var dialog = new GameReportDownloadForm())
-                {
-                    dialog.Show();
-                    var leagues = UiTest.Find<ListBox>(dialog, "listBox1");
-                    var games = UiTest.Find<ListBox>(dialog, "listBox2");
-                    Assert.Equal("Inline League", ((EvsaRen.ListItem)leagues.Items[0]).DisplayText);
-                    leagues.SelectedIndex = 0;
+                    session.Settings.LOS_WEBSERVICE_URL = server.BaseUrl + "api";
+                    session.Settings.OUTPUT_FORMAT = 2;
+                    session.AdminModeLeagues = null;
+                    server.Responses["/api/GetListOfAllLeagues"] = Binary(new EvsaRen.ListItem { Id = 7, DisplayText = "Inline League" });
+                    server.Responses["/api/GetAllGamesOfLeague"] = Binary(new EvsaRen.ListItem { Id = 42, DisplayText = "Home - Away" });
+                    server.Answer("/api/GetPresavedGameReportForEgrep", "{\"GameId\":42,\"SavedVersionHomeTimestamp\":null,\"SavedVersionAwayTimestamp\":null}");
+                    server.Answer("/api/GetEmptyGameReportForEgrep", "{\"XmlData\":\"<game/>\",\"IsIihfLeague\":true," +
+                        "\"GameRuleset\":{\"PeriodLengthSek\":720,\"PeriodNum\":4,\"OvertimeLengthSek\":300,\"OvertimeNum\":1,\"ShootoutShots\":3,\"Name\":\"Inline 4x12\"}," +
+                        "\"PenaltyRuleset\":{\"MinorSeconds\":120,\"MajorSeconds\":300},\"SuspendedHomePlayers\":[],\"SuspendedAwayPlayers\":[]}");
+                    server.Answer("/api/GetAdditionalDataForEgrep", "{\"HomeTeamPrimaryColor\":\"FFFF00\",\"AwayTeamPrimaryColor\":\"#000080\"}");
 
-                    typePassword.Start();
-                    UiTest.Find<Button>(dialog, "btnGetGames").PerformClick();
-                    typePassword.Stop();
-                    Assert.True(UiTest.PumpUntil(() => games.Items.Count == 1, 10), "no games listed");
-                    Assert.Contains(server.Requests, r => r.StartsWith("/api/GetAllGamesOfLeague?leagueId=7&password=puck&"));
+                    // The league password is typed into the password dialog once it is open.
+                    typePassword.Tick += (s, e) =>
+                    {
+                        var ask = Application.OpenForms.OfType<PasswordInputForm>().FirstOrDefault(f => f.Visible);
+                        if (ask == null) return;
+                        UiTest.Find<TextBox>(ask, "txtPassword").Text = "puck";
+                        UiTest.Find<Button>(ask, "btnOK").PerformClick();
+                    };
 
-                    games.SelectedIndex = 0;
-                    UiTest.Find<Button>(dialog, "btnLoadSelectedGame").PerformClick();
-                    Assert.True(UiTest.PumpUntil(() => dialog.IsOK && !dialog.Visible, 10), "game not loaded");
+                    using (var dialog = new GameReportDownloadForm())
+                    {
+                        dialog.Show();
+                        var leagues = UiTest.Find<ListBox>(dialog, "listBox1");
+                        var games = UiTest.Find<ListBox>(dialog, "listBox2");
+                        Assert.Equal("Inline League", ((EvsaRen.ListItem)leagues.Items[0]).DisplayText);
+                        leagues.SelectedIndex = 0;
 
-                    Assert.Equal(42, dialog.GetGameId);
-                    Assert.False(dialog.IsDirectLoad);
-                    Assert.Equal(720, dialog.GetGameRuleset("PERIOD_LENGTH"));
-                    Assert.Equal(4, dialog.GetGameRuleset("PERIOD_NUM"));
-                    Assert.Equal(300, dialog.GetGameRuleset("OVT_LENGTH"));
-                    Assert.Equal(1, dialog.GetGameRuleset("OVT_NUM"));
-                    Assert.Equal(3, dialog.GetGameRuleset("GWS_SHOTS"));
-                    Assert.Equal(2, dialog.GetGameRuleset("OUTPUT_FORMAT"));
-                    Assert.Equal(1, dialog.GetGameRuleset("GAME_RULESET_ISINLINE"));
-                    Assert.Equal(0, dialog.GetGameRuleset("ANYTHING"));
-                    Assert.Equal(2, dialog.GetPenaltyRuleset("MINOR"));
-                    Assert.Equal(5, dialog.GetPenaltyRuleset("MAJOR"));
-                    Assert.Equal(2, dialog.GetPenaltyRuleset("ANYTHING"));
+                        typePassword.Start();
+                        UiTest.Find<Button>(dialog, "btnGetGames").PerformClick();
+                        typePassword.Stop();
+                        Assert.True(UiTest.PumpUntil(() => games.Items.Count == 1, 10), "no games listed");
+                        Assert.Contains(server.Requests, r => r.StartsWith("/api/GetAllGamesOfLeague?leagueId=7&password=puck&"));
 
-                    Assert.Equal(12, session.Settings.PERIOD_LENGTH);
-                    Assert.Equal(255, session.Data.Gamereport.HomeTeam.colorBGgreen);
-                    Assert.Equal(128, session.Data.Gamereport.AwayTeam.colorBGblue);
+                        games.SelectedIndex = 0;
+                        UiTest.Find<Button>(dialog, "btnLoadSelectedGame").PerformClick();
+                        Assert.True(UiTest.PumpUntil(() => dialog.IsOK && !dialog.Visible, 10), "game not loaded");
+
+                        Assert.Equal(42, dialog.GetGameId);
+                        Assert.False(dialog.IsDirectLoad);
+                        Assert.Equal(720, dialog.GetGameRuleset("PERIOD_LENGTH"));
+                        Assert.Equal(4, dialog.GetGameRuleset("PERIOD_NUM"));
+                        Assert.Equal(300, dialog.GetGameRuleset("OVT_LENGTH"));
+                        Assert.Equal(1, dialog.GetGameRuleset("OVT_NUM"));
+                        Assert.Equal(3, dialog.GetGameRuleset("GWS_SHOTS"));
+                        Assert.Equal(2, dialog.GetGameRuleset("OUTPUT_FORMAT"));
+                        Assert.Equal(1, dialog.GetGameRuleset("GAME_RULESET_ISINLINE"));
+                        Assert.Equal(0, dialog.GetGameRuleset("ANYTHING"));
+                        Assert.Equal(2, dialog.GetPenaltyRuleset("MINOR"));
+                        Assert.Equal(5, dialog.GetPenaltyRuleset("MAJOR"));
+                        Assert.Equal(2, dialog.GetPenaltyRuleset("ANYTHING"));
+
+                        Assert.Equal(12, session.Settings.PERIOD_LENGTH);
+                        Assert.Equal(255, session.Data.Gamereport.HomeTeam.colorBGgreen);
+                        Assert.Equal(128, session.Data.Gamereport.AwayTeam.colorBGblue);
+                    }
                 }
+            }
+            finally
+            {
+                session.Settings.LOS_WEBSERVICE_URL = saved.Item1;
+                session.Settings.OUTPUT_FORMAT = saved.Item2;
+                session.AdminModeLeagues = saved.Item3;
             }
         }
     }

@@ -10,6 +10,33 @@ namespace egreplibUI.Tests
     /// <summary>The online indicator against a host on 127.0.0.1 that the test starts and stops.</summary>
     public class StatusIndicatorTests
     {
+        private static Label ShowIndicator(Form form)
+        {
+            var indicator = new StatusIndicator();
+            form.Controls.Add(indicator);
+            form.Show();
+            return UiTest.Find<Label>(indicator, "lblStatus");
+        }
+
+        [Fact]
+        public void StatusIndicator_ShowsUndefinedWithoutAHostToCheck()
+        {
+            string savedTarget = PingChecker.DefaultTarget;
+            PingChecker.DefaultTarget = null;
+            try
+            {
+                using (var form = new Form())
+                {
+                    var label = ShowIndicator(form);
+                    Assert.True(UiTest.PumpUntil(() => label.Text == "UNDEFINED", 5), label.Text);
+                }
+            }
+            finally
+            {
+                PingChecker.DefaultTarget = savedTarget;
+            }
+        }
+
         [Fact]
         public void StatusIndicator_ShowsOnlineWhileTheHostAnswersAndOfflineOtherwise()
         {
@@ -21,10 +48,7 @@ namespace egreplibUI.Tests
             {
                 using (var form = new Form())
                 {
-                    var indicator = new StatusIndicator();
-                    form.Controls.Add(indicator);
-                    form.Show();
-                    var label = UiTest.Find<Label>(indicator, "lblStatus");
+                    var label = ShowIndicator(form);
 
                     Assert.True(UiTest.PumpUntil(() => label.Text == "OFFLINE", 15), "host down: " + label.Text);
                     Assert.Equal(Color.Red, label.BackColor);

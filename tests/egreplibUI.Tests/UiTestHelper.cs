@@ -1,10 +1,10 @@
 using System;
 using System.Collections.Concurrent;
 using System.Collections.Generic;
-using System.IO;
 using System.Linq;
 using System.Net;
 using System.Net.Sockets;
+using System.Reflection;
 using System.Text;
 using System.Threading;
 using System.Windows.Forms;
@@ -14,8 +14,8 @@ namespace egreplibUI.Tests
 {
     /// <summary>
     /// Helpers for the dialog tests: a league web service on 127.0.0.1 (free port) that answers
-    /// each path from <see cref="Responses"/>, the process-wide Session.Current, and pumping the
-    /// WinForms message loop until a condition holds.
+    /// each path from <see cref="Responses"/>, the run's session with the texts a dialog reads, and
+    /// pumping the WinForms message loop until a condition holds.
     /// </summary>
     internal sealed class LeagueServer : IDisposable
     {
@@ -79,23 +79,15 @@ namespace egreplibUI.Tests
         }
 
         /// <summary>
-        /// Session.Current is set only by InitSession (settings files); a test session takes its
-        /// place, pointed at the given league service. Language texts come from a small language file.
+        /// The run's session (UiSession), with the language texts a dialog reads added to those loaded.
         /// </summary>
-        public static Session CurrentSession(string leagueServiceUrl, IEnumerable<string> languageCodes)
+        public static Session CurrentSession(IEnumerable<string> languageCodes)
         {
-            if (Session.Current == null)
-                typeof(Session).GetProperty("Current").SetValue(null, Session.CreateTestSession());
-            Session.Current.Settings.LOS_WEBSERVICE_URL = leagueServiceUrl;
-
-            string folder = Path.Combine(Path.GetTempPath(), "egreplibUI.Tests-" + Guid.NewGuid().ToString("N"));
-            Directory.CreateDirectory(folder);
-            File.WriteAllText(Path.Combine(folder, "egrep2.lcf.xml"), "<talveno>" +
-                string.Concat(languageCodes.Select(c => "<line><code>" + c + "</code><de>T" + c + "</de><en>T" + c + "</en><ita>T" + c + "</ita></line>")) +
-                "</talveno>");
-            Language.Current.InitLanguage("en", folder);
-            Directory.Delete(folder, true);
-            return Session.Current;
+            var session = UiSession.Get();
+            var texts = (Dictionary<string, string>)typeof(Language).GetField("data", BindingFlags.Instance | BindingFlags.NonPublic).GetValue(Language.Current);
+            foreach (var code in languageCodes.Where(c => !texts.ContainsKey(c)))
+                texts[code] = "T" + code;
+            return session;
         }
 
         /// <summary>Runs the message loop until the condition holds; false after the timeout.</summary>

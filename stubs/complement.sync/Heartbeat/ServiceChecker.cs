@@ -10,6 +10,7 @@ namespace complement.sync.Heartbeat
     public abstract class ServiceChecker : IDisposable
     {
         private int _failures;
+        private bool _reported;
         protected SynchronizationContext Context;
 
         public event EventHandler StatusChanged;
@@ -30,7 +31,7 @@ namespace complement.sync.Heartbeat
         /// <summary>
         /// Runs one check and updates Status: a success gives Stable, ErrorCount failures in a row
         /// give Error, WarnCount give Warning; fewer leave the status as it was. Nothing to check
-        /// leaves it unchanged.
+        /// leaves it unchanged (StatusChanged is still raised once, so a display shows Undefined).
         /// </summary>
         protected void RunCheck()
         {
@@ -41,6 +42,8 @@ namespace complement.sync.Heartbeat
             if (ok == null)
             {
                 SetChecking(false);
+                if (!_reported) Raise(StatusChanged);
+                _reported = true;
                 return;
             }
 

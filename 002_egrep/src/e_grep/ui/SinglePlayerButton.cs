@@ -23,7 +23,7 @@ namespace e_grep.ui
 
         public SinglePlayerButton()
         {
-            Size = new Size(132, 40);
+            Size = new Size(132, 46);
             Margin = new Padding(2);
             TextAlign = ContentAlignment.MiddleLeft;
             UseVisualStyleBackColor = true;

@@ -102,22 +102,22 @@ namespace e_grep.ui.Controls.Summary
             numSogs[t].ValueChanged += (s, e) => Recalculate();
             panel.Controls.Add(numSogs[t]);
 
-            AddLabel(panel, "GK", 8, 64, 110, 18);
-            lblHeaderGoalsAgainst[t] = AddLabel(panel, "GA", 120, 64, 40, 18);
-            lblHeaderSaves[t] = AddLabel(panel, "Saves", 162, 64, 55, 18);
-            lblHeaderShotsAgainst[t] = AddLabel(panel, "SA", 220, 64, 76, 18);
+            AddLabel(panel, "GK", 8, 64, 100, 18);
+            lblHeaderGoalsAgainst[t] = AddLabel(panel, "GA", 110, 64, 38, 18);
+            lblHeaderSaves[t] = AddLabel(panel, "Saves", 150, 64, 52, 18);
+            lblHeaderShotsAgainst[t] = AddLabel(panel, "SA", 206, 64, 90, 18);
 
             for (int i = 0; i < Slots; i++)
             {
                 int slot = t * Slots + i;
                 int y = 86 + i * 28;
-                lblKeepers[slot] = AddLabel(panel, "-", 8, y + 2, 110, 20);
-                lblGoalsAgainst[slot] = AddLabel(panel, "0", 120, y + 2, 40, 20);
+                lblKeepers[slot] = AddLabel(panel, "-", 8, y + 2, 100, 20);
+                lblGoalsAgainst[slot] = AddLabel(panel, "0", 110, y + 2, 38, 20);
                 txtSaves[slot] = new TextBox { Name = "txtSaves" + slot, TextAlign = HorizontalAlignment.Center };
-                txtSaves[slot].SetBounds(162, y, 50, 22);
+                txtSaves[slot].SetBounds(150, y, 50, 22);
                 txtSaves[slot].TextChanged += (s, e) => Recalculate();
                 panel.Controls.Add(txtSaves[slot]);
-                lblShotsAgainst[slot] = AddLabel(panel, "", 220, y + 2, 76, 20);
+                lblShotsAgainst[slot] = AddLabel(panel, "", 206, y + 2, 90, 20);
             }
 
             lblEmptyNets[t] = AddLabel(panel, "", 8, 170, 285, 18);
