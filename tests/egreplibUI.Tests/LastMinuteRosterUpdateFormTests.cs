@@ -15,16 +15,24 @@ namespace egreplibUI.Tests
         {
             using (var server = new LeagueServer())
             {
-                var session = Session.CreateTestSession();
+                var session = UiTest.CurrentSession(new string[0]);
+                string savedUrl = session.Settings.LOS_WEBSERVICE_URL;
+                var report = session.Data.Gamereport;
+                var savedHome = report.playersHome.ToList();
+                var savedAway = report.playersAway.ToList();
                 session.Settings.LOS_WEBSERVICE_URL = server.BaseUrl + "api";
-                session.Data.Gamereport.playersHome.Add(new clsSinglePlayer { playerid = 1, lastName = "Known", isHomeTeam = true });
-                session.Data.Gamereport.playersAway.Add(new clsSinglePlayer { playerid = 4, lastName = "Known", isHomeTeam = false });
-                server.Answer("/api/GetLastMinutePlayersForEgrep", "[" +
-                    "{\"playerid\":1,\"lastName\":\"Known\",\"isHomeTeam\":true}," +
-                    "{\"playerid\":2,\"lastName\":\"Late\",\"firstName\":\"Lea\",\"playerJerseyNr\":\"17\",\"isHomeTeam\":true}," +
-                    "{\"playerid\":3,\"lastName\":\"New\",\"firstName\":\"Nils\",\"isHomeTeam\":false}," +
-                    "{\"playerid\":4,\"lastName\":\"Known\",\"isHomeTeam\":false}," +
-                    "{\"playerid\":1,\"lastName\":\"Other team\",\"isHomeTeam\":false}]");
+                report.playersHome.Clear();
+                report.playersAway.Clear();
+                report.playersHome.Add(new clsSinglePlayer { playerid = 1, lastName = "Known" });
+                report.playersAway.Add(new clsSinglePlayer { playerid = 4, lastName = "Known" });
+                var offered = new CompleteGameReport();
+                offered.playersHome.Add(new clsSinglePlayer { playerid = 1, lastName = "Known" });
+                offered.playersHome.Add(new clsSinglePlayer { playerid = 2, lastName = "Late", firstName = "Lea", playerJerseyNr = "17" });
+                offered.playersAway.Add(new clsSinglePlayer { playerid = 3, lastName = "New", firstName = "Nils" });
+                offered.playersAway.Add(new clsSinglePlayer { playerid = 4, lastName = "Known" });
+                offered.playersAway.Add(new clsSinglePlayer { playerid = 1, lastName = "Other team" });
+                string xml = new GameReportXmlConverter(session.Settings.GetGameSettings(), "").WriteToFileAndReturnString(offered, null);
+                server.Answer("/api/GetEmptyGameReportForEgrep", Newtonsoft.Json.JsonConvert.SerializeObject(new EvsaRen.GameReportForEgrep { XmlData = xml }));
 
                 using (var dialog = new LastMinuteRosterUpdateForm { GameId = 42 })
                 {
@@ -32,7 +40,7 @@ namespace egreplibUI.Tests
                     dialog.Show();
                     var ok = UiTest.Find<Button>(dialog, "btnOK");
                     Assert.True(UiTest.PumpUntil(() => ok.Enabled, 10), "no players loaded");
-                    Assert.Contains("/api/GetLastMinutePlayersForEgrep?theCurrentGameId=42", server.Requests);
+                    Assert.Contains("/api/GetEmptyGameReportForEgrep?theCurrentGameId=42&homeIsRegular=True&awayIsRegular=True", server.Requests);
 
                     ok.PerformClick();
 
@@ -41,6 +49,11 @@ namespace egreplibUI.Tests
                         dialog.LastMinutePlayers.Select(p => p.playerid + " " + p.lastName + " " + p.isHomeTeam));
                     Assert.Equal("17", dialog.LastMinutePlayers[0].playerJerseyNr);
                 }
+                session.Settings.LOS_WEBSERVICE_URL = savedUrl;
+                report.playersHome.Clear();
+                report.playersHome.AddRange(savedHome);
+                report.playersAway.Clear();
+                report.playersAway.AddRange(savedAway);
             }
         }
     }

@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Drawing;
 using System.Linq;
 using System.Windows.Forms;
+using System.Xml;
 using e_grep;
 using e_grep.Gamereport;
 
@@ -10,10 +11,8 @@ namespace LOS6Connector
 {
     /// <summary>
     /// Dialog of the last-minute roster update. On opening it asks the league web service for the
-    /// players of the game's two teams,
-    ///   GET {LOS_WEBSERVICE_URL}/GetLastMinutePlayersForEgrep?theCurrentGameId={GameId}
-    ///   → JSON array of players with the clsSinglePlayer member names (playerid and isHomeTeam set),
-    /// and lists per team those whose playerid is not yet in the session's roster, all ticked. OK
+    /// game's empty report (LOS6WebApi.GetEmptyGameReport), which holds the current players of both
+    /// teams, and lists per team those whose playerid is not yet in the session's roster, all ticked. OK
     /// hands the ticked ones back in LastMinutePlayers with IsOK true. The four texts of SetValues
     /// are the OK caption, the Cancel caption, the hint and the window title.
     /// </summary>
@@ -57,10 +56,13 @@ namespace LOS6Connector
             List<clsSinglePlayer> players;
             try
             {
-                var builder = new UriBuilder(_session.Settings.LOS_WEBSERVICE_URL.TrimEnd('/') + "/");
-                builder.Path += "GetLastMinutePlayersForEgrep";
-                players = await builder.AddQueryParam("theCurrentGameId", GameId.ToString())
-                    .DownloadAsJson<List<clsSinglePlayer>>() ?? new List<clsSinglePlayer>();
+                var report = await new LOS6WebApi(_session).GetEmptyGameReport(GameId, true, true);
+                var xdoc = new XmlDocument();
+                xdoc.LoadXml(report.XmlData);
+                var offered = new GameReportXmlConverter(_session.Settings.GetGameSettings(), "").ReadGameReport(xdoc);
+                offered.playersHome.ForEach(p => p.isHomeTeam = true);
+                offered.playersAway.ForEach(p => p.isHomeTeam = false);
+                players = offered.playersHome.Concat(offered.playersAway).ToList();
             }
             catch (Exception ex)
             {

@@ -13,6 +13,15 @@ namespace e_grep.Gamereport
         /// <summary>&gt;0 power play, &lt;0 short-handed, 0 even strength.</summary>
         public int gameStrength { get; set; }
         public bool isEmptyNet { get; set; }
+        /// <summary>Jersey numbers as on the game sheet: scorer, first and second assist.</summary>
+        public string scorer { get; set; } = "";
+        public string assist1 { get; set; } = "";
+        public string assist2 { get; set; } = "";
+        /// <summary>Goal type code (G, EN, PS, ...).</summary>
+        public string goalType { get; set; } = "";
+        /// <summary>Jerseys on ice (space-separated): plus = scoring team, minus = the other team.</summary>
+        public string plusPlayers { get; set; } = "";
+        public string minusPlayers { get; set; } = "";
 
         /// <summary>gametime as MMSS digits.</summary>
         public string GameTimeMMSS => GameTime.SecToMMSS(gametime);

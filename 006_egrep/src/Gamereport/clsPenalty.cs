@@ -11,5 +11,11 @@ namespace e_grep.Gamereport
         public int gametime { get; set; }
         public bool isHomeTeam { get; set; }
         public int penaltyLengthSeconds { get; set; }
+        /// <summary>Jersey of the penalised player and the offence code (ROUGH, ...).</summary>
+        public string playerJerseyNr { get; set; } = "";
+        public string offence { get; set; } = "";
+        /// <summary>Seconds since game start when the penalty starts and ends.</summary>
+        public int startTime { get; set; }
+        public int endTime { get; set; }
     }
 }

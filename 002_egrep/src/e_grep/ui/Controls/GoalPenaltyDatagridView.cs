@@ -176,7 +176,13 @@ namespace e_grep
                     gametime = GameTime.MMSSToSec(time),
                     scoredByHomeTeam = isHome,
                     gameStrength = ParseStrength(GetText(row, ColStrength)),
-                    isEmptyNet = GetText(row, ColEmptyNet) != "" || type == "EN"
+                    isEmptyNet = GetText(row, ColEmptyNet) != "" || type == "EN",
+                    scorer = GetText(row, ColScorer),
+                    assist1 = GetText(row, ColAssist1),
+                    assist2 = GetText(row, ColAssist2),
+                    goalType = type,
+                    plusPlayers = JoinCells(row, ColFirstOnIce),
+                    minusPlayers = JoinCells(row, ColFirstOnIce + 6)
                 });
             }
 
@@ -195,11 +201,18 @@ namespace e_grep
                 if (GetText(row, ColPenaltyTime) == "" && GetText(row, ColPenaltyJersey) == "" && GetText(row, ColOffence) == "")
                     continue;
 
+                int time = GameTime.MMSSToSec(GetText(row, ColPenaltyTime));
+                int length = ParseMinutesToSeconds(GetText(row, ColPenaltyMinutes));
+                string start = GetText(row, ColPenaltyStart), end = GetText(row, ColPenaltyEnd);
                 penalties.Add(new clsPenalty
                 {
-                    gametime = GameTime.MMSSToSec(GetText(row, ColPenaltyTime)),
+                    gametime = time,
                     isHomeTeam = isHome,
-                    penaltyLengthSeconds = ParseMinutesToSeconds(GetText(row, ColPenaltyMinutes))
+                    penaltyLengthSeconds = length,
+                    playerJerseyNr = GetText(row, ColPenaltyJersey),
+                    offence = GetText(row, ColOffence).ToUpper(),
+                    startTime = start == "" ? time : GameTime.MMSSToSec(start),
+                    endTime = end == "" ? time + length : GameTime.MMSSToSec(end)
                 });
             }
 
@@ -224,6 +237,12 @@ namespace e_grep
                     row.Cells[ColGoalTime].Value = GameTime.SecToMMSS(goal.gametime);
                     row.Cells[ColStrength].Value = FormatStrength(goal.gameStrength);
                     row.Cells[ColEmptyNet].Value = goal.isEmptyNet ? "X" : "";
+                    row.Cells[ColScorer].Value = goal.scorer ?? "";
+                    row.Cells[ColAssist1].Value = goal.assist1 ?? "";
+                    row.Cells[ColAssist2].Value = goal.assist2 ?? "";
+                    row.Cells[ColGoalType].Value = goal.goalType ?? "";
+                    SplitToCells(row, ColFirstOnIce, goal.plusPlayers);
+                    SplitToCells(row, ColFirstOnIce + 6, goal.minusPlayers);
                     index++;
                 }
             }
@@ -252,8 +271,12 @@ namespace e_grep
                     var row = GetOrAddRow(index);
                     row.Cells[ColPenaltyTime].Value = GameTime.SecToMMSS(penalty.gametime);
                     row.Cells[ColPenaltyMinutes].Value = FormatMinutes(penalty.penaltyLengthSeconds);
-                    row.Cells[ColPenaltyStart].Value = GameTime.SecToMMSS(penalty.gametime);
-                    row.Cells[ColPenaltyEnd].Value = GameTime.SecToMMSS(penalty.gametime + penalty.penaltyLengthSeconds);
+                    row.Cells[ColPenaltyJersey].Value = penalty.playerJerseyNr ?? "";
+                    row.Cells[ColOffence].Value = penalty.offence ?? "";
+                    // A penalty read without start and end starts at its time and ends its length later.
+                    bool noTimes = penalty.startTime == 0 && penalty.endTime == 0;
+                    row.Cells[ColPenaltyStart].Value = GameTime.SecToMMSS(noTimes ? penalty.gametime : penalty.startTime);
+                    row.Cells[ColPenaltyEnd].Value = GameTime.SecToMMSS(noTimes ? penalty.gametime + penalty.penaltyLengthSeconds : penalty.endTime);
                     index++;
                 }
             }
@@ -279,6 +302,19 @@ namespace e_grep
             while (Rows.Count <= index)
                 Rows.Add();
             return Rows[index];
+        }
+
+        /// <summary>The six on-ice cells from first on, non-blank ones joined by spaces.</summary>
+        private static string JoinCells(DataGridViewRow row, int first)
+        {
+            return string.Join(" ", Enumerable.Range(first, 6).Select(c => GetText(row, c)).Where(t => t != ""));
+        }
+
+        private static void SplitToCells(DataGridViewRow row, int first, string jerseys)
+        {
+            var parts = (jerseys ?? "").Split(new[] { ' ' }, StringSplitOptions.RemoveEmptyEntries);
+            for (int i = 0; i < 6; i++)
+                row.Cells[first + i].Value = i < parts.Length ? parts[i] : "";
         }
 
         private static string GetText(DataGridViewRow row, int column)

@@ -1,0 +1,12 @@
+// Stand-in for the outside complement.sync library (namespace complement.sync): the factory the
+// program calls for its store master (Form1.2.vb PrepareForm).
+namespace complement.sync
+{
+    public static class SynchronizerFactory
+    {
+        public static ISynchronizerMaster CreateMaster()
+        {
+            return new SynchronizerMaster();
+        }
+    }
+}
