@@ -29,7 +29,6 @@ Partial Public Class Form1
 	Dim y_big As Integer = 360 'höhe der großen Tabs
 	Dim y_small As Integer = 70 'höhe der kleinen Kommandofenster
 	Dim y_titel As Integer = 13 'titelhöhe der forms
-    Public HTML_MIN_PLAYERS = 25
     Dim SHOW_PRESENT_ONLY As Integer = 1
 
 	Dim FORM_TITLE As String = "e-grep    electronic game reporter (C) talveno"
@@ -37,7 +36,7 @@ Partial Public Class Form1
 
 
 	Public WithEvents BeaconConnector As New LOS6Connector.ZeromqBeaconConnector
-	Private UseBeaconValueAsDefault As Boolean = False
+	Friend UseBeaconValueAsDefault As Boolean = False
     Dim CurrentlyOnIceHomeJerseys As New List(Of Integer)
     Dim CurrentlyOnIceAwayJerseys As New List(Of Integer)
     Dim PlayersOnIceHomeHistory As New System.Collections.Generic.SortedDictionary(Of Integer, List(Of Integer))
@@ -528,6 +527,5 @@ Partial Public Class Form1
 	Private showPlusMinus As Boolean = True
 	Dim ALLOW_LIVETIME_REDUCTION As Boolean = False
 
-	Private IsLoading = False
 
 End Class

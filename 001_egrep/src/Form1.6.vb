@@ -166,7 +166,6 @@ Partial Public Class Form1
     '------------------------------------------------------------------------------
     '       THE ONLY place for SETTING LIVETIME
     '------------------------------------------------------------------------------
-    Private IsLoading As Boolean
 
     Private Sub txtLiveTime_TextChanged(sender As Object, e As EventArgs) Handles txtLiveTime.TextChanged
         ' Ignores text changes made while loading, so loaded values are neither stamped nor stored

@@ -9,24 +9,24 @@ Public Class frmTimeInput
 
     Sub SetupMultiLanguage()
         With Language.Current
-            Me.Text = .Items("241")
-            TabPage1.Text = .Items("242")
+            Me.Text = .Item("241")
+            TabPage1.Text = .Item("242")
 
-            GroupBox1.Text = .Items("243")
-            GroupBox3.Text = .Items("244")
-            GroupBox2.Text = .Items("85a")
+            GroupBox1.Text = .Item("243")
+            GroupBox3.Text = .Item("244")
+            GroupBox2.Text = .Item("85a")
 
-            Label1.Text = .Items("245")
-            Label3.Text = .Items("245")
-            Label2.Text = .Items("246")
+            Label1.Text = .Item("245")
+            Label3.Text = .Item("245")
+            Label2.Text = .Item("246")
 
 
-            btnCancel.Text = .Items("248")
+            btnCancel.Text = .Item("248")
 
-            lblPerNum.Text = .Items("249")
-            lblPerLen.Text = .Items("250")
-            lblOVTNum.Text = .Items("251")
-            lblOvtLen.Text = .Items("252")
+            lblPerNum.Text = .Item("249")
+            lblPerLen.Text = .Item("250")
+            lblOVTNum.Text = .Item("251")
+            lblOvtLen.Text = .Item("252")
         End With
     End Sub
 

@@ -24,6 +24,10 @@ namespace egreplibUI.Tests
             // Typed like on the game sheet; a free row is always left below the last used one.
             grid[1, 0].Value = "12:34";
             grid[2, 0].Value = "17";
+            grid[3, 0].Value = "8";
+            grid[7, 0].Value = "17";
+            grid[9, 0].Value = "8";
+            grid[13, 0].Value = "30";
             grid[5, 0].Value = "+1";
             grid[21, 0].Value = "05:10";
             grid[22, 0].Value = "4";
@@ -45,6 +49,9 @@ namespace egreplibUI.Tests
             Assert.True(goals[0].scoredByHomeTeam);
             Assert.Equal(1, goals[0].gameStrength);
             Assert.False(goals[0].isEmptyNet);
+            Assert.Equal(new[] { "17", "8", "" }, new[] { goals[0].scorer, goals[0].assist1, goals[0].assist2 });
+            Assert.Equal("17 8", goals[0].plusPlayers);
+            Assert.Equal("30", goals[0].minusPlayers);
             Assert.Equal(3599, goals[1].gametime);
             Assert.True(goals[1].isEmptyNet);
 
@@ -52,6 +59,10 @@ namespace egreplibUI.Tests
             Assert.Equal(310, penalty.gametime);
             Assert.False(penalty.isHomeTeam);
             Assert.Equal(720, penalty.penaltyLengthSeconds);
+            Assert.Equal("4", penalty.playerJerseyNr);
+            Assert.Equal("HOOK", penalty.offence);
+            // Without start and end the penalty runs from its time for its length.
+            Assert.Equal(new[] { 310, 1030 }, new[] { penalty.startTime, penalty.endTime });
         }
 
         [Fact]
@@ -60,10 +71,10 @@ namespace egreplibUI.Tests
             var grid = NewGrid();
             var goals = new[]
             {
-                new clsGoal { gametime = 3000, scoredByHomeTeam = false, gameStrength = -1 },
-                new clsGoal { gametime = 61, scoredByHomeTeam = false, isEmptyNet = true }
+                new clsGoal { gametime = 3000, gameStrength = -1, scorer = "21", assist1 = "4", plusPlayers = "21 4 1", minusPlayers = "9 33" },
+                new clsGoal { gametime = 61, isEmptyNet = true, scorer = "7", goalType = "EN" }
             };
-            var penalties = new[] { new clsPenalty { gametime = 125, isHomeTeam = false, penaltyLengthSeconds = 300 } };
+            var penalties = new[] { new clsPenalty { gametime = 125, penaltyLengthSeconds = 300, playerJerseyNr = "12", offence = "TRIP", startTime = 125, endTime = 425 } };
 
             grid.SetGoals(goals);
             grid.SetPenalties(penalties);
@@ -71,6 +82,7 @@ namespace egreplibUI.Tests
             Assert.Equal("0101", grid[1, 0].Value);
             Assert.Equal("5000", grid[1, 1].Value);
             Assert.Equal("-1", grid[5, 1].Value);
+            Assert.Equal("9", grid[13, 1].Value);
             Assert.Equal("0205", grid["P05", 0].Value);
             Assert.Equal("0705", grid["P06", 0].Value);
 
@@ -78,9 +90,16 @@ namespace egreplibUI.Tests
             Assert.Equal(new[] { 61, 3000 }, read.Select(g => g.gametime).ToArray());
             Assert.Equal(new[] { 0, -1 }, read.Select(g => g.gameStrength).ToArray());
             Assert.Equal(new[] { true, false }, read.Select(g => g.isEmptyNet).ToArray());
+            Assert.Equal(new[] { "7", "21" }, read.Select(g => g.scorer).ToArray());
+            Assert.Equal(new[] { "EN", "" }, read.Select(g => g.goalType).ToArray());
+            Assert.Equal("21 4 1", read[1].plusPlayers);
+            Assert.Equal("9 33", read[1].minusPlayers);
             var penalty = grid.GetPenalties(false).Single();
             Assert.Equal(125, penalty.gametime);
             Assert.Equal(300, penalty.penaltyLengthSeconds);
+            Assert.Equal("12", penalty.playerJerseyNr);
+            Assert.Equal("TRIP", penalty.offence);
+            Assert.Equal(new[] { 125, 425 }, new[] { penalty.startTime, penalty.endTime });
 
             // Clearing the grid, as a new game report does, keeps one free row to type in.
             grid.Rows.Clear();

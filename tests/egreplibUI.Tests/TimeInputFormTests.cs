@@ -86,17 +86,40 @@ namespace egreplibUI.Tests
             }
 
             var settings = rules.Set(upcount: false, overtimes: 1);
-            using (var form = Open(600))
+            using (var form = Open(3840))
             {
-                SelectPeriod(form, 11);
-                Relative(form).Text = "0100";                          // 1:00 left of 5:00
-                Assert.Equal("6400", Absolute(form).Text);
+                Assert.Equal("0100", Relative(form).Text);             // 1:00 left of 5:00
+                Relative(form).Text = "0400";
+                Assert.Equal("6100", Absolute(form).Text);
 
                 // F8 takes the live time and closes; that counts as a game time entered.
                 settings.SETT_LAST_LIVETIME_SEK = 3800;
                 UiTest.Find<Button>(form, "btnAutoFillLivetime").PerformClick();
                 Assert.Equal(TimeInputFormReturnValue.GAMETIME, form.ReturnValue);
                 Assert.Equal(3800, TimeWizard.AbsoluteGametime.Seconds);
+            }
+        }
+
+        /// <summary>Opening the form on a time and pressing OK hands back the same time.</summary>
+        [Theory]
+        [InlineData(false, 1, 0, 3660, 11)]   // 61:00, 04:00 left in OT-1
+        [InlineData(false, 1, 0, 3600, 11)]   // end of regulation = start of OT-1
+        [InlineData(false, 1, 0, 3900, 11)]   // end of OT-1
+        [InlineData(true, 2, 0, 3660, 11)]
+        [InlineData(false, 2, 0, 3960, 12)]   // 66:00 in OT-2
+        [InlineData(true, 3, 0, 4260, 13)]    // 71:00 in OT-3
+        [InlineData(false, 3, 0, 4260, 13)]
+        [InlineData(true, 0, 0, 3600, 3)]     // end of regulation, no overtime
+        [InlineData(false, 0, 0, 3600, 3)]
+        [InlineData(false, 0, 3, 3600, 3)]    // ... with a shootout
+        public void OpenAndOk_GivesBackTheSameTime(bool upcount, int overtimes, int shootoutShots, int seconds, int period)
+        {
+            rules.Set(upcount, overtimes, shootoutShots);
+            using (var form = Open(seconds))
+            {
+                UiTest.Find<Button>(form, "btnOK").PerformClick();
+                Assert.Equal(seconds, TimeWizard.AbsoluteGametime.Seconds);
+                Assert.Equal(period, TimeWizard.PeriodCode);
             }
         }
     }

@@ -50,5 +50,30 @@ namespace egreplibUI.Tests
             timeline.ClickAt(940);
             Assert.Equal(new[] { "OverTime 0" }, clicks);
         }
+
+        [Fact]
+        public void PastPartsTheElapsedShareOfTheActiveOneAndFuturePartsAreDrawnApart()
+        {
+            var timeline = new Timeline
+            {
+                Size = new System.Drawing.Size(1000, 48),
+                HasShootout = true,
+                ActivePart = TimelineParts.Period,
+                ActivePartNumber = 1,
+                SecondsInCurrentPart = 600
+            };
+
+            using (var bitmap = new System.Drawing.Bitmap(1000, 48))
+            {
+                timeline.DrawToBitmap(bitmap, new System.Drawing.Rectangle(0, 0, 1000, 48));
+
+                // Second period 339-588 px: the first half elapsed.
+                Assert.Equal(System.Drawing.Color.DimGray.ToArgb(), bitmap.GetPixel(150, 5).ToArgb());
+                Assert.Equal(System.Drawing.Color.Red.ToArgb(), bitmap.GetPixel(400, 5).ToArgb());
+                Assert.Equal(System.Drawing.Color.LightGray.ToArgb(), bitmap.GetPixel(520, 5).ToArgb());
+                Assert.Equal(System.Drawing.Color.LightGray.ToArgb(), bitmap.GetPixel(700, 5).ToArgb());
+                Assert.Equal(System.Drawing.Color.Silver.ToArgb(), bitmap.GetPixel(852, 5).ToArgb());
+            }
+        }
     }
 }

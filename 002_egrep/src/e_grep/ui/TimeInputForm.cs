@@ -165,7 +165,7 @@ namespace e_grep.ui
                         absoluteAddup = overallsec_period * settings.PERIOD_NUM
                             + (settings.OVT_LENGTH * 60) * settings.OVT_NUM * (period.PeriodCode - 11);
                     }
-                    else if (settings.OVT_NUM == 2)
+                    else if (settings.OVT_NUM > 1)
                     {
                         // Example: 3 x 20 min with 5-minute overtimes and an upcount clock. 02:00
                         // in OT-2 gives 3600 + 300 + 120 = 4020 s, shown as 67:00.
@@ -188,8 +188,6 @@ namespace e_grep.ui
             var overallsec_period = (settings.PERIOD_LENGTH * 60 + settings.PERIOD_LENGTH_ADDSEC);
             var overallsec_ovt = (settings.OVT_LENGTH * 60);
 
-            // If no branch below matches, the result stays period 1 at 00:00. One such case is the
-            // exact end of regulation with no overtime but with a shootout.
             var seconds = 0;
             var period = 1;
 
@@ -206,13 +204,12 @@ namespace e_grep.ui
                     period = (gt.Seconds / overallsec_period) + 1;
                 }
                 else if (
-                    gt.Seconds == overallsec_end_periods
+                    gt.Seconds >= overallsec_end_periods
                     && settings.OVT_NUM == 0
-                    && settings.GWS_SHOTS == 0
                     )
                 {
-                    seconds = overallsec_period - (gt.Seconds % overallsec_period);
-                    period = (gt.Seconds / overallsec_period) + 1;
+                    seconds = 0;
+                    period = settings.PERIOD_NUM;
                 }
                 else if (
                     gt.Seconds == overallsec_end_periods
@@ -221,7 +218,7 @@ namespace e_grep.ui
                 {
                     // When overtime is configured, the exact end of regulation maps to the start
                     // of OT-1.
-                    seconds = 0;
+                    seconds = overallsec_ovt;
                     period = 11;
                 }
                 else if (
@@ -230,7 +227,7 @@ namespace e_grep.ui
                     && gt.Seconds < overallsec_end_periods + overallsec_ovt
                     )
                 {
-                    seconds = gt.Seconds - overallsec_end_periods;
+                    seconds = overallsec_ovt - (gt.Seconds - overallsec_end_periods);
                     period = 11;
                 }
                 else if (
@@ -238,9 +235,9 @@ namespace e_grep.ui
                     && settings.OVT_NUM == 1
                     )
                 {
-                    // With a single overtime, any time past its end is capped at the full overtime
-                    // length.
-                    seconds = overallsec_ovt;
+                    // With a single overtime, any time past its end is capped at its end, 00:00
+                    // left.
+                    seconds = 0;
                     period = 11;
                 }
                 else if (
@@ -248,10 +245,10 @@ namespace e_grep.ui
                     && settings.OVT_NUM > 1
                     )
                 {
-                    // With more than one overtime, the time wraps by overtime length, but the
-                    // period code set is always 11.
+                    // With more than one overtime, the time wraps by overtime length and each wrap
+                    // is one more overtime.
                     seconds = overallsec_ovt - ((gt.Seconds - overallsec_end_periods) % overallsec_ovt);
-                    period = 11;
+                    period = 11 + (gt.Seconds - overallsec_end_periods) / overallsec_ovt;
                 }
             }
             else
@@ -262,13 +259,12 @@ namespace e_grep.ui
                     period = (gt.Seconds / overallsec_period) + 1;
                 }
                 else if (
-                    gt.Seconds == overallsec_end_periods
+                    gt.Seconds >= overallsec_end_periods
                     && settings.OVT_NUM == 0
-                    && settings.GWS_SHOTS == 0
                     )
                 {
-                    seconds = (gt.Seconds % overallsec_period);
-                    period = (gt.Seconds / overallsec_period) + 1;
+                    seconds = overallsec_period;
+                    period = settings.PERIOD_NUM;
                 }
                 else if (
                     gt.Seconds == overallsec_end_periods
@@ -300,8 +296,8 @@ namespace e_grep.ui
                     && settings.OVT_NUM > 1
                     )
                 {
-                    seconds = overallsec_ovt - ((gt.Seconds - overallsec_end_periods) % overallsec_ovt);
-                    period = 11;
+                    seconds = (gt.Seconds - overallsec_end_periods) % overallsec_ovt;
+                    period = 11 + (gt.Seconds - overallsec_end_periods) / overallsec_ovt;
                 }
             }
 

@@ -191,7 +191,8 @@ namespace e_grep
 
         /// <summary>
         /// One penalty per row with a penalty time, a jersey or an offence, in row order, for the
-        /// given team. Minutes are read as a number ("1.5" is 90 s); "2+2" adds up.
+        /// given team. Minutes are read as a number ("1.5" is 90 s); "2+2" adds up. An empty start is
+        /// the penalty time, an empty end the start plus the length.
         /// </summary>
         public List<clsPenalty> GetPenalties(bool isHome)
         {
@@ -236,7 +237,7 @@ namespace e_grep
                     row.Cells[ColGoalNumber].Value = (index + 1).ToString();
                     row.Cells[ColGoalTime].Value = GameTime.SecToMMSS(goal.gametime);
                     row.Cells[ColStrength].Value = FormatStrength(goal.gameStrength);
-                    row.Cells[ColEmptyNet].Value = goal.isEmptyNet ? "X" : "";
+                    row.Cells[ColEmptyNet].Value = goal.isEmptyNet && goal.goalType != "EN" ? "X" : "";
                     row.Cells[ColScorer].Value = goal.scorer ?? "";
                     row.Cells[ColAssist1].Value = goal.assist1 ?? "";
                     row.Cells[ColAssist2].Value = goal.assist2 ?? "";
@@ -251,13 +252,13 @@ namespace e_grep
                 isUpdating = false;
             }
 
+            if (IsCurrentCellInEditMode) RefreshEdit(); // Mono keeps the editor's old text otherwise and writes it back on leaving
             EnsureFreeRow();
         }
 
         /// <summary>
         /// Writes the penalties into the penalty columns from the top row on, in time order, after
-        /// clearing those columns; the goal columns stay as they are. A penalty starts at its time
-        /// and ends its length later.
+        /// clearing those columns; the goal columns stay as they are.
         /// </summary>
         public void SetPenalties(IEnumerable<clsPenalty> penalties)
         {
@@ -285,6 +286,7 @@ namespace e_grep
                 isUpdating = false;
             }
 
+            if (IsCurrentCellInEditMode) RefreshEdit(); // Mono keeps the editor's old text otherwise and writes it back on leaving
             EnsureFreeRow();
         }
 

@@ -16,17 +16,17 @@ namespace e_grep.ui.Controls.Roster
     /// </summary>
     public class TeamRosterDatagridView : DataGridView
     {
-        public const string ColJersey = "N01";
-        public const string ColName = "N02";
-        public const string ColCaptain = "N03";
-        public const string ColPosition = "N04";
-        public const string ColLine = "N05";
-        public const string ColShotsOnGoal = "N06";
-        public const string ColDateOfBirth = "N07";
-        public const string ColLicense = "N08";
-        public const string ColAlternativeJersey = "N09";
-        public const string ColStartingPlayer = "N10";
-        public const string ColId = "ID";
+        private const string ColJersey = "N01";
+        private const string ColName = "N02";
+        private const string ColCaptain = "N03";
+        private const string ColPosition = "N04";
+        private const string ColLine = "N05";
+        private const string ColShotsOnGoal = "N06";
+        private const string ColDateOfBirth = "N07";
+        private const string ColLicense = "N08";
+        private const string ColAlternativeJersey = "N09";
+        private const string ColStartingPlayer = "N10";
+        private const string ColId = "ID";
 
         private static readonly Color ChangedRowColor = Color.LightYellow;
 
@@ -204,6 +204,9 @@ namespace e_grep.ui.Controls.Roster
             {
                 isFilling = false;
             }
+            // A new first row is current and in edit (EditOnEnter) before it is filled; Mono keeps
+            // the editor's empty text otherwise and writes it back when the cell is left.
+            if (IsCurrentCellInEditMode && CurrentCell.RowIndex == row.Index) RefreshEdit();
         }
 
         /// <summary>
