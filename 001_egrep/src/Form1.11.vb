@@ -430,7 +430,11 @@ Partial Public Class Form1
         Dim gameId As Integer = Session.Current.Data.GAME_ID
         Dim api As New LOS6Connector.LOS6WebApi(Session.Current)
         ' Run off the UI thread, so the awaits inside do not wait for the blocked UI thread.
-        Dim actions = Threading.Tasks.Task.Run(Function() api.DownloadGameAddOnActions(gameId)).Result
+        Dim actions As List(Of EvsaRen.GameAction) = Nothing
+        Try
+            actions = Threading.Tasks.Task.Run(Function() api.DownloadGameAddOnActions(gameId)).Result
+        Catch ex As Exception
+        End Try
         If actions Is Nothing Then
             MessageBox.Show("No shots on goal or faceoffs available for this game / Keine Daten für dieses Spiel (" & gameId & ")", "Read SoG and faceoffs", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
@@ -586,7 +590,7 @@ Partial Public Class Form1
     Sub ShowRazorPreGameForm(ByVal formName As String, ByVal empty As Boolean)
         Try
             If Not empty Then FillGamereport()
-            Dim options As New e_grep.Print.PrintOptions With {.IsEmpty = empty, .ShowAgeGroup = mnuShowAgeOnOfficialLineupToolStripMenuItem.Checked}
+            Dim options As e_grep.Print.PrintOptions = PrintOptionsFor(empty)
             Dim html As String = Session.Current.PrintManager.GetReport(formName, Session.Current.Data.Gamereport, options)
             TCF.buildTCF(html)
             TCF.Show()

@@ -412,7 +412,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TimelineBar_TimelineClicked(sender As Object, e As ui.Controls.Timeline.TimelineClickEventArgs)
+    Private Sub TimelineBar_TimelineClicked(sender As Object, e As ui.Controls.Timeline.TimelineClickEventArgs) Handles TimelineBar.TimelineClicked
         PerformTimelineBarClickLogic(e, txtLiveTime.Text, Me.TimelineBar.ActivePart, Me.TimelineBar.ActivePartNumber)
 
     End Sub

@@ -19,7 +19,7 @@ Partial Public Class Form1
 
     'Required by the Windows Form Designer
 
-    Private Sub btnAutoWriteDeceisiveGwsShot_Click(sender As Object, e As EventArgs)
+    Private Sub btnAutoWriteDeceisiveGwsShot_Click(sender As Object, e As EventArgs) Handles btnAutoWriteDeceisiveGwsShot.Click
 
         Dim listGws As New List(Of clsGameWinningShot)
 
@@ -187,19 +187,19 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub btnShowFilledShootoutForm_Click(sender As Object, e As EventArgs)
+    Private Sub btnShowFilledShootoutForm_Click(sender As Object, e As EventArgs) Handles btnShowFilledShootoutForm.Click
         ShowRazorPreGameForm("Penaltybogen", False)
     End Sub
 
-    Private Sub btnShowEmptyShootoutForm_Click(sender As Object, e As EventArgs)
+    Private Sub btnShowEmptyShootoutForm_Click(sender As Object, e As EventArgs) Handles btnShowEmptyShootoutForm.Click
         ShowRazorPreGameForm("Penaltybogen", True)
     End Sub
 
-    Private Sub ShootoutFilledoutFormToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ShootoutFilledoutFormToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShootoutFilledoutFormToolStripMenuItem.Click
         ShowRazorPreGameForm("Penaltybogen", False)
     End Sub
 
-    Private Sub ShootoutEmptyFormToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub ShootoutEmptyFormToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShootoutEmptyFormToolStripMenuItem.Click
         ShowRazorPreGameForm("Penaltybogen", True)
     End Sub
 

@@ -240,7 +240,7 @@ Public Class frmTimeInput
 
         ' The beacon period overrides the period derived from the cell; 99 selects OT-1.
         If Form1.UseBeaconValueAsDefault = True AndAlso Form1.BeaconConnector IsNot Nothing Then
-            Dim cp As Integer = CType(Form1.BeaconConnector.CurrentPeriod, Integer)
+            Dim cp As Integer = Val(Form1.BeaconConnector.CurrentPeriod) ' "", "ERRO" give 0 (no period), not an exception
             If cp >= 1 And cp <= 4 Then
                 lisPeriod.SelectedIndex = cp - 1
             ElseIf cp >= 11 And cp <= 13 Then

@@ -25,6 +25,9 @@ namespace RazorEngine.Templating
 
         public static IRazorEngineService Create(ITemplateServiceConfiguration config)
         {
+            var editable = config as TemplateServiceConfiguration;
+            if (editable != null && editable.CompilerServiceFactory is RazorEngine.Compilation.DefaultCompilerServiceFactory)
+                editable.CompilerServiceFactory = new WarningTolerantCompilerServiceFactory();
             return new RazorEngineService(config);
         }
 

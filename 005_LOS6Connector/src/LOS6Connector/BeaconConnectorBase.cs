@@ -164,6 +164,7 @@ namespace LOS6Connector
             lock (threadLock)
             {
                 eventContext = SynchronizationContext.Current;
+                stopLoop = false; // a listener that ended by itself left it set (M14)
 
                 loopThread = new Thread(Listen);
                 loopThread.Start();
@@ -175,7 +176,7 @@ namespace LOS6Connector
         private Thread loopThread;
         private SynchronizationContext eventContext;
 
-        protected bool stopLoop = false;
+        protected volatile bool stopLoop = false;
         private object beaconLock = new object();
         private object threadLock = new object();
 

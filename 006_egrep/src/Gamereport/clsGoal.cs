@@ -22,6 +22,8 @@ namespace e_grep.Gamereport
         /// <summary>Jerseys on ice (space-separated): plus = scoring team, minus = the other team.</summary>
         public string plusPlayers { get; set; } = "";
         public string minusPlayers { get; set; } = "";
+        /// <summary>Free remark (the grid's column 20).</summary>
+        public string remark { get; set; } = "";
 
         /// <summary>gametime as MMSS digits.</summary>
         public string GameTimeMMSS => GameTime.SecToMMSS(gametime);

@@ -17,5 +17,8 @@ namespace e_grep.Gamereport
         /// <summary>Seconds since game start when the penalty starts and ends.</summary>
         public int startTime { get; set; }
         public int endTime { get; set; }
+        /// <summary>Jersey of the player serving the penalty, and the reason (the grid's P07, P08).</summary>
+        public string servedBy { get; set; } = "";
+        public string reason { get; set; } = "";
     }
 }

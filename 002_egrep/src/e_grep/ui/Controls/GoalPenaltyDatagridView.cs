@@ -182,7 +182,8 @@ namespace e_grep
                     assist2 = GetText(row, ColAssist2),
                     goalType = type,
                     plusPlayers = JoinCells(row, ColFirstOnIce),
-                    minusPlayers = JoinCells(row, ColFirstOnIce + 6)
+                    minusPlayers = JoinCells(row, ColFirstOnIce + 6),
+                    remark = GetText(row, ColRemark)
                 });
             }
 
@@ -213,7 +214,9 @@ namespace e_grep
                     playerJerseyNr = GetText(row, ColPenaltyJersey),
                     offence = GetText(row, ColOffence).ToUpper(),
                     startTime = start == "" ? time : GameTime.MMSSToSec(start),
-                    endTime = end == "" ? time + length : GameTime.MMSSToSec(end)
+                    endTime = end == "" ? time + length : GameTime.MMSSToSec(end),
+                    servedBy = GetText(row, ColServedBy),
+                    reason = GetText(row, ColReason)
                 });
             }
 
@@ -244,6 +247,7 @@ namespace e_grep
                     row.Cells[ColGoalType].Value = goal.goalType ?? "";
                     SplitToCells(row, ColFirstOnIce, goal.plusPlayers);
                     SplitToCells(row, ColFirstOnIce + 6, goal.minusPlayers);
+                    row.Cells[ColRemark].Value = goal.remark ?? "";
                     index++;
                 }
             }
@@ -278,6 +282,8 @@ namespace e_grep
                     bool noTimes = penalty.startTime == 0 && penalty.endTime == 0;
                     row.Cells[ColPenaltyStart].Value = GameTime.SecToMMSS(noTimes ? penalty.gametime : penalty.startTime);
                     row.Cells[ColPenaltyEnd].Value = GameTime.SecToMMSS(noTimes ? penalty.gametime + penalty.penaltyLengthSeconds : penalty.endTime);
+                    row.Cells[ColServedBy].Value = penalty.servedBy ?? "";
+                    row.Cells[ColReason].Value = penalty.reason ?? "";
                     index++;
                 }
             }

@@ -16,8 +16,8 @@ namespace e_grep.ui.Controls.Roster
     /// </summary>
     public class TeamRosterDatagridView : DataGridView
     {
-        private const string ColJersey = "N01";
-        private const string ColName = "N02";
+        public const string ColJersey = "N01";
+        public const string ColName = "N02";
         private const string ColCaptain = "N03";
         private const string ColPosition = "N04";
         private const string ColLine = "N05";
