@@ -72,6 +72,10 @@ Partial Public Class Form1
             Next
         End If
         gspGameSummary.SetupAndClear(_GKsaves, _GKrecords, _GKchanges, _gamesummary)
+        If _gameofficials Then
+            GameOfficialArea.ResetGameOfficials()
+            GameOfficialArea.DrawInterface(False)
+        End If
         If _gamedata Then
             txtGameDate.Text = ""
             txtGameStart.Text = ""

@@ -99,6 +99,34 @@ namespace LOS6Connector.Tests
         }
 
         [Fact]
+        public void BeaconConnector_ConnectsAgainAfterTheClockEndedTheLastConnection()
+        {
+            var connector = new BeaconConnector();
+            try
+            {
+                using (var first = new ClockBeaconServer(0, true) { StartSeconds = 754, Period = 2 })
+                {
+                    first.Start();
+                    Assert.True(connector.OpenBeaconConnection("127.0.0.1", first.Port, "user", "pw"));
+                    Assert.True(WaitUntil(() => connector.BeaconType == BeaconType.DataBoard));
+                }
+                // The first clock has closed the connection, so the listener ended by itself.
+                Thread.Sleep(500);
+                using (var second = new ClockBeaconServer(0, true) { StartSeconds = 1800, Period = 3 })
+                {
+                    second.Start();
+                    Assert.True(connector.OpenBeaconConnection("127.0.0.1", second.Port, "user", "pw"));
+                    Assert.True(WaitUntil(() => connector.CurrentPeriod == "0003"), "Period after reconnecting: " + connector.CurrentPeriod);
+                    Assert.InRange(int.Parse(connector.CurrentGameTimeRelativeMMSS), 3000, 3010);
+                }
+            }
+            finally
+            {
+                connector.CloseBeaconConnection();
+            }
+        }
+
+        [Fact]
         public void UnreadableMessage_GivesTheErrorValues()
         {
             using (var publisher = new PublisherSocket())

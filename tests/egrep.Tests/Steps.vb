@@ -207,6 +207,7 @@ Public Module Steps
         Assert.Equal(0, main.dgvTeamA.RowCount)
         Assert.Equal("", Cell(main.dgvGoPeA, 1, 0))
         Assert.Equal("", Cell(main.dgvGoPeB, 21, 0))
+        Assert.Empty(main.GameOfficialArea.GetGameOfficials)
 
         main.LoadGameReport(file, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, "", False, Nothing)
         Pump()

@@ -567,6 +567,7 @@ namespace LOS6Connector
             Close();
 
             // In File abspeichern für Fehlerfall in Egrep
+            Directory.CreateDirectory(Application.StartupPath + "\\xml");
             File.WriteAllText(Application.StartupPath + $"\\xml\\gamereport{_currentGameId}.xml", _xml);
         }
 

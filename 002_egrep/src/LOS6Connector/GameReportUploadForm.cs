@@ -287,7 +287,7 @@ namespace LOS6Connector
                 var bxml2Str = Encoding.UTF8.GetString(bxml2);
 
                 var encodedBxml2 = WebUtility.UrlEncode(bxml2Str);
-                string formData = string.Format("gameId={0}&serializedData={1}&status={2}&uploadUsername={3}&uploadedFileString={4}&egrepVersion={5}&blueCode={6}&redCode={7}&jsonEnabled=1", savedata.gamedata.gameid, xmlstring, status, _currentUser, encodedBxml2, savedata.gamedata.createdBy, this.txtBlueConfirmation.Text, this.txtRedConfirmation.Text);
+                string formData = string.Format("gameId={0}&serializedData={1}&status={2}&uploadUsername={3}&uploadedFileString={4}&egrepVersion={5}&blueCode={6}&redCode={7}&jsonEnabled=1", savedata.gamedata.gameid, xmlstring, status, user, encodedBxml2, savedata.gamedata.createdBy, this.txtBlueConfirmation.Text, this.txtRedConfirmation.Text);
                 byte[] byteArray = Encoding.UTF8.GetBytes(formData);
 
                 // Set the ContentType property of the WebRequest.
