@@ -103,6 +103,12 @@ namespace egreplibUI.Tests
             return true;
         }
 
+        /// <summary>Raises a control's event as the user's input would, through its protected On… method.</summary>
+        public static void Raise(Control control, string onEvent, EventArgs e)
+        {
+            control.GetType().GetMethod(onEvent, BindingFlags.Instance | BindingFlags.NonPublic, null, new[] { e.GetType() }, null).Invoke(control, new object[] { e });
+        }
+
         public static T Find<T>(Control root, string name) where T : Control
         {
             return (T)root.Controls.Find(name, true).Single();
