@@ -329,7 +329,7 @@ Partial Public Class Form1
         cgr.gameWinningShots.Clear()
         ' Each row holds a home shooter (scored flag in col 0, player in col 1) and an away
         ' shooter (player in col 3, flag in col 4). Both share the goalie in col 2. A row yields
-        ' at most one record. Shot order is the row index plus 1.
+        ' one record per shooter. Shot order is the row index plus 1.
         For i As Integer = 0 To dgvGWS2.RowCount - 1
             If Not String.IsNullOrEmpty(getDGVvalue(dgvGWS2, 1, i)) Or Not String.IsNullOrEmpty(getDGVvalue(dgvGWS2, 3, i)) Then
                 Dim tgws As New Gamereport.clsGameWinningShot
@@ -344,6 +344,8 @@ Partial Public Class Form1
                     End If
                     tgws.isHomeTeam = True
                     tgws.gwsShotOrder = i + 1
+                    cgr.gameWinningShots.Add(tgws)
+                    tgws = New Gamereport.clsGameWinningShot
                 End If
                 If Not getDGVvalue(dgvGWS2, 3, i) = "" Then
                     tgws.player = CastIntNeg(getDGVvalue(dgvGWS2, 3, i))
@@ -355,8 +357,8 @@ Partial Public Class Form1
                     End If
                     tgws.isHomeTeam = False
                     tgws.gwsShotOrder = i + 1
+                    cgr.gameWinningShots.Add(tgws)
                 End If
-                cgr.gameWinningShots.Add(tgws)
 
             End If
         Next
