@@ -23,8 +23,7 @@ Partial Public Class Form1
 
         Dim listGws As New List(Of clsGameWinningShot)
 
-        ' Each grid row yields exactly one entry. If both the home (1) and guest (3) player
-        ' columns are filled, the guest values are assigned last and replace the home ones.
+        ' Each grid row yields one entry per filled player column, home (1) and guest (3).
         For i = 0 To dgvGWS2.RowCount - 1
 
             Dim gwsNew As New clsGameWinningShot
@@ -39,6 +38,8 @@ Partial Public Class Form1
                 End If
                 gwsNew.isHomeTeam = True
                 gwsNew.gwsShotOrder = i + 1
+                listGws.Add(gwsNew)
+                gwsNew = New clsGameWinningShot
             End If
 
             If Not getDGVvalue(dgvGWS2, 3, i) = "" Then
@@ -51,9 +52,8 @@ Partial Public Class Form1
                 End If
                 gwsNew.isHomeTeam = False
                 gwsNew.gwsShotOrder = i + 1
+                listGws.Add(gwsNew)
             End If
-
-            listGws.Add(gwsNew)
 
         Next
 

@@ -132,7 +132,7 @@ Public Module Steps
         main.dgvGWS2(1, 0).Value = "10"
         main.dgvGWS2(2, 0).Value = "30"
         main.dgvGWS2(3, 0).Value = "12"
-        main.dgvGWS2(4, 0).Value = "1"
+        main.dgvGWS2(4, 0).Value = "0"
         main.dgvGWS2(2, 1).Value = "1"
         main.dgvGWS2(3, 1).Value = "9"
         main.dgvGWS2(4, 1).Value = "0"
@@ -186,7 +186,7 @@ Public Module Steps
 
         Assert.Equal("WHISTLE Wanda", main.GameOfficialArea.GetSpecificGameOfficialName("REF1"))
 
-        Assert.Equal({"1", "10", "30", "12", "1"}, Enumerable.Range(0, 5).Select(Function(c) Cell(main.dgvGWS2, c, 0)).ToArray())
+        Assert.Equal({"1", "10", "30", "12", "0"}, Enumerable.Range(0, 5).Select(Function(c) Cell(main.dgvGWS2, c, 0)).ToArray())
         Assert.Equal({"", "1", "9", "0"}, Enumerable.Range(1, 4).Select(Function(c) Cell(main.dgvGWS2, c, 1)).ToArray())
 
         Assert.Equal({"10", "30", "17"}, Enumerable.Range(0, 3).Select(Function(r) Cell(main.dgvThreeStars, 0, r)).ToArray())
