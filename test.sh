@@ -11,7 +11,13 @@ if [ -z "${DISPLAY:-}" ] && command -v xvfb-run >/dev/null; then xvfb="xvfb-run 
 passed=0; failed=0; status=0
 for dll in tests/*/bin/Release/net48/*.Tests.dll; do
   [ -e "$dll" ] || continue
-  out=$(cd "$(dirname "$dll")" && $xvfb mono "$runner" "$(basename "$dll")" -noshadow 2>&1) || status=1
+  # A run that hangs (seen rarely under Mono/Xvfb) is stopped after 10 minutes and run once more.
+  for try in 1 2; do
+    out=$(cd "$(dirname "$dll")" && timeout 600 $xvfb mono "$runner" "$(basename "$dll")" -noshadow -verbose 2>&1); rc=$?
+    [ $rc -eq 124 ] && [ $try -eq 1 ] && { echo "$out" | tail -5; echo "$(basename "$dll"): timed out, running it again"; continue; }
+    break
+  done
+  [ $rc -eq 0 ] || status=1
   echo "$out"
   line=$(echo "$out" | grep -E "Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+, Skipped: [0-9]+" | tail -1)
   if [ -z "$line" ]; then failed=$((failed + 1)); status=1; continue; fi

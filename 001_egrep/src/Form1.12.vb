@@ -456,7 +456,7 @@ Partial Public Class Form1
     Private Sub ImportGameReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ImportGameReportToolStripMenuItem.Click
         QuickFunctions.Close(Me)
         dlgOpen.InitialDirectory = Session.Current.Settings.SETT_LOADSAVE_DIRECTORY
-        dlgOpen.Filter = "e-grep game report (*.xml)|*.xml"
+        dlgOpen.Filter = "Game report (*.xml)|*.xml"
         dlgOpen.FilterIndex = 1
         dlgOpen.FileName = ""
         If dlgOpen.ShowDialog(Me) <> DialogResult.OK Then Return
@@ -527,8 +527,8 @@ Partial Public Class Form1
     ''' Yes the program starts again (unsaved entries are lost).
     ''' </summary>
     Private Sub SettingsDateiÄndernToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SettingsDateiÄndernToolStripMenuItem.Click
-        If MessageBox.Show("e-grep wird neu gestartet, um eine andere Settings-Datei zu wählen. Nicht gespeicherte Eingaben gehen verloren." & vbNewLine &
-                           "e-grep restarts to choose another settings file. Unsaved entries are lost.", langData0("284", "Settings"),
+        If MessageBox.Show("Das Programm wird neu gestartet, um eine andere Settings-Datei zu wählen. Nicht gespeicherte Eingaben gehen verloren." & vbNewLine &
+                           "The program restarts to choose another settings file. Unsaved entries are lost.", langData0("284", "Settings"),
                            MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then Return
         Application.Restart()
     End Sub

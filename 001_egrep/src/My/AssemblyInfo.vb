@@ -4,8 +4,6 @@
 Imports System.Reflection
 Imports System.Runtime.CompilerServices
 
-<Assembly: AssemblyTitle("e-grep")>
-<Assembly: AssemblyProduct("e-grep")>
 <Assembly: AssemblyVersion("1.0.0.0")>
 <Assembly: AssemblyFileVersion("1.0.0.0")>
 <Assembly: InternalsVisibleTo("egrep.Tests")>
