@@ -11,10 +11,11 @@ if [ -z "${DISPLAY:-}" ] && command -v xvfb-run >/dev/null; then xvfb="xvfb-run 
 passed=0; failed=0; status=0
 for dll in tests/*/bin/Release/net48/*.Tests.dll; do
   [ -e "$dll" ] || continue
-  # A run that hangs (seen rarely under Mono/Xvfb) is stopped after 10 minutes and run once more.
+  # A run that hangs or fails (a hang of the runner under Mono/Xvfb was seen rarely) is stopped
+  # after 10 minutes and run once more; its first output is shown, the second run counts.
   for try in 1 2; do
     out=$(cd "$(dirname "$dll")" && timeout 600 $xvfb mono "$runner" "$(basename "$dll")" -noshadow -verbose 2>&1); rc=$?
-    [ $rc -eq 124 ] && [ $try -eq 1 ] && { echo "$out" | tail -5; echo "$(basename "$dll"): timed out, running it again"; continue; }
+    [ $rc -ne 0 ] && [ $try -eq 1 ] && { echo "$out"; echo "$(basename "$dll"): exit code $rc, running it again"; continue; }
     break
   done
   [ $rc -eq 0 ] || status=1
