@@ -736,6 +736,8 @@ Partial Public Class Form1
             e.Handled = True
             Return
         End If
+        ' A key pressed with Ctrl (Ctrl+A, Ctrl+S ...) makes that Ctrl press no part of a double press.
+        If e.Control AndAlso e.KeyCode <> Keys.ControlKey Then lastTimeControlWasPressed = DateTime.MinValue
         If e.KeyCode = Keys.ControlKey AndAlso Not controlKeyIsDown Then
             controlKeyIsDown = True
             If ManualTimingWithCTRLDoubleclickToolStripMenuItem.Checked AndAlso (DateTime.Now - lastTimeControlWasPressed).TotalMilliseconds <= 500 Then

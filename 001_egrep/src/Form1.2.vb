@@ -59,6 +59,11 @@ Partial Public Class Form1
 
     Public Sub New()
         InitializeComponent()
+        ' Under Mono a text box's own ContextMenu wins over its ContextMenuStrip; without it a
+        ' right-click opens the designer's strip (markers, clock).
+        For Each box As TextBox In {txtLiveTime, txtBeaconTime, txtBeaconPeriod, txtAbsoluteTime, txtClock}
+            box.ContextMenu = Nothing
+        Next
     End Sub
 
     Public Sub PrepareForm()

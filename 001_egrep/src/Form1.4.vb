@@ -362,22 +362,22 @@ Partial Public Class Form1
 
             End If
         Next
-        ' Row n holds star n+1: jersey in col 0, and col 1 equal to 1 means home team, anything
-        ' else away.
+        ' Row n holds star n+1: jersey in col 0, and col 1 equal to 1 (or True, as Mono's check box
+        ' cell holds it) means home team, anything else away.
         cgr.ThreeStars.firstStarJerseyNr = CastIntNeg(getDGVvalue(dgvThreeStars, 0, 0))
-        If CastInt(dgvThreeStars(1, 0).Value) = 1 Then
+        If CastInt(dgvThreeStars(1, 0).Value) = 1 Or getDGVvalue(dgvThreeStars, 1, 0).ToUpper = "TRUE" Then
             cgr.ThreeStars.firstStarIsHomeTeam = True
         Else
             cgr.ThreeStars.firstStarIsHomeTeam = False
         End If
         cgr.ThreeStars.secondStarJerseyNr = CastIntNeg(getDGVvalue(dgvThreeStars, 0, 1))
-        If CastInt(dgvThreeStars(1, 1).Value) = 1 Then
+        If CastInt(dgvThreeStars(1, 1).Value) = 1 Or getDGVvalue(dgvThreeStars, 1, 1).ToUpper = "TRUE" Then
             cgr.ThreeStars.secondStarIsHomeTeam = True
         Else
             cgr.ThreeStars.secondStarIsHomeTeam = False
         End If
         cgr.ThreeStars.thirdStarJerseyNr = CastIntNeg(getDGVvalue(dgvThreeStars, 0, 2))
-        If CastInt(dgvThreeStars(1, 2).Value) = 1 Then
+        If CastInt(dgvThreeStars(1, 2).Value) = 1 Or getDGVvalue(dgvThreeStars, 1, 2).ToUpper = "TRUE" Then
             cgr.ThreeStars.thirdStarIsHomeTeam = True
         Else
             cgr.ThreeStars.thirdStarIsHomeTeam = False

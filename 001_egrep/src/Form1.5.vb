@@ -123,15 +123,27 @@ Partial Public Class Form1
     End Sub
     Private Sub NewGameReportToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles NewGameReportToolStripMenuItem.Click
 
-        ' Button2 (No) is the default, so pressing Enter keeps the current report.
+        ' Button2 (No) is the default, so pressing Enter keeps the current report; only Yes clears
+        ' (Esc and the close box give Cancel under Mono).
         If MessageBox.Show(langData("191") & vbNewLine &
                            langData("192"), langData("47"), MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation,
-                            MessageBoxDefaultButton.Button2) = Windows.Forms.DialogResult.No Then Exit Sub
+                            MessageBoxDefaultButton.Button2) <> Windows.Forms.DialogResult.Yes Then Exit Sub
 
         ' Finally ensures drawing resumes even if ClearAndSetup throws.
         Try
             Me.SuspendDrawing()
             ClearAndSetup(True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True)
+            ' As after the start: an empty report, no game or teams, no quick-save file (the file
+            ' saved before is not written again).
+            Session.Current.Data.Gamereport = New Gamereport.CompleteGameReport()
+            Session.Current.Data.GAME_ID = 0
+            With Session.Current.Settings
+                .SETT_TEAMA_TID = 0 : .SETT_TEAMB_TID = 0 : .SETT_TEAMA_THID = 0 : .SETT_TEAMB_THID = 0
+                .QUICKSAVE_FILENAME = ""
+            End With
+            theadTeamA.Teamname = ""
+            theadTeamB.Teamname = ""
+            Me.Text = FORM_TITLE
         Finally
             Me.ResumeDrawing(True)
         End Try

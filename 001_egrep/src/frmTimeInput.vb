@@ -200,9 +200,20 @@ Public Class frmTimeInput
         End If
 
 
-        ' The beacon value is converted with whatever period is selected at this point, before the
-        ' period is set below; the result becomes VAR_CURRENT_CELLVALUE for the rest of this
-        ' method.
+        ' The beacon period is selected first, so the beacon time below is converted in it; 99
+        ' selects OT-1.
+        If Form1.UseBeaconValueAsDefault = True AndAlso Form1.BeaconConnector IsNot Nothing Then
+            Dim cp As Integer = Val(Form1.BeaconConnector.CurrentPeriod) ' "", "ERRO" give 0 (no period), not an exception
+            If cp >= 1 And cp <= 4 Then
+                lisPeriod.SelectedIndex = cp - 1
+            ElseIf cp >= 11 And cp <= 13 Then
+                lisPeriod.SelectedIndex = cp - 7
+            ElseIf cp = 99 Then
+                lisPeriod.SelectedIndex = 4
+            End If
+        End If
+
+        ' The beacon value becomes VAR_CURRENT_CELLVALUE for the rest of this method.
         If Form1.BeaconConnector IsNot Nothing Then
             If Form1.UseBeaconValueAsDefault = True Then
 
@@ -236,18 +247,6 @@ Public Class frmTimeInput
             per = Math.Floor(liveTime / (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC)) + 1
             time = liveTime - (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * (per - 1)
             If Not Session.Current.Settings.VAR_CURRENT_CELLVALUE = "" Then lisPeriod.SelectedIndex = per - 1
-        End If
-
-        ' The beacon period overrides the period derived from the cell; 99 selects OT-1.
-        If Form1.UseBeaconValueAsDefault = True AndAlso Form1.BeaconConnector IsNot Nothing Then
-            Dim cp As Integer = Val(Form1.BeaconConnector.CurrentPeriod) ' "", "ERRO" give 0 (no period), not an exception
-            If cp >= 1 And cp <= 4 Then
-                lisPeriod.SelectedIndex = cp - 1
-            ElseIf cp >= 11 And cp <= 13 Then
-                lisPeriod.SelectedIndex = cp - 7
-            ElseIf cp = 99 Then
-                lisPeriod.SelectedIndex = 4
-            End If
         End If
 
         If Session.Current.Settings.VAR_CURRENT_CELLVALUE = "" Then
@@ -290,7 +289,7 @@ Public Class frmTimeInput
         If Session.Current.Settings.VAR_CURRENT_CELL_X <> 26 Then Form1.txtLiveTime.Text = txtAbsUp.Text
 
 
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub UseCurrentBeaconTimeToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles UseCurrentBeaconTimeToolStripMenuItem.Click
@@ -396,8 +395,8 @@ Public Class frmTimeInput
                 Form1.dgvGoPeB.Item(Session.Current.Settings.VAR_CURRENT_CELL_X, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = clsFormula.sec2mmss(dif)
                 Form1.dgvGoPeB.RefreshEdit()
         End Select
-        ' Hides without OKPressed, so the live time field is not updated.
-        Me.Hide()
+        ' Closes without OKPressed, so the live time field is not updated.
+        Me.Close()
 
     End Sub
 
@@ -429,7 +428,7 @@ Public Class frmTimeInput
                 Form1.dgvGoPeB.RefreshEdit()
         End Select
 
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs) Handles Button1.Click

@@ -119,6 +119,8 @@ namespace e_grep
             // minutes, e.g. 1230 s gives 20, and added seconds are reset to 0.
             Current.Settings.SETT_TEAMA_TID = Data.Gamereport.HomeTeam.teamid.GetValueOrDefault();
             Current.Settings.SETT_TEAMB_TID = Data.Gamereport.AwayTeam.teamid.GetValueOrDefault();
+            Current.Settings.SETT_TEAMA_THID = Data.Gamereport.HomeTeam.teamSeasonId;
+            Current.Settings.SETT_TEAMB_THID = Data.Gamereport.AwayTeam.teamSeasonId;
 
             Current.Settings.PERIOD_LENGTH = Current.Data.Gamereport.gamedata.periodLengthSec / 60;
             Current.Settings.PERIOD_NUM = Current.Data.Gamereport.gamedata.periodNum;

@@ -12,7 +12,7 @@ namespace e_grep
 		/// <summary>
 		/// Starts as an empty report, so it is never null until replaced.
 		/// </summary>
-		public CompleteGameReport Gamereport { get; internal set; } = new CompleteGameReport();
+		public CompleteGameReport Gamereport { get; set; } = new CompleteGameReport();
 
 		public int GAME_GOALS_HOME { get; set; }
 		public int GAME_GOALS_AWAY { get; set; }

@@ -67,6 +67,10 @@ Partial Public Module Steps
             Dim wizard = e_grep.My.MyProject.Forms.frmTimeInput
             wizard.Show(main)
             Assert.True(PumpUntil(Function() wizard.lisPeriod.SelectedIndex = 1, 5), "Time wizard period: " & wizard.lisPeriod.SelectedIndex)
+            ' ... and the clock's time is taken as a time of period 2 (12:30 of period 2 is 32:30 counted up).
+            Dim periodLength As Integer = Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC
+            Dim absolute As Integer = Gamereport.GameTime.MMSSToSec(wizard.txtAbsUp.Text)
+            Assert.True(absolute >= periodLength AndAlso absolute < 2 * periodLength, "Time wizard absolute time: " & wizard.txtAbsUp.Text)
             wizard.Hide()
 
             main.DisconnectFromClockSystemToolStripMenuItem.PerformClick()

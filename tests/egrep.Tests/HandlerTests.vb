@@ -60,6 +60,12 @@ Public Class HandlerTests
         If ProgramRun.InChild Then Return
         ProgramRun.RunSteps(NameOf(Steps.DecidingShootoutGoalIsWritten))
     End Sub
+
+    <Fact>
+    Public Sub A_double_press_of_Ctrl_alone_starts_the_clock()
+        If ProgramRun.InChild Then Return
+        ProgramRun.RunSteps(NameOf(Steps.CtrlDoublePressStartsTheClock))
+    End Sub
 End Class
 
 ''' <summary>Helpers of the handler steps: dialogs answered, cells clicked, controls found.</summary>
@@ -153,6 +159,15 @@ Partial Public Module Steps
         Assert.Equal("WARM-UP", main.txtLiveTime.Text)
         Assert.Equal(TimelineParts.WarmUp, main.TimelineBar.ActivePart)
 
+        ' A right-click on a time box opens the designer's strip, not the box's own menu (under
+        ' Mono that menu would hold the step until it is closed).
+        For Each box As TextBox In {main.txtLiveTime, main.txtBeaconTime, main.txtBeaconPeriod, main.txtAbsoluteTime, main.txtClock}
+            Dim corner As Point = box.PointToScreen(New Point(5, 5))
+            HandlerUi.InvokePrivate(box, "WndProc", Message.Create(box.Handle, &H7B, box.Handle, New IntPtr(corner.X Or (corner.Y << 16))))
+            Assert.True(PumpUntil(Function() box.ContextMenuStrip.Visible, 5), "No menu strip opened on " & box.Name)
+            box.ContextMenuStrip.Close()
+        Next
+
         main.Beginn2HälfteDrittelViertelToolStripMenuItem.PerformClick()
         Assert.Equal("START-2", main.txtLiveTime.Text)
         Assert.Equal(TimelineParts.Period, main.TimelineBar.ActivePart)
@@ -190,6 +205,7 @@ Partial Public Module Steps
                             Pump()
                         End Sub)
         Assert.False(Application.OpenForms.OfType(Of frmTimeInput)().Any(Function(f) f.Visible))
+        Assert.True(main.Enabled, "The main window stays disabled after the time wizard.")
         Assert.Equal("1203", HandlerUi.GridCell(main.dgvGoPeB, GoalPenaltyDatagridView.ColPenaltyEnd, 0))
         Assert.Equal("1003", HandlerUi.GridCell(main.dgvGoPeB, GoalPenaltyDatagridView.ColPenaltyTime, 0))
         Assert.Equal(723, main.dgvGoPeB.GetPenalties(False).Single().endTime)
@@ -384,6 +400,27 @@ Partial Public Module Steps
         Assert.Equal({"2", expected, "10", "EQ", "PS"}, {HandlerUi.GridCell(main.dgvGoPeA, 0, 1), HandlerUi.GridCell(main.dgvGoPeA, 1, 1), HandlerUi.GridCell(main.dgvGoPeA, 2, 1), HandlerUi.GridCell(main.dgvGoPeA, 5, 1), HandlerUi.GridCell(main.dgvGoPeA, 6, 1)})
         Assert.Equal("", HandlerUi.GridCell(main.dgvGoPeB, 1, 0))
         Assert.Same(main.tabSummary, main.tabBottom.SelectedTab)
+    End Sub
+
+    ''' <summary>
+    ''' With "Manual timing with CTRL doubleclick" (on by default), Ctrl+A in two boxes leaves the
+    ''' clock alone; Ctrl pressed twice by itself starts it.
+    ''' </summary>
+    Public Sub CtrlDoublePressStartsTheClock()
+        Dim main As Form1 = Launch("en")
+        Assert.True(main.ManualTimingWithCTRLDoubleclickToolStripMenuItem.Checked)
+        Dim press = Sub(pressed As Keys())
+                        For Each key In pressed
+                            HandlerUi.InvokePrivate(main, "OnKeyDown", New KeyEventArgs(key Or Keys.Control))
+                        Next
+                        HandlerUi.InvokePrivate(main, "OnKeyUp", New KeyEventArgs(Keys.ControlKey))
+                    End Sub
+        press({Keys.ControlKey, Keys.A})
+        press({Keys.ControlKey, Keys.A})
+        Assert.False(Session.Current.IsRunning, "Ctrl+A twice started the clock.")
+        press({Keys.ControlKey})
+        press({Keys.ControlKey})
+        Assert.True(Session.Current.IsRunning, "Ctrl pressed twice did not start the clock.")
     End Sub
 
 End Module

@@ -328,6 +328,8 @@ Partial Public Module Steps
             Assert.Equal("LIVESCORE OK", main.lblUploadInfo.Text)
             Assert.Contains("live from the test", LosStandIn.StoredReport(1001, 1))
             Assert.Contains("Ritter", LosStandIn.StoredReport(1001, 1))
+            Assert.Contains("<teamseasonid>1126</teamseasonid>", LosStandIn.StoredReport(1001, 1))
+            Assert.Contains("<teamseasonid>1226</teamseasonid>", LosStandIn.StoredReport(1001, 1))
             Assert.Contains("""User"": ""Test Scorer""", IO.File.ReadAllText(Path.Combine(Application.StartupPath, "los-data", "games", "1001", "uploads", "status1.json")))
 
             ' Ctrl+Shift+F4: quick save + pre-game upload.

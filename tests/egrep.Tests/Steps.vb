@@ -128,21 +128,22 @@ Public Module Steps
         While main.dgvGWS2.Rows.Count < 2
             main.dgvGWS2.Rows.Add()
         End While
-        main.dgvGWS2(0, 0).Value = "1"
+        ' The check box cells hold Booleans, as Mono's cells hold them after a click.
+        main.dgvGWS2(0, 0).Value = True
         main.dgvGWS2(1, 0).Value = "10"
         main.dgvGWS2(2, 0).Value = "30"
         main.dgvGWS2(3, 0).Value = "12"
-        main.dgvGWS2(4, 0).Value = "0"
+        main.dgvGWS2(4, 0).Value = False
         main.dgvGWS2(2, 1).Value = "1"
         main.dgvGWS2(3, 1).Value = "9"
-        main.dgvGWS2(4, 1).Value = "0"
+        main.dgvGWS2(4, 1).Value = False
 
         main.dgvThreeStars(0, 0).Value = "10"
-        main.dgvThreeStars(1, 0).Value = "1"
+        main.dgvThreeStars(1, 0).Value = True
         main.dgvThreeStars(0, 1).Value = "30"
-        main.dgvThreeStars(1, 1).Value = "0"
+        main.dgvThreeStars(1, 1).Value = False
         main.dgvThreeStars(0, 2).Value = "17"
-        main.dgvThreeStars(1, 2).Value = "1"
+        main.dgvThreeStars(1, 2).Value = True
         ' What the user typed is what the open editors show.
         For Each dgv As DataGridView In {main.dgvTeamA, main.dgvTeamB, main.dgvGoPeA, main.dgvGoPeB, main.dgvGWS2, main.dgvThreeStars}
             If dgv.IsCurrentCellInEditMode Then dgv.RefreshEdit()
@@ -202,10 +203,18 @@ Public Module Steps
         Dim file As String = Path.Combine(Application.StartupPath, ReportFile)
         main.SaveGameReport(file, False)
         Assert.StartsWith("[HD]", IO.File.ReadAllText(file))
+        Session.Current.Settings.QUICKSAVE_FILENAME = file
 
+        ' Esc or the close box (Cancel) keeps the game; only Yes clears it.
+        Assert.Equal(1, Answering("Cancel", Sub() main.NewGameReportToolStripMenuItem.PerformClick()).Count)
+        Assert.Equal("4711", main.txtGameNo.Text)
         Dim boxes = Answering("Yes", Sub() main.NewGameReportToolStripMenuItem.PerformClick())
         Assert.Equal(1, boxes.Count)
         Assert.Equal("", main.txtGameNo.Text)
+        ' As after the start: an empty report, no teams and no quick-save file.
+        Assert.Empty(Session.Current.Data.Gamereport.playersHome)
+        Assert.Equal("", main.theadTeamA.Teamname)
+        Assert.Equal("", Session.Current.Settings.QUICKSAVE_FILENAME)
         Assert.Equal(0, main.dgvTeamA.RowCount)
         Assert.Equal("", Cell(main.dgvGoPeA, 1, 0))
         Assert.Equal("", Cell(main.dgvGoPeB, 21, 0))

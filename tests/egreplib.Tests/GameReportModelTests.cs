@@ -232,6 +232,7 @@ namespace egreplib.Tests
             report.gamedata.periodNum = 2;
             report.gamedata.periodLengthSec = 900;
             report.HomeTeam.teamid = 7;
+            report.AwayTeam.teamSeasonId = 1126;
             string path = Path.GetTempFileName();
             string xml = new GameReportXmlConverter(session.Settings.GetGameSettings(), "<default creator>").WriteToFileAndReturnString(report, path);
             string compressed = new clsCompressedString(new UTF8Encoding(false), "HD") { UnCompressed = xml }.Compressed;
@@ -244,7 +245,7 @@ namespace egreplib.Tests
 
             Assert.Equal(1, loaded);
             Assert.Equal(path, session.Settings.QUICKSAVE_FILENAME);
-            Assert.Equal(new[] { 42, 2, 15, 7 }, new[] { session.Data.GAME_ID, session.Settings.PERIOD_NUM, session.Settings.PERIOD_LENGTH, session.Settings.SETT_TEAMA_TID });
+            Assert.Equal(new[] { 42, 2, 15, 7, 1126 }, new[] { session.Data.GAME_ID, session.Settings.PERIOD_NUM, session.Settings.PERIOD_LENGTH, session.Settings.SETT_TEAMA_TID, session.Settings.SETT_TEAMB_THID });
             Assert.Equal("<default creator>", session.Data.Gamereport.gamedata.createdBy);
         }
     }

@@ -42,6 +42,7 @@ namespace egreplib.Tests
             r.goals.Add(new clsGoal { gametime = 754, scoredByHomeTeam = true, gameStrength = 1, scorer = "17", goalType = "G", plusPlayers = "17 30", minusPlayers = "9 1" });
             r.penalties.Add(new clsPenalty { gametime = 310, isHomeTeam = true, penaltyLengthSeconds = 120, playerJerseyNr = "17", offence = Offence, startTime = 310, endTime = 430 });
             r.gameOfficials.Add(new clsGameOfficial { functionName = "REF1", personName = Official, personFirstName = "Rita", goffNr = "123" });
+            r.gameOfficials.Add(new clsGameOfficial { functionName = "HEADCOACHHOME", personName = "Coach", personFirstName = "Carl" });
             r.gkRecords.Add(new clsGkRecord { isHome = true, goalKeeper = 30, secondsPlayed = 3900, goalsAgainst = 0 });
             r.gkSaves.Add(new clsGkSave { period = "2", primaryGkHomeSaves = 9 });
             r.gameWinningShots.Add(new clsGameWinningShot { player = 9, goalie = 30, hasScored = true, isHomeTeam = false, gwsShotOrder = 1 });
@@ -90,6 +91,14 @@ namespace egreplib.Tests
             Assert.Contains("<th>Age</th>", withOptions);
             Assert.Contains("<td>20</td>", withOptions);
             Assert.Contains("Referee notes on the reverse side: yes", session.PrintManager.GetReport("GameReport", report, new PrintOptions { DoReverseSideNotesExist = true }));
+
+            // The head coach, also the roster's TO entry, is one team official; the times follow the periods.
+            string sheet = session.PrintManager.GetReport("GameReport", report, new PrintOptions());
+            Assert.Contains("Team officials: Coach Carl</p>", sheet);
+            Assert.Single(System.Text.RegularExpressions.Regex.Matches(plain, "Coach Carl"));
+            Assert.Contains("<th>Period 3</th>", sheet);
+            report.gamedata.periodNum = 2;
+            Assert.DoesNotContain("<th>Period 3</th>", session.PrintManager.GetReport("GameReport", report, new PrintOptions()));
         }
     }
 }

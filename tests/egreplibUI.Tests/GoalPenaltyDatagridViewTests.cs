@@ -63,6 +63,9 @@ namespace egreplibUI.Tests
             Assert.Equal("HOOK", penalty.offence);
             // Without start and end the penalty runs from its time for its length.
             Assert.Equal(new[] { 310, 1030 }, new[] { penalty.startTime, penalty.endTime });
+            // A later start (a penalty served after another) moves the end with it.
+            grid[GoalPenaltyDatagridView.ColPenaltyStart, 0].Value = "0710";
+            Assert.Equal(new[] { 430, 1150 }, new[] { grid.GetPenalties(false).Single().startTime, grid.GetPenalties(false).Single().endTime });
         }
 
         [Fact]

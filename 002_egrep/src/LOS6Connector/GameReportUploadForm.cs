@@ -127,7 +127,7 @@ namespace LOS6Connector
 	            // whole group hides when neither side has one.
 	            this.txtBlueConfirmation.Visible = !String.IsNullOrEmpty(egrepUploadPreCheckData.BlueSignature);
 	            this.txtRedConfirmation.Visible = !String.IsNullOrEmpty(egrepUploadPreCheckData.RedSignature);
-	            this.groupBox2.Visible = this.txtBlueConfirmation.Visible || this.txtRedConfirmation.Visible;
+	            this.groupBox2.Visible = !String.IsNullOrEmpty(egrepUploadPreCheckData.BlueSignature) || !String.IsNullOrEmpty(egrepUploadPreCheckData.RedSignature);
 	            // A null flag counts as SMS confirmation being off.
 	            this.pSMSConfirmation.Visible = egrepUploadPreCheckData.SmsConfirmationEnabled != null && egrepUploadPreCheckData.SmsConfirmationEnabled.Value;
 

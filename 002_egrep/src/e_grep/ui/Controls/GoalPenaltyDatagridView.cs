@@ -206,6 +206,7 @@ namespace e_grep
                 int time = GameTime.MMSSToSec(GetText(row, ColPenaltyTime));
                 int length = ParseMinutesToSeconds(GetText(row, ColPenaltyMinutes));
                 string start = GetText(row, ColPenaltyStart), end = GetText(row, ColPenaltyEnd);
+                int startTime = start == "" ? time : GameTime.MMSSToSec(start);
                 penalties.Add(new clsPenalty
                 {
                     gametime = time,
@@ -213,8 +214,8 @@ namespace e_grep
                     penaltyLengthSeconds = length,
                     playerJerseyNr = GetText(row, ColPenaltyJersey),
                     offence = GetText(row, ColOffence).ToUpper(),
-                    startTime = start == "" ? time : GameTime.MMSSToSec(start),
-                    endTime = end == "" ? time + length : GameTime.MMSSToSec(end),
+                    startTime = startTime,
+                    endTime = end == "" ? startTime + length : GameTime.MMSSToSec(end),
                     servedBy = GetText(row, ColServedBy),
                     reason = GetText(row, ColReason)
                 });
