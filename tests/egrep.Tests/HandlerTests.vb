@@ -62,6 +62,12 @@ Public Class HandlerTests
     End Sub
 
     <Fact>
+    Public Sub Quick_lineup_clears_the_numbers_of_the_checked_team_outside_the_lineup()
+        If ProgramRun.InChild Then Return
+        ProgramRun.RunSteps(NameOf(Steps.QuickLineupClearsNumbersOfTheCheckedTeam))
+    End Sub
+
+    <Fact>
     Public Sub A_double_press_of_Ctrl_alone_starts_the_clock()
         If ProgramRun.InChild Then Return
         ProgramRun.RunSteps(NameOf(Steps.CtrlDoublePressStartsTheClock))
@@ -406,6 +412,32 @@ Partial Public Module Steps
     ''' With "Manual timing with CTRL doubleclick" (on by default), Ctrl+A in two boxes leaves the
     ''' clock alone; Ctrl pressed twice by itself starts it.
     ''' </summary>
+    Public Sub QuickLineupClearsNumbersOfTheCheckedTeam()
+        Dim main As Form1 = Launch("en")
+        EnterGame(main)
+        Dim question As String = Nothing
+        Using d As New DialogDriver()
+            d.Answer("frmLineup", Function(f)
+                                      DialogDriver.Click(f, "btnSave")
+                                      Return True
+                                  End Function)
+            d.Answer("frmLineupConfirmation", Function(f)
+                                                  question = DialogDriver.Find(Of Label)(f, "lblQuestion").Text
+                                                  DialogDriver.Find(Of CheckBox)(f, "cbxHome").Checked = True
+                                                  DialogDriver.Click(f, "btnSave")
+                                                  Return True
+                                              End Function)
+            main.QuickLineupToolStripMenuItem.PerformClick()
+            Pump()
+            Assert.Equal({"frmLineup", "frmLineupConfirmation"}, d.Seen)
+        End Using
+        ' The question tells what the boxes do: all home players stand in no line, so they lose their numbers.
+        Assert.Equal(Lang("292"), question)
+        Assert.Contains("jersey numbers", question)
+        Assert.All(main.dgvTeamA.GetOrderedPlayers(), Sub(p) Assert.Equal("", p.playerJerseyNr))
+        Assert.Equal({"30", "4", "9"}, main.dgvTeamB.GetOrderedPlayers().Select(Function(p) p.playerJerseyNr).ToArray())
+    End Sub
+
     Public Sub CtrlDoublePressStartsTheClock()
         Dim main As Form1 = Launch("en")
         Assert.True(main.ManualTimingWithCTRLDoubleclickToolStripMenuItem.Checked)
