@@ -87,6 +87,30 @@ namespace egreplibUI.Tests
         }
 
         [Fact]
+        public void HeaderClicksSortThroughTheSortCompareHandlers()
+        {
+            var report = new CompleteGameReport();
+            foreach (var jersey in new[] { "10", "3", "TO", "30", "1", "4" })
+                report.playersHome.Add(Player(report.playersHome.Count, jersey, "P" + jersey, "X"));
+            var grid = GridWith(report);
+            int changes = 0;
+            grid.RosterChanged += (s, e) => changes++;
+            // Numbers by value, other text last, read through the row indexes as the main window's handlers do.
+            Func<int, int> number = row => { int n; return int.TryParse((string)grid[0, row].Value, out n) ? n : 999; };
+            grid.SortCompare += (s, e) => { e.SortResult = number(e.RowIndex1).CompareTo(number(e.RowIndex2)); e.Handled = true; };
+            var click = new DataGridViewCellMouseEventArgs(0, -1, 0, 0, new MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0));
+            grid.CurrentCell = grid[0, 2];
+
+            UiTest.Raise(grid, "OnColumnHeaderMouseClick", click);
+            Assert.Equal(new[] { "1", "3", "4", "10", "30", "TO" }, grid.Rows.Cast<DataGridViewRow>().Select(r => (string)r.Cells["N01"].Value).ToArray());
+            UiTest.Raise(grid, "OnColumnHeaderMouseClick", click);
+            Assert.Equal(new[] { "TO", "30", "10", "4", "3", "1" }, grid.GetOrderedPlayers().Select(p => p.playerJerseyNr).ToArray());
+            Assert.Equal(SortOrder.Descending, grid.SortOrder);
+            Assert.Equal("TO", grid.CurrentCell.Value);     // the current cell moves with its row
+            Assert.Equal(0, changes);
+        }
+
+        [Fact]
         public void NonParticipatingPlayersAreHiddenOnRequest()
         {
             var grid = GridWith(Report());

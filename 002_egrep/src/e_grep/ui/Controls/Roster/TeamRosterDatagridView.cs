@@ -1,7 +1,10 @@
 using System;
+using System.Collections;
 using System.Collections.Generic;
+using System.ComponentModel;
 using System.Drawing;
 using System.Linq;
+using System.Reflection;
 using System.Windows.Forms;
 using e_grep.Gamereport;
 
@@ -207,6 +210,29 @@ namespace e_grep.ui.Controls.Roster
             // A new first row is current and in edit (EditOnEnter) before it is filled; Mono keeps
             // the editor's empty text otherwise and writes it back when the cell is left.
             if (IsCurrentCellInEditMode && CurrentCell.RowIndex == row.Index) RefreshEdit();
+        }
+
+        /// <summary>
+        /// Sorts as the base does; where the base sorts the rows without raising SortCompare
+        /// (Mono), the rows are then put in the order the SortCompare handlers give, with pairs
+        /// that no handler decides kept in the base's order.
+        /// </summary>
+        public override void Sort(DataGridViewColumn dataGridViewColumn, ListSortDirection direction)
+        {
+            base.Sort(dataGridViewColumn, direction);
+            // The order is found first: handlers read cells by the row indexes, which must not change meanwhile.
+            var order = Rows.Cast<DataGridViewRow>().OrderBy(r => r, Comparer<DataGridViewRow>.Create((a, b) =>
+            {
+                var e = new DataGridViewSortCompareEventArgs(dataGridViewColumn, a.Cells[dataGridViewColumn.Index].Value, b.Cells[dataGridViewColumn.Index].Value, a.Index, b.Index);
+                OnSortCompare(e);
+                return !e.Handled ? 0 : direction == ListSortDirection.Ascending ? e.SortResult : -e.SortResult;
+            })).ToList();
+            if (order.SequenceEqual(Rows.Cast<DataGridViewRow>()))
+                return; // .NET has sorted through SortCompare already
+            // Mono's own in-place row sort: no rows are removed, current cell and sort state stay.
+            typeof(DataGridViewRowCollection).GetMethod("Sort", BindingFlags.Instance | BindingFlags.NonPublic, null, new[] { typeof(IComparer) }, null)
+                ?.Invoke(Rows, new object[] { Comparer<DataGridViewRow>.Create((a, b) => order.IndexOf(a).CompareTo(order.IndexOf(b))) });
+            Invalidate();
         }
 
         /// <summary>

@@ -1519,6 +1519,7 @@ namespace e_grep.ui.Controls.Summary
                 if (frm.ValuesAreOk())
                 {
                     dgvGameSummary[columnIndex, rowIndex].Value = frm.SogString();
+                    if (dgvGameSummary.IsCurrentCellInEditMode) dgvGameSummary.RefreshEdit(); // Mono keeps the editor's old text otherwise and writes it back on leaving
                     var entryInSavesList = frm.GetSaves();
 
                     // Saves come back in the same six-column order as dgvSaves: home primary,
@@ -1760,6 +1761,7 @@ namespace e_grep.ui.Controls.Summary
             dgvGKchanges.Rows.Add();
             dgvGKchanges.Rows.Add();
             dgvGKchanges.Rows.Add();
+            if (dgvGKchanges.IsCurrentCellInEditMode) dgvGKchanges.RefreshEdit(); // Mono keeps the editor's old text otherwise and writes it back on leaving
         }
 
         private void SetupGameSummaryTable()
@@ -1774,6 +1776,7 @@ namespace e_grep.ui.Controls.Summary
             dgvGameSummary.Rows.Add(new object[] { "GWS" });
             dgvGameSummary.Rows.Add(new object[] { "TOTAL" });
             for (int i = 1; i <= 3; i++) dgvGameSummary.Rows[i].Visible = Session.Current.Settings.PERIOD_NUM > i;
+            if (dgvGameSummary.IsCurrentCellInEditMode) dgvGameSummary.RefreshEdit(); // Mono keeps the editor's old text otherwise and writes it back on leaving
         }
         #endregion
         #region Goalkeeper Change Wizzard
