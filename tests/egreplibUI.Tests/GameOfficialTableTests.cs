@@ -55,6 +55,21 @@ namespace egreplibUI.Tests
             }
         }
 
+        [Fact]
+        public void TheOverlayCoversTheFormFromTheStartAndLeavesOnClose()
+        {
+            using (var host = new Form())
+            {
+                host.Show();
+                var joined = new System.Collections.Generic.List<System.Drawing.Size>();
+                host.ControlAdded += (s, e) => joined.Add(e.Control.Size);
+                var overlay = GameOfficialTable.ShowOverForm(host);
+                Assert.Equal(new[] { host.ClientSize }, joined);
+                overlay.Close();
+                Assert.Empty(host.Controls.OfType<GameOfficialTable>());
+            }
+        }
+
         private static System.Collections.Generic.IEnumerable<TextBox> Boxes(Control c)
         {
             return c.Controls.Cast<Control>().SelectMany(k => k is TextBox t ? new[] { t } : Boxes(k));

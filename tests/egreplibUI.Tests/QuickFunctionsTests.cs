@@ -1,4 +1,5 @@
 using System.Collections.Generic;
+using System.Drawing;
 using System.Linq;
 using System.Windows.Forms;
 using Xunit;
@@ -13,7 +14,10 @@ namespace egreplibUI.Tests
             using (var form = new Form())
             {
                 form.Show();
+                var joined = new List<Size>();
+                form.ControlAdded += (s, e) => joined.Add(e.Control.Size);
                 var overlay = QuickFunctions.Show(form, new Dictionary<string, string> { { "Save", "Save" }, { "Print", "Print view" } });
+                Assert.Equal(new[] { form.ClientSize }, joined);   // covers the client area from the start
                 var commands = new List<string>();
                 overlay.QuickFunctionClicked += (s, e) => commands.Add(e.ButtonName);
                 Assert.Single(form.Controls.OfType<QuickFunctions>());

@@ -73,8 +73,10 @@ namespace egreplibUI
             overlay.ownerResize = (sender, e) => overlay.SetBounds(0, 0, owner.ClientSize.Width, owner.ClientSize.Height);
             owner.Resize += overlay.ownerResize;
 
-            owner.Controls.Add(overlay);
+            // Sized before it joins the form, so its window is made at full size: under Mono a late
+            // notice of a smaller first size would shrink it again and leave its buttons unshown.
             overlay.SetBounds(0, 0, owner.ClientSize.Width, owner.ClientSize.Height);
+            owner.Controls.Add(overlay);
             overlay.BringToFront();
             overlay.Focus();
             return overlay;

@@ -69,8 +69,10 @@ namespace e_grep.ui
             // overlay mode.
             gof.pTop.Visible = true;
 
-            mainForm.Controls.Add(gof);
+            // Sized before it joins the form, so its window is made at full size: under Mono a late
+            // notice of the designer size would shrink it again and leave pAllControls at that size.
             gof.SetBounds(0, 0, mainForm.ClientRectangle.Width, mainForm.ClientRectangle.Height);
+            mainForm.Controls.Add(gof);
             // Keeps the overlay sized to the client area. The padding is the value computed at
             // opening and is not recalculated on resize.
             EventHandler resize = (sender, e) =>
