@@ -409,8 +409,8 @@ Partial Public Module Steps
     End Sub
 
     ''' <summary>
-    ''' With "Manual timing with CTRL doubleclick" (on by default), Ctrl+A in two boxes leaves the
-    ''' clock alone; Ctrl pressed twice by itself starts it.
+    ''' Quick lineup (F11), saved at once: the confirmation asks for which teams the numbers of the
+    ''' players outside the line-up are cleared; the home box ticked clears them for home only.
     ''' </summary>
     Public Sub QuickLineupClearsNumbersOfTheCheckedTeam()
         Dim main As Form1 = Launch("en")
@@ -431,13 +431,17 @@ Partial Public Module Steps
             Pump()
             Assert.Equal({"frmLineup", "frmLineupConfirmation"}, d.Seen)
         End Using
-        ' The question tells what the boxes do: all home players stand in no line, so they lose their numbers.
         Assert.Equal(Lang("292"), question)
         Assert.Contains("jersey numbers", question)
+        ' All home players stand in no line (all were in line 1, which the wizard resets), so they lose their numbers.
         Assert.All(main.dgvTeamA.GetOrderedPlayers(), Sub(p) Assert.Equal("", p.playerJerseyNr))
         Assert.Equal({"30", "4", "9"}, main.dgvTeamB.GetOrderedPlayers().Select(Function(p) p.playerJerseyNr).ToArray())
     End Sub
 
+    ''' <summary>
+    ''' With "Manual timing with CTRL doubleclick" (on by default), Ctrl+A in two boxes leaves the
+    ''' clock alone; Ctrl pressed twice by itself starts it.
+    ''' </summary>
     Public Sub CtrlDoublePressStartsTheClock()
         Dim main As Form1 = Launch("en")
         Assert.True(main.ManualTimingWithCTRLDoubleclickToolStripMenuItem.Checked)
