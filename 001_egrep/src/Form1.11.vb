@@ -90,6 +90,15 @@ Partial Public Class Form1
 
 #Region "Conversions"
     ''' <summary>
+    ''' A check box cell is ticked when it holds its TrueValue "1" (as .NET keeps it) or True (as
+    ''' Mono keeps it after a click).
+    ''' </summary>
+    Private Function IsTicked(dgv As DataGridView, c As Integer, r As Integer) As Boolean
+        Dim value As String = getDGVvalue(dgv, c, r)
+        Return value = "1" OrElse value.ToUpper = "TRUE"
+    End Function
+
+    ''' <summary>
     ''' Numeric text (negatives included) gives its value; empty, Nothing or other text gives 0.
     ''' </summary>
     Public Function CastInt(ByVal value As Object) As Integer

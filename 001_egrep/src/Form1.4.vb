@@ -337,7 +337,7 @@ Partial Public Class Form1
                     tgws.player = CastIntNeg(getDGVvalue(dgvGWS2, 1, i))
                     tgws.goalie = CastIntNeg(getDGVvalue(dgvGWS2, 2, i))
                     ' "1" or "true" in any case counts as scored; anything else is a miss.
-                    If getDGVvalue(dgvGWS2, 0, i) = "1" Or getDGVvalue(dgvGWS2, 0, i).ToString.ToUpper = "TRUE" Then
+                    If IsTicked(dgvGWS2, 0, i) Then
                         tgws.hasScored = True
                     Else
                         tgws.hasScored = False
@@ -350,7 +350,7 @@ Partial Public Class Form1
                 If Not getDGVvalue(dgvGWS2, 3, i) = "" Then
                     tgws.player = CastIntNeg(getDGVvalue(dgvGWS2, 3, i))
                     tgws.goalie = CastIntNeg(getDGVvalue(dgvGWS2, 2, i))
-                    If getDGVvalue(dgvGWS2, 4, i) = "1" Or getDGVvalue(dgvGWS2, 4, i).ToString.ToUpper = "TRUE" Then
+                    If IsTicked(dgvGWS2, 4, i) Then
                         tgws.hasScored = True
                     Else
                         tgws.hasScored = False
@@ -365,19 +365,19 @@ Partial Public Class Form1
         ' Row n holds star n+1: jersey in col 0, and col 1 equal to 1 (or True, as Mono's check box
         ' cell holds it) means home team, anything else away.
         cgr.ThreeStars.firstStarJerseyNr = CastIntNeg(getDGVvalue(dgvThreeStars, 0, 0))
-        If CastInt(dgvThreeStars(1, 0).Value) = 1 Or getDGVvalue(dgvThreeStars, 1, 0).ToUpper = "TRUE" Then
+        If CastInt(dgvThreeStars(1, 0).Value) = 1 Or IsTicked(dgvThreeStars, 1, 0) Then
             cgr.ThreeStars.firstStarIsHomeTeam = True
         Else
             cgr.ThreeStars.firstStarIsHomeTeam = False
         End If
         cgr.ThreeStars.secondStarJerseyNr = CastIntNeg(getDGVvalue(dgvThreeStars, 0, 1))
-        If CastInt(dgvThreeStars(1, 1).Value) = 1 Or getDGVvalue(dgvThreeStars, 1, 1).ToUpper = "TRUE" Then
+        If CastInt(dgvThreeStars(1, 1).Value) = 1 Or IsTicked(dgvThreeStars, 1, 1) Then
             cgr.ThreeStars.secondStarIsHomeTeam = True
         Else
             cgr.ThreeStars.secondStarIsHomeTeam = False
         End If
         cgr.ThreeStars.thirdStarJerseyNr = CastIntNeg(getDGVvalue(dgvThreeStars, 0, 2))
-        If CastInt(dgvThreeStars(1, 2).Value) = 1 Or getDGVvalue(dgvThreeStars, 1, 2).ToUpper = "TRUE" Then
+        If CastInt(dgvThreeStars(1, 2).Value) = 1 Or IsTicked(dgvThreeStars, 1, 2) Then
             cgr.ThreeStars.thirdStarIsHomeTeam = True
         Else
             cgr.ThreeStars.thirdStarIsHomeTeam = False

@@ -31,7 +31,7 @@ Partial Public Class Form1
             If Not getDGVvalue(dgvGWS2, 1, i) = "" Then
                 gwsNew.player = CastIntNeg(getDGVvalue(dgvGWS2, 1, i))
                 gwsNew.goalie = CastIntNeg(getDGVvalue(dgvGWS2, 2, i))
-                If getDGVvalue(dgvGWS2, 0, i) = "1" Or getDGVvalue(dgvGWS2, 0, i).ToUpper = "TRUE" Then
+                If IsTicked(dgvGWS2, 0, i) Then
                     gwsNew.hasScored = True
                 Else
                     gwsNew.hasScored = False
@@ -45,7 +45,7 @@ Partial Public Class Form1
             If Not getDGVvalue(dgvGWS2, 3, i) = "" Then
                 gwsNew.player = CastIntNeg(getDGVvalue(dgvGWS2, 3, i))
                 gwsNew.goalie = CastIntNeg(getDGVvalue(dgvGWS2, 2, i))
-                If getDGVvalue(dgvGWS2, 4, i) = "1" Or getDGVvalue(dgvGWS2, 4, i).ToUpper = "TRUE" Then
+                If IsTicked(dgvGWS2, 4, i) Then
                     gwsNew.hasScored = True
                 Else
                     gwsNew.hasScored = False

@@ -125,9 +125,11 @@ namespace LOS6Connector
 
 	            // A referee box appears only when the server holds a signature for that side. The
 	            // whole group hides when neither side has one.
-	            this.txtBlueConfirmation.Visible = !String.IsNullOrEmpty(egrepUploadPreCheckData.BlueSignature);
-	            this.txtRedConfirmation.Visible = !String.IsNullOrEmpty(egrepUploadPreCheckData.RedSignature);
-	            this.groupBox2.Visible = !String.IsNullOrEmpty(egrepUploadPreCheckData.BlueSignature) || !String.IsNullOrEmpty(egrepUploadPreCheckData.RedSignature);
+	            bool hasBlueSignature = !String.IsNullOrEmpty(egrepUploadPreCheckData.BlueSignature);
+	            bool hasRedSignature = !String.IsNullOrEmpty(egrepUploadPreCheckData.RedSignature);
+	            this.txtBlueConfirmation.Visible = hasBlueSignature;
+	            this.txtRedConfirmation.Visible = hasRedSignature;
+	            this.groupBox2.Visible = hasBlueSignature || hasRedSignature;
 	            // A null flag counts as SMS confirmation being off.
 	            this.pSMSConfirmation.Visible = egrepUploadPreCheckData.SmsConfirmationEnabled != null && egrepUploadPreCheckData.SmsConfirmationEnabled.Value;
 
