@@ -417,10 +417,7 @@ Partial Public Module Steps
         EnterGame(main)
         Dim question As String = Nothing
         Using d As New DialogDriver()
-            d.Answer("frmLineup", Function(f)
-                                      DialogDriver.Click(f, "btnSave")
-                                      Return True
-                                  End Function)
+            d.Answer("frmLineup", DialogDriver.Clicking("btnSave"))
             d.Answer("frmLineupConfirmation", Function(f)
                                                   question = DialogDriver.Find(Of Label)(f, "lblQuestion").Text
                                                   DialogDriver.Find(Of CheckBox)(f, "cbxHome").Checked = True

@@ -156,6 +156,14 @@ Friend Class DialogDriver
         f.BeginInvoke(Sub() b.PerformClick())
     End Sub
 
+    ''' <summary>A dialog answered by a click on the named button.</summary>
+    Friend Shared Function Clicking(name As String) As Func(Of Form, Boolean)
+        Return Function(f)
+                   Click(f, name)
+                   Return True
+               End Function
+    End Function
+
     ''' <summary>The password (or access code) dialog: types the text and presses OK.</summary>
     Friend Shared Function Typing(text As String) As Func(Of Form, Boolean)
         Return Function(f)
@@ -384,10 +392,7 @@ Partial Public Module Steps
             Dim precheck As String = Nothing
             Dim log As String = Nothing
             Using d As New DialogDriver()
-                d.Answer("GRCheck", Function(f)
-                                        DialogDriver.Click(f, "btnOK")
-                                        Return True
-                                    End Function)
+                d.Answer("GRCheck", DialogDriver.Clicking("btnOK"))
                 Dim uploadClicked As Boolean = False
                 d.Answer("GameReportUploadForm", Function(f)
                                                      Dim info = DialogDriver.Find(Of ListBox)(f, "lisInfo")
