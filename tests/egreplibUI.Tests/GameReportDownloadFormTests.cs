@@ -99,5 +99,54 @@ namespace egreplibUI.Tests
                 session.AdminModeLeagues = saved.Item3;
             }
         }
+
+        [Fact]
+        public void AdminLoginThatTheServiceFails_ShowsTheErrorAndKeepsTheDialog()
+        {
+            var session = UiTest.CurrentSession(Enumerable.Range(378, 9).Select(c => c.ToString()).Concat(new[] { "248" }));
+            string savedUrl = session.Settings.LOS_WEBSERVICE_URL;
+            try
+            {
+                using (var server = new LeagueServer())
+                using (var answer = new Timer { Interval = 50 })
+                {
+                    // GetLeaguesOfAccount is not served: the service answers 404.
+                    session.Settings.LOS_WEBSERVICE_URL = server.BaseUrl + "api";
+                    server.Responses["/api/GetListOfAllLeagues"] = Binary(new EvsaRen.ListItem { Id = 7, DisplayText = "Inline League" });
+                    string shownCaption = null;
+                    answer.Tick += (s, e) =>
+                    {
+                        var ask = Application.OpenForms.OfType<AskCredentialsForm>().FirstOrDefault(f => f.Visible);
+                        if (ask != null)
+                        {
+                            UiTest.Find<Button>(ask, "btnOK").PerformClick();
+                            return;
+                        }
+                        var box = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.Visible && f.GetType().Name == "MessageBoxForm");
+                        if (box == null) return;
+                        shownCaption = box.Text;
+                        box.Close();
+                    };
+
+                    using (var dialog = new GameReportDownloadForm())
+                    {
+                        dialog.Show();
+                        UiTest.Find<ListBox>(dialog, "listBox1").SelectedIndex = 0;
+                        answer.Start();
+                        // Shift with "Get games" asks for the admin account.
+                        UiTest.WithShiftHeld(() => UiTest.Find<Button>(dialog, "btnGetGames").PerformClick());
+                        answer.Stop();
+
+                        Assert.Contains(server.Requests, r => r.StartsWith("/api/GetLeaguesOfAccount?"));
+                        Assert.Equal("Could not load leagues", shownCaption);
+                        Assert.True(dialog.Visible);
+                    }
+                }
+            }
+            finally
+            {
+                session.Settings.LOS_WEBSERVICE_URL = savedUrl;
+            }
+        }
     }
 }

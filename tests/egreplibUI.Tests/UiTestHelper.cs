@@ -113,5 +113,20 @@ namespace egreplibUI.Tests
         {
             return (T)root.Controls.Find(name, true).Single();
         }
+
+        /// <summary>
+        /// Runs the action while Control.ModifierKeys reads Shift. Mono's X11 layer reads the key
+        /// state table of its keyboard, which only real key events fill, so the Shift bit is set there.
+        /// </summary>
+        public static void WithShiftHeld(Action action)
+        {
+            var x11 = typeof(Control).Assembly.GetType("System.Windows.Forms.XplatUIX11", true);
+            var keyboard = x11.GetField("Keyboard", BindingFlags.NonPublic | BindingFlags.Static).GetValue(null);
+            var table = (byte[])keyboard.GetType().GetField("key_state_table", BindingFlags.NonPublic | BindingFlags.Instance).GetValue(keyboard);
+            byte old = table[(int)Keys.ShiftKey];
+            table[(int)Keys.ShiftKey] = (byte)(old | 0x80);
+            try { action(); }
+            finally { table[(int)Keys.ShiftKey] = old; }
+        }
     }
 }

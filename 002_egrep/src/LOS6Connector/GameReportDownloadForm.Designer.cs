@@ -183,8 +183,18 @@ namespace LOS6Connector
                             HttpUtility.UrlEncode(e_grep.Session.Current.TempStorePassword);
                 if (!String.IsNullOrEmpty(e_grep.Session.Current.TempStoreSpecificDate))
                     clUlr += "&specificDate=" + HttpUtility.UrlEncode(e_grep.Session.Current.TempStoreSpecificDate);
-                var adminResult = clWeb.DownloadString(clUlr);
-                var adminLeaguesIds = JArray.Parse(adminResult).ToList();
+                List<JToken> adminLeaguesIds;
+                try
+                {
+                    var adminResult = clWeb.DownloadString(clUlr);
+                    adminLeaguesIds = JArray.Parse(adminResult).ToList();
+                }
+                catch (Exception ex)
+                {
+                    MessageBox.Show("The server returned with an error:" + Environment.NewLine + ex.Message,
+                                    "Could not load leagues");
+                    return;
+                }
                 LoginDataStorage loginData = new LoginDataStorage()
                 {
                     ComputerName = SystemInformation.ComputerName,
