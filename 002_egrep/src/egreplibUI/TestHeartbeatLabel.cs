@@ -36,5 +36,13 @@ namespace egreplibUI
             // The checking state takes precedence over the status.
             this.Text = checker.IsChecking ? "Checking" : checker.Status.ToString();
         }
+
+        protected override void Dispose(bool disposing)
+        {
+            // Stop the checking when the label goes away.
+            if (disposing)
+                (checker as IntervalChecker)?.Stop();
+            base.Dispose(disposing);
+        }
     }
 }
