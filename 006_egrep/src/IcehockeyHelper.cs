@@ -238,9 +238,9 @@ namespace e_grep
 				// A break takes the highest game time entered so far.
 				case "BREAK":
 					return GameTime.FromMMSS(highestGametimeValueMMSS);
-				// Unknown markers, including plain MM:SS strings, give 0.
+				// Any other value is taken as a plain MM:SS game time.
 				default:
-					return 0;
+					return GameTime.FromMMSS(mmss);
 			}
 		}
 
