@@ -44,8 +44,7 @@ namespace e_grep.Print
             if (official == null)
                 return "";
 
-            // When only goffNr is set, the name part still calls ToUpper on an empty or null
-            // personName.
+            // When only goffNr is set, the name part is left empty.
             if (string.IsNullOrEmpty(official.personName) && string.IsNullOrEmpty(official.personFirstName) && string.IsNullOrEmpty(official.goffNr))
                 return "";
 
@@ -58,7 +57,7 @@ namespace e_grep.Print
             else
             {
                 if (string.IsNullOrEmpty(official.personFirstName))
-                    return $"{official.personName.ToUpper()} ({official.goffNr})";
+                    return $"{official.personName?.ToUpper()} ({official.goffNr})";
                 return $"{official.personFirstName.Substring(0, 1).ToUpper()}.{official.personName.ToUpper()} ({official.goffNr})";
             }
 
@@ -85,7 +84,7 @@ namespace e_grep.Print
             else
             {
                 if (string.IsNullOrEmpty(official.personFirstName))
-                    return $"{official.personName.ToUpper()} ({official.goffNr})";
+                    return $"{official.personName?.ToUpper()} ({official.goffNr})";
 
                 return $"{official.personName.ToUpper()} {official.personFirstName} ({official.goffNr})";
             }
