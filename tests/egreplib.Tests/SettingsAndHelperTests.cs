@@ -75,6 +75,10 @@ namespace egreplib.Tests
             Assert.Equal(11, settings.GetPeriodFromGametime(GameTime.FromSeconds(5000)));
             settings.OVT_NUM = 0;
             Assert.Equal(3, settings.GetPeriodFromGametime(GameTime.FromSeconds(5000)));
+
+            // With three 300 s overtimes, the second begins 300 s into overtime.
+            settings.OVT_NUM = 3;
+            Assert.Equal(new[] { 11, 12, 13 }, new[] { 3899, 3900, 4200 }.Select(x => settings.GetPeriodFromGametime(GameTime.FromSeconds(x))));
         }
 
         [Fact]

@@ -173,7 +173,7 @@ namespace e_grep.Print
                     period = 11;
                 for (int i = 12; i <= 98; i++)
                 {
-                    if (x - gamedata.periodNum * gamedata.periodLengthSec >= (gamedata.overtimeLengthSec * (i - 10)))
+                    if (x - gamedata.periodNum * gamedata.periodLengthSec >= (gamedata.overtimeLengthSec * (i - 11)))
                         period++;
                 }
 

@@ -44,7 +44,7 @@ namespace e_grep.Timing
                 // With 300 s overtimes, 250 s into overtime stays 11 and 350 s becomes 12.
                 for (int i = 12; i <= 98; i++)
                 {
-                    if (x - periodNum * periodLengthSec >= (overtimeLengthSec * (i - 10)))
+                    if (x - periodNum * periodLengthSec >= (overtimeLengthSec * (i - 11)))
                         period++;
                 }
 
