@@ -17,7 +17,7 @@ Imports egreplibUI.JerseyColorControl
 Imports Microsoft.VisualBasic.DateInterval
 Imports e_grep.ui.Controls.Roster
 Imports LOS6Connector
-Imports litojson
+Imports LitJson
 Imports e_grep.ui
 Imports GoaliePosition = e_grep.GameEvent.Data.GoaliePosition
 Imports IHDbLibrary
