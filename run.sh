@@ -3,7 +3,7 @@
 set -u
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-exe=001_egrep/src/bin/Release/net48/egrep.exe
+exe=egrep/bin/Release/net48/egrep.exe
 [ -f "$exe" ] || dotnet build egrep.sln -c Release -nologo -v q || exit 1
 # The league web-service stand-in (stubs/LosServer) on 127.0.0.1:51886, the address of
 # losConnection.dat. It serves a copy of the shipped data folder, made on the first run in

@@ -1,6 +1,6 @@
 // Stand-in for the league web service (LOS) that the program talks to; no real service here.
 // A console program that listens on http://127.0.0.1:<port>/ (default 51886, the port of
-// 001_egrep/src/losConnection.dat), answers every endpoint the program calls under /api/<Method>
+// egrep/losConnection.dat), answers every endpoint the program calls under /api/<Method>
 // (the method is the last path segment) from a data folder, and stores uploads in that folder.
 //
 //   mono LosServer.exe <data folder> [--port N]
