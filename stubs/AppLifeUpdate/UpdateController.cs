@@ -1,6 +1,6 @@
 // Stand-in for the outside AppLife Update controller (namespace Kjs.AppLife.Update.Controller): the
 // UpdateController component on the main window (Form1.Designer.vb creates it with the form's
-// components container; Form1.3.designer.vb sets its properties).
+// components container; Form1.TopBarAndGridsLayout.Designer.vb sets its properties).
 //
 // It contacts no server and never reads UpdateLocation. A check looks in a local update folder,
 // named by the appSettings key "AppLifeUpdate.UpdateFolder" in the program's .config file or, failing

@@ -1,5 +1,5 @@
 // Stand-in for the outside complement.sync library (namespace complement.sync): the master that the
-// program binds on "tcp://*:25125" (Form1.2.vb). Bind opens a real TCP listener, so a second instance
+// program binds on "tcp://*:25125" (Form1.StartupAndTimeline.vb). Bind opens a real TCP listener, so a second instance
 // on the same port fails to bind, which the program takes as "another instance is running".
 // The endpoint the code passes can be replaced by a setting: the appSettings key
 // "complement.sync.BindEndpoint" in the program's .config file or, failing that, the environment

@@ -4,7 +4,7 @@ Imports e_grep.Print
 ''' <summary>
 ''' The print views: the game report sheet (filled or empty), the pre-game and in-game team forms.
 ''' Each is rendered from its template by ShowRazorPreGameForm and shown in TCF, whose buildTCF
-''' writes it to tcf.html beside the program. The shootout sheet's handlers are in Form1.8.vb.
+''' writes it to tcf.html beside the program. The shootout sheet's handlers are in Form1.Shootout.vb.
 ''' </summary>
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
