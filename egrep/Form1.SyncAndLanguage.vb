@@ -244,17 +244,17 @@ Partial Public Class Form1
     Private Sub SyncRosterList()
 
         ' Declared As Object, so member access on the game report is late bound.
-        Dim hsp As Object = Session.Current.Data.Gamereport
-        Dim ssl As ISynchronizedList(Of SyncObjects.SyncPlayer) = StoreProvider.Store.GetList(Of SyncObjects.SyncPlayer)("ROSTER")
+        Dim report As Object = Session.Current.Data.Gamereport
+        Dim rosterList As ISynchronizedList(Of SyncObjects.SyncPlayer) = StoreProvider.Store.GetList(Of SyncObjects.SyncPlayer)("ROSTER")
 
-        Dim allPlayersAtHandIDC As New List(Of SyncObjects.SyncPlayer)
+        Dim rosterPlayers As New List(Of SyncObjects.SyncPlayer)
 
         Dim genSyncPlayer As SyncObjects.SyncPlayer
 
         ' A player is sent only when the jersey text is non-empty, numeric and at least 0: "12"
         ' goes, "" or "-1" or "abc" do not. IsNumeric runs before CInt so the conversion cannot
         ' throw.
-        For Each h As Gamereport.clsSinglePlayer In hsp.playersHome
+        For Each h As Gamereport.clsSinglePlayer In report.playersHome
             genSyncPlayer = New SyncObjects.SyncPlayer
             genSyncPlayer.Lastname = h.lastName
             genSyncPlayer.Firstname = h.firstName
@@ -270,13 +270,13 @@ Partial Public Class Form1
             If String.IsNullOrEmpty(h.playerJerseyNr) = False Then
                 If IsNumeric(h.playerJerseyNr) Then
                     If CInt(h.playerJerseyNr) > -1 Then
-                        allPlayersAtHandIDC.Add(genSyncPlayer)
+                        rosterPlayers.Add(genSyncPlayer)
                     End If
                 End If
             End If
         Next
 
-        For Each a As Gamereport.clsSinglePlayer In hsp.playersAway
+        For Each a As Gamereport.clsSinglePlayer In report.playersAway
             genSyncPlayer = New SyncObjects.SyncPlayer
             genSyncPlayer.Lastname = a.lastName
             genSyncPlayer.Firstname = a.firstName
@@ -290,14 +290,14 @@ Partial Public Class Form1
             If String.IsNullOrEmpty(a.playerJerseyNr) = False Then
                 If IsNumeric(a.playerJerseyNr) Then
                     If CInt(a.playerJerseyNr) > -1 Then
-                        allPlayersAtHandIDC.Add(genSyncPlayer)
+                        rosterPlayers.Add(genSyncPlayer)
                     End If
                 End If
             End If
         Next
 
         ' the Api Store (= the interface synchronizes automatically)
-        ssl.SetAll(allPlayersAtHandIDC)
+        rosterList.SetAll(rosterPlayers)
 
         ' connection data for the clock system
         Dim beaconData As New List(Of String)
@@ -308,29 +308,29 @@ Partial Public Class Form1
         beaconData.Add(Session.Current.Data.SYNC_CLOCK_USERNAME)
         beaconData.Add(Session.Current.Data.SYNC_CLOCK_PASSWORD)
 
-        Dim sbd As ISynchronizedList(Of String) = StoreProvider.Store.GetList(Of String)("BEACON")
-        sbd.SetAll(beaconData)
+        Dim beaconList As ISynchronizedList(Of String) = StoreProvider.Store.GetList(Of String)("BEACON")
+        beaconList.SetAll(beaconData)
 
         ' Beacon Tab: Gamereport retainer
-        Dim gereh As New List(Of String)
+        Dim gameDataValues As New List(Of String)
         ' Positional order: game id, game name, home name and short name, away name and short
         ' name, periods, period seconds, overtimes, overtime seconds, shootout shots.
-        gereh.Add(hsp.gamedata.gameid.ToString)
-        gereh.Add(hsp.gamedata.gamename.ToString)
-        gereh.Add(hsp.HomeTeam.teamName)
-        gereh.Add(hsp.HomeTeam.teamShortName)
-        gereh.Add(hsp.AwayTeam.teamName)
-        gereh.Add(hsp.AwayTeam.teamShortName)
-        gereh.Add(Session.Current.Settings.PERIOD_NUM.ToString)
+        gameDataValues.Add(report.gamedata.gameid.ToString)
+        gameDataValues.Add(report.gamedata.gamename.ToString)
+        gameDataValues.Add(report.HomeTeam.teamName)
+        gameDataValues.Add(report.HomeTeam.teamShortName)
+        gameDataValues.Add(report.AwayTeam.teamName)
+        gameDataValues.Add(report.AwayTeam.teamShortName)
+        gameDataValues.Add(Session.Current.Settings.PERIOD_NUM.ToString)
         ' Period length in seconds, e.g. 20 minutes plus 0 added seconds gives 1200.
-        gereh.Add(((Session.Current.Settings.PERIOD_LENGTH * 60) + Session.Current.Settings.PERIOD_LENGTH_ADDSEC).ToString)
-        gereh.Add(Session.Current.Settings.OVT_NUM.ToString)
+        gameDataValues.Add(((Session.Current.Settings.PERIOD_LENGTH * 60) + Session.Current.Settings.PERIOD_LENGTH_ADDSEC).ToString)
+        gameDataValues.Add(Session.Current.Settings.OVT_NUM.ToString)
         ' Overtime length in seconds without added seconds, e.g. 5 minutes gives 300.
-        gereh.Add((Session.Current.Settings.OVT_LENGTH * 60).ToString)
-        gereh.Add((Session.Current.Settings.GWS_SHOTS).ToString)
+        gameDataValues.Add((Session.Current.Settings.OVT_LENGTH * 60).ToString)
+        gameDataValues.Add((Session.Current.Settings.GWS_SHOTS).ToString)
 
-        Dim ge As ISynchronizedList(Of String) = StoreProvider.Store.GetList(Of String)("GAMEDATA")
-        ge.SetAll(gereh)
+        Dim gameDataList As ISynchronizedList(Of String) = StoreProvider.Store.GetList(Of String)("GAMEDATA")
+        gameDataList.SetAll(gameDataValues)
 
     End Sub
 
@@ -339,21 +339,21 @@ Partial Public Class Form1
 
         If Me.InvokeRequired Then
             ' The on-ice labels are UI controls, so the read runs on the UI thread.
-            Me.Invoke(New MethodInvoker(AddressOf ReadPlusMinusFromSync))
+            Me.Invoke(New MethodInvoker(AddressOf ReadPlayersOnIceFromSync))
         Else
-            ReadPlusMinusFromSync()
+            ReadPlayersOnIceFromSync()
         End If
 
     End Sub
 
-    Private Sub ReadPlusMinusFromSync()
+    Private Sub ReadPlayersOnIceFromSync()
 
         ' return when the syncs are not initalized
         If IsNothing(StoreProvider) Then Exit Sub
         If IsNothing(StoreProvider.Store) Then Exit Sub
 
         ' gets the data when accessible
-        Dim myGameTimeStringIDC As String = ""
+        Dim snapshotGameTimeMMSS As String = ""
         Dim currentlyOnIceSeconds As Integer = 0
         ' The lock keeps two deliveries from rebuilding the jersey lists and labels at the same
         ' time.
@@ -363,25 +363,25 @@ Partial Public Class Form1
             ' Any exception ends the update silently and leaves the labels as far as they got.
             Try
 
-                Dim theListOfTois As ISynchronizedList(Of TimeOnIceTeamSnapshot) = StoreProvider.Store.GetList(Of TimeOnIceTeamSnapshot)("TOIHOME")
+                Dim homeToiList As ISynchronizedList(Of TimeOnIceTeamSnapshot) = StoreProvider.Store.GetList(Of TimeOnIceTeamSnapshot)("TOIHOME")
                 ' The body runs once, so a missing list delays by at most 250 ms. The list is not
                 ' fetched again, so a Nothing result still skips the home labels.
                 For n As Integer = 0 To 0
-                    If theListOfTois Is Nothing Then Thread.Sleep(250) ' not yet ready... wait
+                    If homeToiList Is Nothing Then Thread.Sleep(250) ' not yet ready... wait
                 Next
 
                 Dim playersOnIce As New StringBuilder
 
-                If theListOfTois IsNot Nothing Then
+                If homeToiList IsNot Nothing Then
 
                     ' reset the currently on ice players
                     CurrentlyOnIceHomeJerseys = New List(Of Integer)
 
                     ' go through the list
-                    For Each toiH As TimeOnIceTeamSnapshot In theListOfTois.AsList
+                    For Each toiH As TimeOnIceTeamSnapshot In homeToiList.AsList
                         ' With several snapshots, the jerseys of all of them are joined and the
                         ' time shown is that of the last one.
-                        myGameTimeStringIDC = toiH.GameTimeMMSS
+                        snapshotGameTimeMMSS = toiH.GameTimeMMSS
 
                         ' Every home player...
                         ' if on ice and not the goalkeeper
@@ -396,30 +396,30 @@ Partial Public Class Form1
                         Next
                     Next
 
-                    lblToiHomeHeader.Text = "HOME players on ice @" + myGameTimeStringIDC
+                    lblToiHomeHeader.Text = "HOME players on ice @" + snapshotGameTimeMMSS
 
 
                     lblToiHome.Text = playersOnIce.ToString
-                    currentlyOnIceSeconds = talveno.clsFormula.anytime2sec(myGameTimeStringIDC)
+                    currentlyOnIceSeconds = talveno.clsFormula.anytime2sec(snapshotGameTimeMMSS)
 
                 End If
 
-                Dim theListOfToisAway As ISynchronizedList(Of TimeOnIceTeamSnapshot) = StoreProvider.Store.GetList(Of TimeOnIceTeamSnapshot)("TOIAWAY")
+                Dim awayToiList As ISynchronizedList(Of TimeOnIceTeamSnapshot) = StoreProvider.Store.GetList(Of TimeOnIceTeamSnapshot)("TOIAWAY")
                 For n As Integer = 0 To 0
-                    If theListOfTois Is Nothing Then Thread.Sleep(250) ' not yet ready... wait
+                    If homeToiList Is Nothing Then Thread.Sleep(250) ' not yet ready... wait
                 Next
                 ' A fresh builder keeps home jerseys out of the away text.
                 playersOnIce = New StringBuilder
 
-                If theListOfToisAway IsNot Nothing Then
+                If awayToiList IsNot Nothing Then
                     ' reset the currently on ice players
                     CurrentlyOnIceAwayJerseys = New List(Of Integer)
 
-                    For Each toiA As TimeOnIceTeamSnapshot In theListOfToisAway.AsList
+                    For Each toiA As TimeOnIceTeamSnapshot In awayToiList.AsList
                         For Each a As SinglePlayerSnapshot In toiA.PlayersAway
                             ' The time is taken per player, so a snapshot with no away players
                             ' leaves it at the home value or "".
-                            myGameTimeStringIDC = toiA.GameTimeMMSS
+                            snapshotGameTimeMMSS = toiA.GameTimeMMSS
 
                             ' every away player
                             ' if on ice and not the goalkeeper
@@ -431,10 +431,10 @@ Partial Public Class Form1
                         Next
                     Next
 
-                    lblToiAwayHeader.Text = "AWAY players on ice @" + myGameTimeStringIDC
+                    lblToiAwayHeader.Text = "AWAY players on ice @" + snapshotGameTimeMMSS
 
                     lblToiAway.Text = playersOnIce.ToString
-                    currentlyOnIceSeconds = talveno.clsFormula.anytime2sec(myGameTimeStringIDC)
+                    currentlyOnIceSeconds = talveno.clsFormula.anytime2sec(snapshotGameTimeMMSS)
 
                 End If
 

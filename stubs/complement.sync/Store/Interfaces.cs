@@ -1,5 +1,5 @@
 // Stand-in for the outside complement.sync library (namespace complement.sync): the store API the
-// program calls (Form1.StartupAndTimeline.vb PrepareForm, Form1.SyncAndLanguage.vb SyncRosterList / ReadPlusMinusFromSync). A master
+// program calls (Form1.StartupAndTimeline.vb PrepareForm, Form1.SyncAndLanguage.vb SyncRosterList / ReadPlayersOnIceFromSync). A master
 // binds a TCP port and holds named lists; remote clients on that port read and set lists with the
 // line protocol described in StoreServer.cs, and every change fires the list's change handlers.
 using System;
