@@ -106,13 +106,13 @@ Partial Public Class Form1
     ''' cell is set to "".
     ''' </summary>
     Public Function getDGVvalue(dgv As DataGridView, c As Integer, r As Integer) As String
-        Dim ab As String = ""
+        Dim trimmedText As String = ""
         Try
             If dgv(c, r).Value = Nothing Then dgv(c, r).Value = ""
-            ab = dgv(c, r).Value.ToString.Trim
+            trimmedText = dgv(c, r).Value.ToString.Trim
         Catch
         Finally
-            getDGVvalue = ab
+            getDGVvalue = trimmedText
         End Try
     End Function
     ''' <summary>
@@ -135,12 +135,12 @@ Partial Public Class Form1
             System.IO.File.WriteAllText(Path.Combine(Application.StartupPath, "DEBUGREPORT.XML"), sXML)
         End If
 
-        Dim retVar As String = ""
+        Dim encryptedXml As String = ""
         'finales verschlüsseln
         Dim byteArray() As Byte = System.Text.Encoding.UTF8.GetBytes(Session.Current.Settings.MAGIC_COLOR.ToString)
-        retVar = HDCryptTools.HDCrypt.Encrypt(comp.Compressed, byteArray)
+        encryptedXml = HDCryptTools.HDCrypt.Encrypt(comp.Compressed, byteArray)
         Try
-            My.Computer.FileSystem.WriteAllText(dateipfad, "[HD]" + retVar, False)
+            My.Computer.FileSystem.WriteAllText(dateipfad, "[HD]" + encryptedXml, False)
         Catch ex As Exception
             MessageBox.Show("Could Not write file:" + dateipfad, "Save error")
         End Try
@@ -282,15 +282,15 @@ Partial Public Class Form1
             End Select
         End If
 
-        Dim retVar As Boolean
+        Dim hasShootout As Boolean
         ' True when a shootout is configured; the period lookups below use it.
         If Session.Current.Settings.GWS_SHOTS > 0 Then
-            retVar = True
+            hasShootout = True
         Else
-            retVar = False
+            hasShootout = False
         End If
 
-        cgr.gamedata.currentPeriod = talveno.clsFormula.GetPeriodFromMMSS(txtLiveTime.Text, Session.Current.Settings.PERIOD_NUM, Session.Current.Settings.PERIOD_LENGTH * 60, Session.Current.Settings.OVT_NUM, Session.Current.Settings.OVT_LENGTH * 60, retVar)
+        cgr.gamedata.currentPeriod = talveno.clsFormula.GetPeriodFromMMSS(txtLiveTime.Text, Session.Current.Settings.PERIOD_NUM, Session.Current.Settings.PERIOD_LENGTH * 60, Session.Current.Settings.OVT_NUM, Session.Current.Settings.OVT_LENGTH * 60, hasShootout)
         cgr.gamedata.currentGameTimeAsText = txtLiveTime.Text
 
         cgr.HomeTeam.CommercialPermit = GameOfficialArea.GetCommercialPermit(True)
@@ -309,9 +309,9 @@ Partial Public Class Form1
 
         For Each goal As Gamereport.clsGoal In cgr.goals
             If goal.scoredByHomeTeam Then
-                cgr.HomeTeam.addGoal(talveno.clsFormula.GetPeriodFromMMSS(Gamereport.GameTime.SecToMMSS(goal.gametime, ""), cgr.gamedata.periodNum, cgr.gamedata.periodLengthSec, cgr.gamedata.overtimeNum, cgr.gamedata.overtimeLengthSec, retVar))
+                cgr.HomeTeam.addGoal(talveno.clsFormula.GetPeriodFromMMSS(Gamereport.GameTime.SecToMMSS(goal.gametime, ""), cgr.gamedata.periodNum, cgr.gamedata.periodLengthSec, cgr.gamedata.overtimeNum, cgr.gamedata.overtimeLengthSec, hasShootout))
             Else
-                cgr.AwayTeam.addGoal(talveno.clsFormula.GetPeriodFromMMSS(Gamereport.GameTime.SecToMMSS(goal.gametime, ""), cgr.gamedata.periodNum, cgr.gamedata.periodLengthSec, cgr.gamedata.overtimeNum, cgr.gamedata.overtimeLengthSec, retVar))
+                cgr.AwayTeam.addGoal(talveno.clsFormula.GetPeriodFromMMSS(Gamereport.GameTime.SecToMMSS(goal.gametime, ""), cgr.gamedata.periodNum, cgr.gamedata.periodLengthSec, cgr.gamedata.overtimeNum, cgr.gamedata.overtimeLengthSec, hasShootout))
             End If
         Next
 
@@ -332,32 +332,32 @@ Partial Public Class Form1
         ' one record per shooter. Shot order is the row index plus 1.
         For i As Integer = 0 To dgvGWS2.RowCount - 1
             If Not String.IsNullOrEmpty(getDGVvalue(dgvGWS2, 1, i)) Or Not String.IsNullOrEmpty(getDGVvalue(dgvGWS2, 3, i)) Then
-                Dim tgws As New Gamereport.clsGameWinningShot
+                Dim shot As New Gamereport.clsGameWinningShot
                 If Not getDGVvalue(dgvGWS2, 1, i) = "" Then
-                    tgws.player = CastIntNeg(getDGVvalue(dgvGWS2, 1, i))
-                    tgws.goalie = CastIntNeg(getDGVvalue(dgvGWS2, 2, i))
+                    shot.player = CastIntNeg(getDGVvalue(dgvGWS2, 1, i))
+                    shot.goalie = CastIntNeg(getDGVvalue(dgvGWS2, 2, i))
                     ' "1" or "true" in any case counts as scored; anything else is a miss.
                     If IsTicked(dgvGWS2, 0, i) Then
-                        tgws.hasScored = True
+                        shot.hasScored = True
                     Else
-                        tgws.hasScored = False
+                        shot.hasScored = False
                     End If
-                    tgws.isHomeTeam = True
-                    tgws.gwsShotOrder = i + 1
-                    cgr.gameWinningShots.Add(tgws)
-                    tgws = New Gamereport.clsGameWinningShot
+                    shot.isHomeTeam = True
+                    shot.gwsShotOrder = i + 1
+                    cgr.gameWinningShots.Add(shot)
+                    shot = New Gamereport.clsGameWinningShot
                 End If
                 If Not getDGVvalue(dgvGWS2, 3, i) = "" Then
-                    tgws.player = CastIntNeg(getDGVvalue(dgvGWS2, 3, i))
-                    tgws.goalie = CastIntNeg(getDGVvalue(dgvGWS2, 2, i))
+                    shot.player = CastIntNeg(getDGVvalue(dgvGWS2, 3, i))
+                    shot.goalie = CastIntNeg(getDGVvalue(dgvGWS2, 2, i))
                     If IsTicked(dgvGWS2, 4, i) Then
-                        tgws.hasScored = True
+                        shot.hasScored = True
                     Else
-                        tgws.hasScored = False
+                        shot.hasScored = False
                     End If
-                    tgws.isHomeTeam = False
-                    tgws.gwsShotOrder = i + 1
-                    cgr.gameWinningShots.Add(tgws)
+                    shot.isHomeTeam = False
+                    shot.gwsShotOrder = i + 1
+                    cgr.gameWinningShots.Add(shot)
                 End If
 
             End If
