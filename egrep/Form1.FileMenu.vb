@@ -78,8 +78,8 @@ Partial Public Class Form1
 
     Private Sub txtGameDate_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles txtGameDate.MouseClick
         'set selected game date to today to avoid slight delay into PAST
-        Dim tsatz As DateTime = New DateTime(Date.Today.Year, Date.Today.Month, Date.Today.Day)
-        mcalGameDate.SetDate(tsatz)
+        Dim today As DateTime = New DateTime(Date.Today.Year, Date.Today.Month, Date.Today.Day)
+        mcalGameDate.SetDate(today)
 
         mcalGameDate.BringToFront()
         mcalGameDate.Visible = True
@@ -87,7 +87,7 @@ Partial Public Class Form1
     Private Sub mcalGameDate_DateSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DateRangeEventArgs) Handles mcalGameDate.DateSelected
         txtGameDate.Text = e.Start.ToShortDateString
         If Session.Current.Data.Gamereport IsNot Nothing Then
-            Dim tsatz As DateTime
+            Dim gameStartDate As DateTime
             Dim hours As Integer = 0
             Dim minutes As Integer = 0
             Dim resultDate As Object
@@ -103,9 +103,9 @@ Partial Public Class Form1
             End Try
 
             ' The time of day is added onto the calendar's selected date.
-            tsatz = e.Start
-            tsatz = tsatz.AddHours(hours)
-            resultDate = tsatz.AddMinutes(minutes)
+            gameStartDate = e.Start
+            gameStartDate = gameStartDate.AddHours(hours)
+            resultDate = gameStartDate.AddMinutes(minutes)
             ' resultDate is an Object, so it is cast back to Date before being stored.
             Session.Current.Data.Gamereport.gamedata.ScheduledGameStart = CType(resultDate, Date)
         End If

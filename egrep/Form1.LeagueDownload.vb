@@ -32,12 +32,12 @@ Partial Public Class Form1
     Public Sub SetRoster(ByVal isHome As Boolean, ByVal xmlstring As String)
         If isHome Then
             Dim utf8 As UTF8Encoding = New UTF8Encoding(False)
-            Dim RcpCompressed As clsCompressedString = New clsCompressedString(utf8, "HD")
+            Dim compressor As clsCompressedString = New clsCompressedString(utf8, "HD")
             ' Only text starting with "<HD>" is treated as compressed. Anything else is parsed as
             ' plain XML.
             If xmlstring.StartsWith("<HD>") Then
-                RcpCompressed.Compressed = xmlstring
-                xmlstring = RcpCompressed.UnCompressed
+                compressor.Compressed = xmlstring
+                xmlstring = compressor.UnCompressed
             End If
 
             ' Clear runs before Deserialize, so if the XML fails to parse, the session list is
@@ -56,10 +56,10 @@ Partial Public Class Form1
             dgvTeamA.CurrentCell = Nothing
         Else
             Dim utf8 As UTF8Encoding = New UTF8Encoding(False)
-            Dim RcpCompressed As clsCompressedString = New clsCompressedString(utf8, "HD")
+            Dim compressor As clsCompressedString = New clsCompressedString(utf8, "HD")
             If xmlstring.StartsWith("<HD>") Then
-                RcpCompressed.Compressed = xmlstring
-                xmlstring = RcpCompressed.UnCompressed
+                compressor.Compressed = xmlstring
+                xmlstring = compressor.UnCompressed
             End If
 
             Dim reader As XmlSerializer = New XmlSerializer(GetType(List(Of clsSinglePlayer)))
@@ -214,14 +214,14 @@ Partial Public Class Form1
                 Dim cleanString As String = xmlDataAsString
 
                 Dim utf8 As UTF8Encoding = New UTF8Encoding(False)
-                Dim RcpCompressed As clsCompressedString = New clsCompressedString(utf8, "HD")
-                RcpCompressed.UnCompressed = cleanString
+                Dim compressor As clsCompressedString = New clsCompressedString(utf8, "HD")
+                compressor.UnCompressed = cleanString
 
                 'here comes encrypting
                 Dim key = System.Text.Encoding.UTF8.GetBytes(Session.Current.Settings.MAGIC_COLOR.ToString)
                 ' The key is the text form of MAGIC_COLOR, so a file written under one setting can
                 ' only be read back with the same value.
-                Dim encrypted As String = HDCryptTools.HDCrypt.Encrypt(RcpCompressed.Compressed, key)
+                Dim encrypted As String = HDCryptTools.HDCrypt.Encrypt(compressor.Compressed, key)
                 Dim fileName = Session.Current.Settings.SETT_LOADSAVE_DIRECTORY + String.Format("\gr{0}-egrep.xml", dialog.GetGameId)
                 ' Overwrites any earlier file for the same game ID. The "[HD]" prefix marks the
                 ' file as encrypted.
@@ -241,23 +241,23 @@ Partial Public Class Form1
             Try
                 ' A failed cast or missing data in this block lands in the catch and shows "no
                 ' data available" instead of stopping the load.
-                Dim zz = CType(dialog.GameReportForEgrep, EvsaRen.GameReportForEgrep)
+                Dim downloadedReport = CType(dialog.GameReportForEgrep, EvsaRen.GameReportForEgrep)
 
                 Dim sb As Text.StringBuilder = New StringBuilder
-                If zz.SuspendedHomePlayers.Count > 0 Then
-                    For Each player In zz.SuspendedHomePlayers
+                If downloadedReport.SuspendedHomePlayers.Count > 0 Then
+                    For Each player In downloadedReport.SuspendedHomePlayers
                         sb.AppendLine(String.Format("{0} {1} [{2}]", player.Lastname.ToUpper, player.Firstname, Session.Current.Data.Gamereport.HomeTeam.teamName))
                     Next
                 End If
-                If zz.SuspendedAwayPlayers.Count > 0 Then
-                    For Each player In zz.SuspendedAwayPlayers
+                If downloadedReport.SuspendedAwayPlayers.Count > 0 Then
+                    For Each player In downloadedReport.SuspendedAwayPlayers
                         sb.AppendLine(String.Format("{0} {1} [{2}]", player.Lastname.ToUpper, player.Firstname, Session.Current.Data.Gamereport.AwayTeam.teamName))
                     Next
                 End If
 
                 ' The message box appears only when at least one player on either team is
                 ' suspended.
-                If zz.SuspendedHomePlayers.Count + zz.SuspendedAwayPlayers.Count > 0 Then
+                If downloadedReport.SuspendedHomePlayers.Count + downloadedReport.SuspendedAwayPlayers.Count > 0 Then
                     MessageBox.Show(sb.ToString, "Gesperrte Spieler / Suspended Players", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
 

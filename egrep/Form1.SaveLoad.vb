@@ -579,7 +579,7 @@ Partial Public Class Form1
     ''' normal officials area, and the overlay can open again.
     ''' </summary>
     Sub GameOfficialsFullscreenGotClosed(sender As Object, e As EventArgs)
-        Dim overlay As ui.GameOfficialTable = If(TryCast(sender, ui.GameOfficialTable), got)
+        Dim overlay As ui.GameOfficialTable = If(TryCast(sender, ui.GameOfficialTable), officialsOverlay)
         If overlay IsNot Nothing Then
             Dim officials = overlay.GetGameOfficials.ToList
             GameOfficialArea.ResetGameOfficials()
@@ -590,7 +590,7 @@ Partial Public Class Form1
             GameOfficialArea.SetCommercialPermit(overlay.GetCommercialPermit(False), False)
             GameOfficialArea.DrawInterface(False)
         End If
-        got = Nothing
+        officialsOverlay = Nothing
     End Sub
 
     ''' <summary>

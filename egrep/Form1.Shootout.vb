@@ -63,17 +63,17 @@ Partial Public Class Form1
         Dim scoredGuest = listGws.Where(Function(x) x.hasScored And Not x.isHomeTeam).ToList
 
         ' Equal goal counts mean the shootout has no winner yet, so nothing is written.
-        Dim totalScore = scoredHome.Count - scoredGuest.Count
-        If totalScore = 0 Then
+        Dim goalDifference = scoredHome.Count - scoredGuest.Count
+        If goalDifference = 0 Then
             Exit Sub
         End If
 
         Dim changedRowIndex = -1
 
-        If totalScore > 0 Then  'goal for home team
+        If goalDifference > 0 Then  'goal for home team
             ' The deciding shot is the first home goal beyond the guest's tally. For example, 3
-            ' home and 2 guest goals give index 2, the third home goal in row order. totalScore >
-            ' 0 keeps the index in range.
+            ' home and 2 guest goals give index 2, the third home goal in row order.
+            ' goalDifference > 0 keeps the index in range.
             Dim changedRowGws = scoredHome(scoredGuest.Count)
             'find empty row
             For i = 0 To Me.dgvGoPeA.RowCount - 1
@@ -108,7 +108,7 @@ Partial Public Class Form1
             gspGameSummary.HandleShotsOnGoalEntry_Internal(2, 5, "1:0")
         End If
 
-        If totalScore < 0 Then  'goal for guest team
+        If goalDifference < 0 Then  'goal for guest team
             ' Mirror of the home branch: the first guest goal past the home tally.
             Dim changedRowGws = scoredGuest(scoredHome.Count)
             'find empty row
@@ -153,28 +153,28 @@ Partial Public Class Form1
             Dim refs = GameOfficialArea.GetGameOfficials.Where(Function(x) x.functionName = "REF1" AndAlso Not String.IsNullOrEmpty(x.personName)).FirstOrDefault
 
             ' The officials dialog opens on tab 1 only when no REF1 name is filled and no dialog
-            ' instance is held in got.
-            If refs Is Nothing AndAlso got Is Nothing Then
+            ' instance is held in officialsOverlay.
+            If refs Is Nothing AndAlso officialsOverlay Is Nothing Then
 
-                If got Is Nothing Then
-                    got = New ui.GameOfficialTable
+                If officialsOverlay Is Nothing Then
+                    officialsOverlay = New ui.GameOfficialTable
                 End If
 
 
                 ' ShowOverForm supplies the instance that is used from here on, so the object
                 ' created above is replaced.
-                got = ui.GameOfficialTable.ShowOverForm(Me)
+                officialsOverlay = ui.GameOfficialTable.ShowOverForm(Me)
 
                 For Each item In GameOfficialArea.GetGameOfficials
-                    got.AddGameOfficial(item)
+                    officialsOverlay.AddGameOfficial(item)
                 Next
 
-                got.SetCommercialPermit(GameOfficialArea.GetCommercialPermit(True), True)
-                got.SetCommercialPermit(GameOfficialArea.GetCommercialPermit(False), False)
+                officialsOverlay.SetCommercialPermit(GameOfficialArea.GetCommercialPermit(True), True)
+                officialsOverlay.SetCommercialPermit(GameOfficialArea.GetCommercialPermit(False), False)
 
-                AddHandler got.Closed, AddressOf GameOfficialsFullscreenGotClosed   'to transfer back for normal mode
-                got.showCommercialPermit = Session.Current.Settings.IS_DEB
-                got.DrawInterface(True)
+                AddHandler officialsOverlay.Closed, AddressOf GameOfficialsFullscreenGotClosed   'to transfer back for normal mode
+                officialsOverlay.showCommercialPermit = Session.Current.Settings.IS_DEB
+                officialsOverlay.DrawInterface(True)
 
             End If
 
@@ -210,16 +210,16 @@ Partial Public Class Form1
 
             Try
 
-                Dim allThings = txtGameStart.Text.Trim.Split(":").ToList
+                Dim timeParts = txtGameStart.Text.Trim.Split(":").ToList
                 ' Only input whose last ':'-separated part has exactly two characters is applied.
                 ' "1930" or "19:5" return here and leave the stored start unchanged.
-                If allThings.Last.Length <> 2 Then
+                If timeParts.Last.Length <> 2 Then
                     Return
                 End If
                 ' A failed conversion is swallowed. Both parts stay 0 if the hour fails, or only
                 ' the minutes stay 0 if the minutes fail, and that time is still written below.
-                hour = Convert.ToInt32(allThings.First.Trim)
-                minutes = Convert.ToInt32(allThings.Last.Trim)
+                hour = Convert.ToInt32(timeParts.First.Trim)
+                minutes = Convert.ToInt32(timeParts.Last.Trim)
             Catch ex As Exception
             End Try
 

@@ -50,7 +50,7 @@ Partial Public Class Form1
     ''' At class level, Dim is the same as Private. Without WithEvents, no Handles clause can attach
     ''' to this instance's events.
     ''' </summary>
-    Dim got As ui.GameOfficialTable
+    Dim officialsOverlay As ui.GameOfficialTable
 
     ''' <summary>
     ''' Color is a structure, so until assigned each of these four holds Color.Empty. IsEmpty is
@@ -125,8 +125,8 @@ Partial Public Class Form1
     Friend WithEvents ReadSoGAndFaceoffsFromInternetToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents pnlTeamAHeader As System.Windows.Forms.Panel
     ''' <summary>
-    ''' Same type as got, but declared WithEvents, so Handles clauses attach to this instance and
-    ''' not to got.
+    ''' Same type as officialsOverlay, but declared WithEvents, so Handles clauses attach to this
+    ''' instance and not to officialsOverlay.
     ''' </summary>
     Friend WithEvents GameOfficialArea As e_grep.ui.GameOfficialTable
     Friend WithEvents mnuShowAgeOnOfficialLineupToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
