@@ -279,7 +279,7 @@ Partial Public Class Form1
         wizard.SetRuleset(GameTime.FromSeconds(s.SETT_LAST_LIVETIME_SEK), minorSeconds, majorSeconds, ColorHomeBG, ColorAwayBG, theadTeamA.Teamname, theadTeamB.Teamname)
 
         Using host As New Form()
-            host.Text = langData0("410", "Penalty wizard")
+            host.Text = LanguageTextOrDefault("410", "Penalty wizard")
             host.StartPosition = FormStartPosition.CenterParent
             host.ShowInTaskbar = False
             host.MinimizeBox = False
@@ -334,7 +334,7 @@ Partial Public Class Form1
         Try
             ImportPlayerRosterFile(isHome, dlgOpen.FileName)
         Catch ex As Exception
-            MessageBox.Show("Roster could not be read / Kader konnte nicht gelesen werden:" & vbNewLine & ex.Message, langData0("51", "Import Player Roster"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Roster could not be read / Kader konnte nicht gelesen werden:" & vbNewLine & ex.Message, LanguageTextOrDefault("51", "Import Player Roster"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -373,7 +373,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub ClearJerseyNumbersToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ClearJerseyNumbersToolStripMenuItem.Click
         QuickFunctions.Close(Me)
-        If MessageBox.Show("Alle Trikotnummern beider Teams löschen?" & vbNewLine & "Clear the jersey numbers of both teams?", langData0("50", "Clear jersey numbers"),
+        If MessageBox.Show("Alle Trikotnummern beider Teams löschen?" & vbNewLine & "Clear the jersey numbers of both teams?", LanguageTextOrDefault("50", "Clear jersey numbers"),
                            MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then Return
         For Each grid In {dgvTeamA, dgvTeamB}
             grid.EndEdit()
@@ -463,7 +463,7 @@ Partial Public Class Form1
         Try
             LoadGameReport(dlgOpen.FileName, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, True, "", False, Nothing)
         Catch ex As Exception
-            MessageBox.Show("Game report could not be loaded / Spielbericht konnte nicht geladen werden:" & vbNewLine & ex.Message, langData0("43", "Load"), MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show("Game report could not be loaded / Spielbericht konnte nicht geladen werden:" & vbNewLine & ex.Message, LanguageTextOrDefault("43", "Load"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -528,7 +528,7 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub SettingsDateiÄndernToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SettingsDateiÄndernToolStripMenuItem.Click
         If MessageBox.Show("Das Programm wird neu gestartet, um eine andere Settings-Datei zu wählen. Nicht gespeicherte Eingaben gehen verloren." & vbNewLine &
-                           "The program restarts to choose another settings file. Unsaved entries are lost.", langData0("284", "Settings"),
+                           "The program restarts to choose another settings file. Unsaved entries are lost.", LanguageTextOrDefault("284", "Settings"),
                            MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> DialogResult.Yes Then Return
         Application.Restart()
     End Sub

@@ -106,7 +106,7 @@ Partial Public Class Form1
     ''' Info menu: asks the update controller and says whether a newer version is offered.
     ''' </summary>
     Private Sub CheckForUpdatesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CheckForUpdatesToolStripMenuItem.Click
-        Dim title As String = langData0("198", "Check for updates")
+        Dim title As String = LanguageTextOrDefault("198", "Check for updates")
         Try
             If UpdateController1.CheckForUpdate() Then
                 MessageBox.Show(String.Format("Eine neue Version ist verfügbar / A new version is available: {0} (installiert / installed: {1})" & vbCrLf & "{2}",

@@ -30,7 +30,7 @@ Partial Public Class Form1
     ''' that team are set. Otherwise only the chosen column ranges are blanked: 0-6 and 19-20 for
     ''' goals, 7-18 for plus/minus.
     ''' </summary>
-    Private Sub ClearAndSetup(ByVal _gamesummary As Boolean, ByVal _gamedata As Boolean, ByVal _gameofficials As Boolean, ByVal _Aplayers As Boolean, ByVal _Bplayers As Boolean, ByVal _Agoals As Boolean, ByVal _Bgoals As Boolean, ByVal _Aplusmin As Boolean, ByVal _Bplusmin As Boolean, ByVal _Apen As Boolean, ByVal _Bpen As Boolean, ByVal _GKrecords As Boolean, ByVal _GKchanges As Boolean, ByVal _sog As Boolean, ByVal _GKsaves As Boolean, ByVal _comments As Boolean, ByVal _SETO As Boolean)
+    Private Sub ClearAndSetup(ByVal _gamesummary As Boolean, ByVal _gamedata As Boolean, ByVal _gameofficials As Boolean, ByVal _Aplayers As Boolean, ByVal _Bplayers As Boolean, ByVal _Agoals As Boolean, ByVal _Bgoals As Boolean, ByVal _Aplusmin As Boolean, ByVal _Bplusmin As Boolean, ByVal _Apen As Boolean, ByVal _Bpen As Boolean, ByVal _GKrecords As Boolean, ByVal _GKchanges As Boolean, ByVal _sog As Boolean, ByVal _GKsaves As Boolean, ByVal _comments As Boolean, ByVal _teamColors As Boolean)
         Dim _RowCnt As Integer
         Dim _ColCnt As Integer
         If _Aplayers = True Then dgvTeamA.Rows.Clear()

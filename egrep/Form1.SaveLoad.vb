@@ -180,7 +180,7 @@ Partial Public Class Form1
     ''' target instead of switching it to the loaded file. The additional data (from the league
     ''' server) overrides the team colours and commercial permits where it holds them.
     ''' </summary>
-    Public Sub LoadGameReport(ByVal path As String, ByVal _gamesummary As Boolean, ByVal _gamedata As Boolean, ByVal _gameofficials As Boolean, ByVal _Aplayers As Boolean, ByVal _Bplayers As Boolean, ByVal _Agoals As Boolean, ByVal _Bgoals As Boolean, ByVal _Aplusmin As Boolean, ByVal _Bplusmin As Boolean, ByVal _Apen As Boolean, ByVal _Bpen As Boolean, ByVal _GKrecords As Boolean, ByVal _GKchanges As Boolean, ByVal _sog As Boolean, ByVal _GKsaves As Boolean, ByVal _comments As Boolean, ByVal _SETO As Boolean, ByVal _gwsAndStars As Boolean, ByVal titleInfo As String, ByVal keepQuickSaveFile As Boolean, ByVal additional As EgrepAdditionalData)
+    Public Sub LoadGameReport(ByVal path As String, ByVal _gamesummary As Boolean, ByVal _gamedata As Boolean, ByVal _gameofficials As Boolean, ByVal _Aplayers As Boolean, ByVal _Bplayers As Boolean, ByVal _Agoals As Boolean, ByVal _Bgoals As Boolean, ByVal _Aplusmin As Boolean, ByVal _Bplusmin As Boolean, ByVal _Apen As Boolean, ByVal _Bpen As Boolean, ByVal _GKrecords As Boolean, ByVal _GKchanges As Boolean, ByVal _sog As Boolean, ByVal _GKsaves As Boolean, ByVal _comments As Boolean, ByVal _teamColors As Boolean, ByVal _gwsAndStars As Boolean, ByVal titleInfo As String, ByVal keepQuickSaveFile As Boolean, ByVal additional As EgrepAdditionalData)
         Dim quickSaveFile As String = Session.Current.Settings.QUICKSAVE_FILENAME
         Session.Current.LoadFromFile(path)
         If keepQuickSaveFile Then Session.Current.Settings.QUICKSAVE_FILENAME = quickSaveFile
@@ -188,7 +188,7 @@ Partial Public Class Form1
 
         IsLoading = True
         Try
-            ClearAndSetup(_gamesummary, _gamedata, _gameofficials, _Aplayers, _Bplayers, _Agoals, _Bgoals, _Aplusmin, _Bplusmin, _Apen, _Bpen, _GKrecords, _GKchanges, _sog, _GKsaves, _comments, _SETO)
+            ClearAndSetup(_gamesummary, _gamedata, _gameofficials, _Aplayers, _Bplayers, _Agoals, _Bgoals, _Aplusmin, _Bplusmin, _Apen, _Bpen, _GKrecords, _GKchanges, _sog, _GKsaves, _comments, _teamColors)
 
             If _gamedata Then
                 txtGameNo.Text = cgr.gamedata.gamename
@@ -286,7 +286,7 @@ Partial Public Class Form1
             IsLoading = False
         End Try
 
-        If _SETO Then
+        If _teamColors Then
             ColorHomeFG = Color.FromArgb(cgr.HomeTeam.colorFGred, cgr.HomeTeam.colorFGgreen, cgr.HomeTeam.colorFGblue)
             ColorHomeBG = Color.FromArgb(cgr.HomeTeam.colorBGred, cgr.HomeTeam.colorBGgreen, cgr.HomeTeam.colorBGblue)
             ColorAwayFG = Color.FromArgb(cgr.AwayTeam.colorFGred, cgr.AwayTeam.colorFGgreen, cgr.AwayTeam.colorFGblue)
@@ -645,7 +645,7 @@ Partial Public Class Form1
     Public Sub CheckForUpdates()
         Try
             If UpdateController1.CheckForUpdate() Then
-                MessageBox.Show("A new version is available / Eine neue Version ist verfügbar: " & UpdateController1.CurrentUpdate.ToString, langData0("198", "Check for updates"), MessageBoxButtons.OK, MessageBoxIcon.Information)
+                MessageBox.Show("A new version is available / Eine neue Version ist verfügbar: " & UpdateController1.CurrentUpdate.ToString, LanguageTextOrDefault("198", "Check for updates"), MessageBoxButtons.OK, MessageBoxIcon.Information)
             End If
         Catch ex As Exception
         End Try
@@ -660,7 +660,7 @@ Partial Public Class Form1
         SupplementaryReportsToolStripMenuItem.Enabled = File.Exists(templatesFile)
     End Sub
 
-    Private Function langData0(ByVal code As String, ByVal fallback As String) As String
+    Private Function LanguageTextOrDefault(ByVal code As String, ByVal fallback As String) As String
         Try
             Return Language.Current(code)
         Catch ex As Exception
