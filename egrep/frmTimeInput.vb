@@ -87,7 +87,7 @@ Public Class frmTimeInput
     ''' </summary>
     Private Sub InversePeriodCellValue(up2down As Boolean)
         Dim anpfiff As Integer
-        Dim dif As Integer
+        Dim absoluteSeconds As Integer
         Dim sp1 As Boolean = True
         Dim time As String = ""
 
@@ -129,19 +129,19 @@ Public Class frmTimeInput
                 ' Count-down: period length 20:00, period 2, remaining 05:00 gives 15:00 counted
                 ' up and 35:00 absolute (2400 - 300 seconds).
                 anpfiff = Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC - Form1.getSecFromTimeAbs(time)
-                If period < 10 Then dif = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * period - Form1.getSecFromTimeAbs(time)
+                If period < 10 Then absoluteSeconds = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * period - Form1.getSecFromTimeAbs(time)
                 ' Overtime adds no PERIOD_LENGTH_ADDSEC; OT-2 and OT-3 have no formula here and
-                ' keep dif at 0.
-                If period = 11 Then dif = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * Session.Current.Settings.PERIOD_NUM + (Session.Current.Settings.OVT_LENGTH * 60 - Form1.getSecFromTimeAbs(time))
+                ' keep absoluteSeconds at 0.
+                If period = 11 Then absoluteSeconds = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * Session.Current.Settings.PERIOD_NUM + (Session.Current.Settings.OVT_LENGTH * 60 - Form1.getSecFromTimeAbs(time))
             Case sp1
                 ' Count-up: period 3, 12:30 elapsed, 20 minute periods gives 52:30 absolute (2400
                 ' + 750) and 07:30 remaining.
                 anpfiff = Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC - Form1.getSecFromTimeAbs(time)
-                If period < 10 Then dif = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * (period - 1) + Form1.getSecFromTimeAbs(time)
-                If period = 11 Then dif = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * Session.Current.Settings.PERIOD_NUM + Form1.getSecFromTimeAbs(time)
+                If period < 10 Then absoluteSeconds = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * (period - 1) + Form1.getSecFromTimeAbs(time)
+                If period = 11 Then absoluteSeconds = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * Session.Current.Settings.PERIOD_NUM + Form1.getSecFromTimeAbs(time)
         End Select
 
-        txtAbsUp.Text = GameTime.SecToMMSS(dif, "")
+        txtAbsUp.Text = GameTime.SecToMMSS(absoluteSeconds, "")
         time = GameTime.SecToMMSS(anpfiff, "")
         ' Only the opposite box is written, so the text being typed is never replaced.
         Select Case up2down
@@ -341,12 +341,12 @@ Public Class frmTimeInput
         If Not Session.Current.Settings.VAR_CURRENT_CELL_X = 26 Then Exit Sub
 
         ' wenn live time gelesen wird, dann letzten livetime wert nehmen 
-        Dim val As Object = Form1.getSecFromTimeAbs(Form1.getHighestGametimeValue)
+        Dim latestGameSeconds As Object = Form1.getSecFromTimeAbs(Form1.getHighestGametimeValue)
         ' wenn live time < Spielende dann Spielzeit = Spielende
-        If val < Session.Current.Settings.PERIOD_LENGTH * 60 * Session.Current.Settings.PERIOD_NUM Then val = Session.Current.Settings.PERIOD_LENGTH * 60 * Session.Current.Settings.PERIOD_NUM
+        If latestGameSeconds < Session.Current.Settings.PERIOD_LENGTH * 60 * Session.Current.Settings.PERIOD_NUM Then latestGameSeconds = Session.Current.Settings.PERIOD_LENGTH * 60 * Session.Current.Settings.PERIOD_NUM
 
-        ' val is the highest game time but never less than regulation end without
-        ' PERIOD_LENGTH_ADDSEC, e.g. at least 3600 for 3 x 20 minutes.
+        ' latestGameSeconds is the highest game time but never less than regulation end
+        ' without PERIOD_LENGTH_ADDSEC, e.g. at least 3600 for 3 x 20 minutes.
         Select Case Session.Current.Settings.VAR_SOURCE_GRID
 
             '*************************************
@@ -356,21 +356,22 @@ Public Class frmTimeInput
 
                 ' zeitberechnung für Team A
                 ' Entweder die aktuelle Liveziet oder Spielende
-                Dim period As Object = clsFormula.anytime2sec(CStr(Form1.dgvGoPeA.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 1, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value))
-                ' dif below is the X-1 value plus 60 times the X-3 value, both after anytime2sec.
+                Dim penaltyStartSeconds As Object = clsFormula.anytime2sec(CStr(Form1.dgvGoPeA.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 1, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value))
+                ' penaltyEndSeconds below is the X-1 value plus 60 times the X-3 value, both after
+                ' anytime2sec.
                 Dim min As Object = clsFormula.anytime2sec(CStr(Form1.dgvGoPeA.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 3, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value))
-                Dim cause As Object = Form1.dgvGoPeA.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 2, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value
+                Dim offence As Object = Form1.dgvGoPeA.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 2, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value
 
 
-                ' based on period
-                Dim dif As Integer = period + (min * 60)
+                ' based on the penalty start
+                Dim penaltyEndSeconds As Integer = penaltyStartSeconds + (min * 60)
                 ' * wenn kein Tor, bzw. Strafzeit dann Spielende
-                If cause = "GA-MI" Or cause = "MATCH" Or cause = "GAMI" Then dif = CInt(val)
+                If offence = "GA-MI" Or offence = "MATCH" Or offence = "GAMI" Then penaltyEndSeconds = CInt(latestGameSeconds)
                 ' * Falls die berechnete Zeit größer als die aktuelle Spielzeit ist, dann aktuelle Spielzeit verwenden
-                If dif > val Then dif = CInt(val)
+                If penaltyEndSeconds > latestGameSeconds Then penaltyEndSeconds = CInt(latestGameSeconds)
 
                 ' eintragen
-                Form1.dgvGoPeA.Item(Session.Current.Settings.VAR_CURRENT_CELL_X, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = clsFormula.sec2mmss(dif)
+                Form1.dgvGoPeA.Item(Session.Current.Settings.VAR_CURRENT_CELL_X, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = clsFormula.sec2mmss(penaltyEndSeconds)
 
                 Form1.dgvGoPeA.RefreshEdit()
                 '*************************************
@@ -380,19 +381,19 @@ Public Class frmTimeInput
 
                 ' zeitberechnung für Team B
                 ' Entweder die aktuelle Liveziet oder Spielende
-                Dim period As Object = clsFormula.anytime2sec(CStr(Form1.dgvGoPeB.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 1, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value))
+                Dim penaltyStartSeconds As Object = clsFormula.anytime2sec(CStr(Form1.dgvGoPeB.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 1, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value))
                 Dim min As Object = clsFormula.anytime2sec(CStr(Form1.dgvGoPeB.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 3, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value))
-                Dim cause As Object = Form1.dgvGoPeB.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 2, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value
+                Dim offence As Object = Form1.dgvGoPeB.Item(Session.Current.Settings.VAR_CURRENT_CELL_X - 2, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value
 
-                ' based on period
-                Dim dif As Integer = period + (min * 60)
+                ' based on the penalty start
+                Dim penaltyEndSeconds As Integer = penaltyStartSeconds + (min * 60)
                 ' * wenn kein Tor, bzw. Strafzeit dann Spielende
-                If cause = "GA-MI" Or cause = "MATCH" Or cause = "GAMI" Then dif = CInt(val)
+                If offence = "GA-MI" Or offence = "MATCH" Or offence = "GAMI" Then penaltyEndSeconds = CInt(latestGameSeconds)
                 ' * Falls die berechnete Zeit größer als die aktuelle Spielzeit ist, dann aktuelle Spielzeit verwenden
-                If dif > val Then dif = CInt(val)
+                If penaltyEndSeconds > latestGameSeconds Then penaltyEndSeconds = CInt(latestGameSeconds)
 
                 ' eintragen
-                Form1.dgvGoPeB.Item(Session.Current.Settings.VAR_CURRENT_CELL_X, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = clsFormula.sec2mmss(dif)
+                Form1.dgvGoPeB.Item(Session.Current.Settings.VAR_CURRENT_CELL_X, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = clsFormula.sec2mmss(penaltyEndSeconds)
                 Form1.dgvGoPeB.RefreshEdit()
         End Select
         ' Closes without OKPressed, so the live time field is not updated.
