@@ -88,14 +88,12 @@ Public Class frmTimeInput
     Private Sub InversePeriodCellValue(up2down As Boolean)
         Dim anpfiff As Integer
         Dim absoluteSeconds As Integer
-        Dim sp1 As Boolean = True
         Dim time As String = ""
 
-        ' sp1 is always True, so this case is the count-up branch.
         Select Case up2down
             Case False
                 time = txtTimeDown.Text
-            Case sp1
+            Case True
                 time = txtTimeUp.Text
         End Select
 
@@ -133,7 +131,7 @@ Public Class frmTimeInput
                 ' Overtime adds no PERIOD_LENGTH_ADDSEC; OT-2 and OT-3 have no formula here and
                 ' keep absoluteSeconds at 0.
                 If period = 11 Then absoluteSeconds = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * Session.Current.Settings.PERIOD_NUM + (Session.Current.Settings.OVT_LENGTH * 60 - Form1.getSecFromTimeAbs(time))
-            Case sp1
+            Case True
                 ' Count-up: period 3, 12:30 elapsed, 20 minute periods gives 52:30 absolute (2400
                 ' + 750) and 07:30 remaining.
                 anpfiff = Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC - Form1.getSecFromTimeAbs(time)
@@ -147,7 +145,7 @@ Public Class frmTimeInput
         Select Case up2down
             Case False
                 txtTimeUp.Text = time
-            Case sp1
+            Case True
                 txtTimeDown.Text = time
         End Select
     End Sub
@@ -165,9 +163,8 @@ Public Class frmTimeInput
     ''' already checked, so no further CheckedChanged follows.
     ''' </summary>
     Sub updateDisplay()
-        Dim sp1 As Boolean = True
         Select Case radUp.Checked
-            Case sp1
+            Case True
                 txtTimeUp.BackColor = Color.Yellow
                 txtTimeDown.BackColor = Color.White
                 txtTimeUp.Focus()
@@ -185,7 +182,6 @@ Public Class frmTimeInput
     End Sub
 
     Private Sub frmTimeInput_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown
-        Dim sp1 As Boolean = True
 
 
         txtPerLen.Text = Session.Current.Settings.PERIOD_LENGTH.ToString("00") & ":" & Session.Current.Settings.PERIOD_LENGTH_ADDSEC.ToString("00")
@@ -221,7 +217,7 @@ Public Class frmTimeInput
                     Case False
                         txtTimeDown.Text = Form1.BeaconConnector.CurrentGameTimeRelativeMMSS
                         InversePeriodCellValue(False)
-                    Case sp1
+                    Case True
                         txtTimeUp.Text = Form1.BeaconConnector.CurrentGameTimeRelativeMMSS
                         InversePeriodCellValue(True)
                 End Select
