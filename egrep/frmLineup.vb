@@ -87,125 +87,125 @@ Public Class frmLineup
     ''' </summary>
     Private Sub frmLineup_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         HomeListe.Clear()
-        Dim qu As LineupEntry
+        Dim entry As LineupEntry
 
-        Dim CbxOk As Boolean = True
+        Dim allInLineOne As Boolean = True
         ' if every player of the home team is in line "1", reset all lines to "0"
         For r = 0 To Form1.dgvTeamA.RowCount - 1
             Try
                 If Form1.dgvTeamA.Item("N05", r).Value.ToString <> "1" Then
-                    CbxOk = False
+                    allInLineOne = False
                 End If
             Catch ex As Exception
-                CbxOk = False
+                allInLineOne = False
             End Try
         Next
         ' When every player of the team is in line "1", all lines are reset to "0". An empty grid
         ' passes this test but has no rows to reset.
-        If CbxOk Then
+        If allInLineOne Then
             For r = 0 To Form1.dgvTeamA.RowCount - 1
                 Form1.dgvTeamA.Item("N05", r).Value = "0"
             Next
         End If
 
         ' if every player of the away team is in line "1", reset all lines to "0"
-        CbxOk = True
+        allInLineOne = True
         For r = 0 To Form1.dgvTeamB.RowCount - 1
             Try
                 If Form1.dgvTeamB.Item("N05", r).Value.ToString <> "1" Then
-                    CbxOk = False
+                    allInLineOne = False
                 End If
             Catch ex As Exception
-                CbxOk = False
+                allInLineOne = False
             End Try
         Next
-        If CbxOk Then
+        If allInLineOne Then
             For r = 0 To Form1.dgvTeamB.RowCount - 1
                 Form1.dgvTeamB.Item("N05", r).Value = "0"
             Next
         End If
         ' Ok Home .....
         For i = 0 To Form1.dgvTeamA.RowCount - 1
-            qu = New LineupEntry
+            entry = New LineupEntry
 
-            qu.Id = Form1.dgvTeamA.Item("ID", i).Value.ToString
-            qu.Name = Form1.dgvTeamA.Item("N02", i).Value.ToString
+            entry.Id = Form1.dgvTeamA.Item("ID", i).Value.ToString
+            entry.Name = Form1.dgvTeamA.Item("N02", i).Value.ToString
 
             ' set empty values to "0"
             Try
                 ' An empty jersey cell becomes "0". ShowHome never draws such an entry.
-                qu.JerseyNr = Form1.dgvTeamA.Item("N01", i).Value.ToString
+                entry.JerseyNr = Form1.dgvTeamA.Item("N01", i).Value.ToString
             Catch ex As Exception
-                qu.JerseyNr = "0"
+                entry.JerseyNr = "0"
             End Try
 
             ' set empty values to "0"
             Try
-                qu.LineupLine = Form1.dgvTeamA.Item("N05", i).Value.ToString
+                entry.LineupLine = Form1.dgvTeamA.Item("N05", i).Value.ToString
             Catch ex As Exception
-                qu.LineupLine = "0"
+                entry.LineupLine = "0"
             End Try
 
             ' set empty values to "F"
             Try
                 ' An empty position cell defaults to "F".
-                qu.Position = Form1.dgvTeamA.Item("N04", i).Value.ToString
+                entry.Position = Form1.dgvTeamA.Item("N04", i).Value.ToString
             Catch ex As Exception
-                qu.Position = "F"
+                entry.Position = "F"
             End Try
 
             Try
                 ' Any text in N10 marks the player as a starting player.
                 If Not String.IsNullOrEmpty(Form1.dgvTeamA.Item("N10", i).Value.ToString) Then
-                    qu.IsStartingPlayer = True
+                    entry.IsStartingPlayer = True
                 Else
-                    qu.IsStartingPlayer = False
+                    entry.IsStartingPlayer = False
                 End If
             Catch ex As Exception
-                qu.IsStartingPlayer = False
+                entry.IsStartingPlayer = False
             End Try
-            HomeListe.Add(qu)
+            HomeListe.Add(entry)
         Next
 
         AwayListe.Clear()
         ' Ok Away .....
         For i = 0 To Form1.dgvTeamB.RowCount - 1
-            qu = New LineupEntry
+            entry = New LineupEntry
 
-            qu.Id = Form1.dgvTeamB.Item("ID", i).Value.ToString
-            qu.Name = Form1.dgvTeamB.Item("N02", i).Value.ToString
+            entry.Id = Form1.dgvTeamB.Item("ID", i).Value.ToString
+            entry.Name = Form1.dgvTeamB.Item("N02", i).Value.ToString
             ' set empty values to "0"
             Try
-                qu.JerseyNr = Form1.dgvTeamB.Item("N01", i).Value.ToString
+                entry.JerseyNr = Form1.dgvTeamB.Item("N01", i).Value.ToString
             Catch ex As Exception
-                qu.JerseyNr = "0"
+                entry.JerseyNr = "0"
             End Try
 
             ' set empty values to "0"
             Try
-                qu.LineupLine = Form1.dgvTeamB.Item("N05", i).Value.ToString
+                entry.LineupLine = Form1.dgvTeamB.Item("N05", i).Value.ToString
             Catch ex As Exception
-                qu.LineupLine = "0"
+                entry.LineupLine = "0"
             End Try
 
             ' set empty values to "F"
             Try
-                qu.Position = Form1.dgvTeamB.Item("N04", i).Value.ToString
+                entry.Position = Form1.dgvTeamB.Item("N04", i).Value.ToString
             Catch ex As Exception
-                qu.Position = "F"
+                entry.Position = "F"
             End Try
 
             Try
                 If Not String.IsNullOrEmpty(Form1.dgvTeamB.Item("N10", i).Value.ToString) Then
-                    qu.IsStartingPlayer = True
+                    entry.IsStartingPlayer = True
                 Else
-                    qu.IsStartingPlayer = False
+                    entry.IsStartingPlayer = False
                 End If
             Catch ex As Exception
-                qu.IsStartingPlayer = False
+                entry.IsStartingPlayer = False
             End Try
 
-            AwayListe.Add(qu)
+            AwayListe.Add(entry)
         Next
 
         homeIsSelected = True
@@ -295,33 +295,33 @@ Public Class frmLineup
                 spieler.IsStartingPlayer = False
             End If
 
-            Dim rowId2 As LineupEntry
+            Dim selectedEntry As LineupEntry
             If homeIsSelected = True Then
-                rowId2 = HomeListe.Where(Function(x) x.Id = Me.lblId.Text).Select(Function(x) x).FirstOrDefault
+                selectedEntry = HomeListe.Where(Function(x) x.Id = Me.lblId.Text).Select(Function(x) x).FirstOrDefault
             Else
-                rowId2 = AwayListe.Where(Function(x) x.Id = Me.lblId.Text).Select(Function(x) x).FirstOrDefault
+                selectedEntry = AwayListe.Where(Function(x) x.Id = Me.lblId.Text).Select(Function(x) x).FirstOrDefault
             End If
 
-            If rowId2 IsNot Nothing Then
+            If selectedEntry IsNot Nothing Then
                 ' This is the tag of the player's old slot. For example, line "2" and position "C"
                 ' give "2C". An unassigned player such as "0" + "F" matches no label, so nothing
                 ' is blanked.
-                Dim valueToAdd As String = rowId2.LineupLine + rowId2.Position
+                Dim oldSlotTag As String = selectedEntry.LineupLine + selectedEntry.Position
 
-                Dim newlabel As Label = RosterLayout.Controls.Cast(Of Object).Where(Function(ll) TypeOf (ll) Is Label AndAlso ll.tag IsNot Nothing AndAlso ll.Tag.ToString = valueToAdd).FirstOrDefault
-                If newlabel IsNot Nothing Then
-                    newlabel.Text = ""
-                    newlabel.BorderStyle = BorderStyle.FixedSingle
+                Dim oldSlotLabel As Label = RosterLayout.Controls.Cast(Of Object).Where(Function(ll) TypeOf (ll) Is Label AndAlso ll.tag IsNot Nothing AndAlso ll.Tag.ToString = oldSlotTag).FirstOrDefault
+                If oldSlotLabel IsNot Nothing Then
+                    oldSlotLabel.Text = ""
+                    oldSlotLabel.BorderStyle = BorderStyle.FixedSingle
                 End If
 
-                rowId2.LineupLine = label.Tag.ToString.Substring(0, 1)
-                rowId2.Position = label.Tag.ToString.Substring(1)
+                selectedEntry.LineupLine = label.Tag.ToString.Substring(0, 1)
+                selectedEntry.Position = label.Tag.ToString.Substring(1)
                 ' The number comes from numJerseyNr, so a number the operator edited there
                 ' replaces the list value.
-                rowId2.JerseyNr = numJerseyNr.Value.ToString
-                rowId2.Name = txtLastname.Text
-                rowId2.IsOnRoster = True
-                rowId2.IsStartingPlayer = False
+                selectedEntry.JerseyNr = numJerseyNr.Value.ToString
+                selectedEntry.Name = txtLastname.Text
+                selectedEntry.IsOnRoster = True
+                selectedEntry.IsStartingPlayer = False
             End If
 
             label.Text = "#" & numJerseyNr.Value.ToString & " " & txtLastname.Text
@@ -539,26 +539,26 @@ Public Class frmLineup
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' --- aufstellung nur speichern, wenn keine spielernummer doppelt !!!
         Dim jnLiegtDrin As New List(Of Integer)
-        For Each euqu As LineupEntry In HomeListe
-            If euqu.IsOnRoster Then
-                If jnLiegtDrin.Contains(euqu.JerseyNr) Then
-                    MessageBox.Show(String.Format("Spielernummer #{0} wurde doppelt zugeteilt{1}Invalid multiple assignment for JerseyNo. #{0}", euqu.JerseyNr, Environment.NewLine),
+        For Each entry As LineupEntry In HomeListe
+            If entry.IsOnRoster Then
+                If jnLiegtDrin.Contains(entry.JerseyNr) Then
+                    MessageBox.Show(String.Format("Spielernummer #{0} wurde doppelt zugeteilt{1}Invalid multiple assignment for JerseyNo. #{0}", entry.JerseyNr, Environment.NewLine),
                                 String.Format("Fehler/Error @ {0}", btnHome.Text), MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return
                 Else
-                    jnLiegtDrin.Add(euqu.JerseyNr)
+                    jnLiegtDrin.Add(entry.JerseyNr)
                 End If
             End If
         Next
         jnLiegtDrin.Clear()
-        For Each euqu As LineupEntry In AwayListe
-            If euqu.IsOnRoster Then
-                If jnLiegtDrin.Contains(euqu.JerseyNr) Then
-                    MessageBox.Show(String.Format("Spielernummer #{0} wurde doppelt zugeteilt{1}Invalid multiple assignment for JerseyNo. #{0}", euqu.JerseyNr, Environment.NewLine),
+        For Each entry As LineupEntry In AwayListe
+            If entry.IsOnRoster Then
+                If jnLiegtDrin.Contains(entry.JerseyNr) Then
+                    MessageBox.Show(String.Format("Spielernummer #{0} wurde doppelt zugeteilt{1}Invalid multiple assignment for JerseyNo. #{0}", entry.JerseyNr, Environment.NewLine),
                                 String.Format("Fehler/Error @ {0}", btnAway.Text), MessageBoxButtons.OK, MessageBoxIcon.Error)
                     Return
                 Else
-                    jnLiegtDrin.Add(euqu.JerseyNr)
+                    jnLiegtDrin.Add(entry.JerseyNr)
                 End If
             End If
         Next
@@ -685,16 +685,16 @@ Public Class frmLineup
                 Dim s As LineupEntry = HomeListe.Where(Function(x) x.JerseyNr.ToString = txtSearch.Text).Select(Function(x) x).FirstOrDefault
                 If Not IsNothing(s) Then
                     For i = 0 To lisHome.Items.Count - 1
-                        Dim lbo As LineupEntry = lisHome.Items(i)
-                        If lbo.Id = s.Id Then lisHome.SelectedIndex = i
+                        Dim item As LineupEntry = lisHome.Items(i)
+                        If item.Id = s.Id Then lisHome.SelectedIndex = i
                     Next
                 End If
             Else
                 Dim s As LineupEntry = AwayListe.Where(Function(x) x.JerseyNr.ToString = txtSearch.Text).Select(Function(x) x).FirstOrDefault
                 If Not IsNothing(s) Then
                     For i = 0 To lisAway.Items.Count - 1
-                        Dim lbo As LineupEntry = lisAway.Items(i)
-                        If lbo.Id = s.Id Then lisAway.SelectedIndex = i
+                        Dim item As LineupEntry = lisAway.Items(i)
+                        If item.Id = s.Id Then lisAway.SelectedIndex = i
                     Next
                 End If
             End If
@@ -707,16 +707,16 @@ Public Class frmLineup
                 Dim s As LineupEntry = HomeListe.Where(Function(x) x.Name.ToUpper.StartsWith(txtSearch.Text.ToUpper)).Select(Function(x) x).FirstOrDefault
                 If Not IsNothing(s) Then
                     For i = 0 To lisHome.Items.Count - 1
-                        Dim lbo As LineupEntry = lisHome.Items(i)
-                        If lbo.Id = s.Id Then lisHome.SelectedIndex = i
+                        Dim item As LineupEntry = lisHome.Items(i)
+                        If item.Id = s.Id Then lisHome.SelectedIndex = i
                     Next
                 End If
             Else
                 Dim s As LineupEntry = AwayListe.Where(Function(x) x.Name.ToUpper.StartsWith(txtSearch.Text.ToUpper)).Select(Function(x) x).FirstOrDefault
                 If Not IsNothing(s) Then
                     For i = 0 To lisAway.Items.Count - 1
-                        Dim lbo As LineupEntry = lisAway.Items(i)
-                        If lbo.Id = s.Id Then lisAway.SelectedIndex = i
+                        Dim item As LineupEntry = lisAway.Items(i)
+                        If item.Id = s.Id Then lisAway.SelectedIndex = i
                     Next
                 End If
             End If
