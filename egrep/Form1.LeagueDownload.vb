@@ -79,7 +79,7 @@ Partial Public Class Form1
 
 #Region "Livestream"
     'Livestream
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConnect.Click
+    Private Sub cmdConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdConnect.Click
         ' Only the Closed and Open states act, so clicks while a connection is still in progress
         ' do nothing.
         If wskClient.State = WinsockStates.Closed Then
@@ -89,7 +89,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSend.Click
+    Private Sub cmdSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSend.Click
         ' Nothing is sent unless the socket is open.
         If wskClient.State <> WinsockStates.Open Then
             MessageBox.Show("You are currently Not connected to the timing beacon server.", "Receive error", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)

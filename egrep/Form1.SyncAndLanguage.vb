@@ -446,7 +446,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub ReadSoGAndFaceoffsFromServerToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReadSoGAndFaceoffsFromEGAToolStripMenuItem.Click
+    Private Sub ReadSoGAndFaceoffsFromEGAToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ReadSoGAndFaceoffsFromEGAToolStripMenuItem.Click
         ' Quick functions are closed before the shots and faceoffs are read.
         QuickFunctions.Close(Me)
         DoReadShotsOnGoalAndFaceoffs()

@@ -18,7 +18,7 @@ Public Class TCF
     End Sub
 
      
-    Private Sub btnAddPlayer_Click(sender As Object, e As EventArgs) Handles btnPrintPreview.Click
+    Private Sub btnPrintPreview_Click(sender As Object, e As EventArgs) Handles btnPrintPreview.Click
         Me.wwwTCF.ShowPrintPreviewDialog()
     End Sub
 

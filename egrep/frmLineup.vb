@@ -404,7 +404,7 @@ Public Class frmLineup
         End If
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+    Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Me.Close()
     End Sub
 
@@ -445,7 +445,7 @@ Public Class frmLineup
         lblId.Text = selected.Id
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHome.Click
+    Private Sub btnHome_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHome.Click
         ShowHome()
     End Sub
 
@@ -490,7 +490,7 @@ Public Class frmLineup
         HighlightCurrentPosition()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAway.Click
+    Private Sub btnAway_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAway.Click
         ShowAway()
     End Sub
 
@@ -536,7 +536,7 @@ Public Class frmLineup
     ''' nothing is written. The two teams are checked separately. The numbers are compared as
     ''' integers, so "07" and "7" count as the same number.
     ''' </summary>
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+    Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
         ' --- aufstellung nur speichern, wenn keine spielernummer doppelt !!!
         Dim jnLiegtDrin As New List(Of Integer)
         For Each entry As LineupEntry In HomeListe

@@ -326,7 +326,7 @@ Public Class frmTimeInput
 
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles btnAutoFill.Click
+    Private Sub btnAutoFill_Click(sender As System.Object, e As System.EventArgs) Handles btnAutoFill.Click
         ' The button and the F9 menu item only work while btnAutoFill is visible.
         If Not btnAutoFill.Visible = True Then Exit Sub
         DoAutoFill()
@@ -428,7 +428,7 @@ Public Class frmTimeInput
         Me.Close()
     End Sub
 
-    Private Sub Button1_Click_1(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         DoAutoFillLiveTime()
     End Sub
 End Class
