@@ -301,7 +301,7 @@ Partial Public Class Form1
             Dim team As Boolean = isHome
             Dim teamPenalties = penalties.Where(Function(p) p.AgainstHomeTeam = team).ToList()
             If teamPenalties.Count = 0 Then Continue For
-            Dim dgv As DataGridView = If(isHome, CType(dgvGoPeA, DataGridView), dgvGoPeB)
+            Dim dgv As DataGridView = If(isHome, dgvGoPeA, dgvGoPeB)
             dgv.EndEdit()
             Dim firstRow As Integer = CInt(GetFirstFreeGridLineForPenalties(dgv))
             If firstRow < 0 Then firstRow = dgv.RowCount
@@ -417,7 +417,7 @@ Partial Public Class Form1
         If hit.RowIndex < 0 Then Return
         Dim player = TryCast(grid.Rows(hit.RowIndex).Tag, clsSinglePlayer)
         If player Is Nothing OrElse Not player.IsParticipating Then Return
-        Dim gope As DataGridView = If(grid Is dgvTeamA, CType(dgvGoPeA, DataGridView), dgvGoPeB)
+        Dim gope As DataGridView = If(grid Is dgvTeamA, dgvGoPeA, dgvGoPeB)
         If gope.CurrentCell Is Nothing Then Return
         Dim col As Integer = gope.CurrentCell.ColumnIndex
         Dim playerColumn As Boolean = (col >= GoalPenaltyDatagridView.ColScorer AndAlso col <= GoalPenaltyDatagridView.ColAssist2) OrElse

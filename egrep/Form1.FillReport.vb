@@ -167,8 +167,8 @@ Partial Public Class Form1
         cgr.HomeTeam.teamShortName = lblTeamAShort.Text
         cgr.AwayTeam.teamShortName = lblTeamBShort.Text
 
-        cgr.HomeTeam.teamid = CInt(Session.Current.Settings.SETT_TEAMA_TID)
-        cgr.AwayTeam.teamid = CInt(Session.Current.Settings.SETT_TEAMB_TID)
+        cgr.HomeTeam.teamid = Session.Current.Settings.SETT_TEAMA_TID
+        cgr.AwayTeam.teamid = Session.Current.Settings.SETT_TEAMB_TID
 
         cgr.HomeTeam.teamSeasonId = Session.Current.Settings.SETT_TEAMA_THID
         cgr.AwayTeam.teamSeasonId = Session.Current.Settings.SETT_TEAMB_THID

@@ -177,15 +177,15 @@ Partial Public Class Form1
 
         'Neu Nhl Like Regelwerk
         Session.Current.Settings.PERIOD_LENGTH = CInt(dialog.GetGameRuleset("PERIOD_LENGTH") / 60)
-        Session.Current.Settings.PERIOD_NUM = CType(dialog.GetGameRuleset("PERIOD_NUM"), Integer)
+        Session.Current.Settings.PERIOD_NUM = dialog.GetGameRuleset("PERIOD_NUM")
         ' With no extra seconds, the timing ruleset gets whole minutes only, e.g. 20 * 60 + 0 =
         ' 1200.
         Session.Current.Settings.PERIOD_LENGTH_ADDSEC = 0
         Session.Current.Settings.OVT_LENGTH = CInt(dialog.GetGameRuleset("OVT_LENGTH") / 60)
-        Session.Current.Settings.OVT_NUM = CType(dialog.GetGameRuleset("OVT_NUM"), Integer)
+        Session.Current.Settings.OVT_NUM = dialog.GetGameRuleset("OVT_NUM")
 
-        Session.Current.Settings.GWS_SHOTS = CType(dialog.GetGameRuleset("GWS_SHOTS"), Integer)
-        Session.Current.Settings.OUTPUT_FORMAT = CType(dialog.GetGameRuleset("OUTPUT_FORMAT"), Integer)
+        Session.Current.Settings.GWS_SHOTS = dialog.GetGameRuleset("GWS_SHOTS")
+        Session.Current.Settings.OUTPUT_FORMAT = dialog.GetGameRuleset("OUTPUT_FORMAT")
 
         ' Any value other than 1 checks the IIHF box.
         If Session.Current.Settings.OUTPUT_FORMAT = 1 Then '1 bedeutet IIho (old style), 2 bedeutet IIHF (!board style)
@@ -194,10 +194,10 @@ Partial Public Class Form1
             cbxIIHFRegulation.Checked = True 'cbx.checked bedeutet IIHF Style
         End If
 
-        Session.Current.Settings.SETT_MINOR_MINUTES = CType(dialog.GetPenaltyRuleset("MINOR"), Integer)
-        Session.Current.Settings.SETT_MAJOR_MINUTES = CType(dialog.GetPenaltyRuleset("MAJOR"), Integer)
+        Session.Current.Settings.SETT_MINOR_MINUTES = dialog.GetPenaltyRuleset("MINOR")
+        Session.Current.Settings.SETT_MAJOR_MINUTES = dialog.GetPenaltyRuleset("MAJOR")
 
-        Session.Current.Settings.GAME_RULESET_ISINLINE = CInt(dialog.GetGameRuleset("GAME_RULESET_ISINLINE"))
+        Session.Current.Settings.GAME_RULESET_ISINLINE = dialog.GetGameRuleset("GAME_RULESET_ISINLINE")
 
         Dim ruleset As GametimeRuleset = New GametimeRuleset(Session.Current.Settings.PERIOD_NUM, Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC, Session.Current.Settings.OVT_NUM, Session.Current.Settings.OVT_LENGTH * 60)
         StopwatchTimingController1.SetTimingRuleset(ruleset, ClockIsUpcountToolStripMenuItem.Checked)
@@ -239,9 +239,9 @@ Partial Public Class Form1
             End Try
 
             Try
-                ' A failed cast or missing data in this block lands in the catch and shows "no
-                ' data available" instead of stopping the load.
-                Dim downloadedReport = CType(dialog.GameReportForEgrep, EvsaRen.GameReportForEgrep)
+                ' Missing data in this block lands in the catch and shows "no data available"
+                ' instead of stopping the load.
+                Dim downloadedReport = dialog.GameReportForEgrep
 
                 Dim sb As Text.StringBuilder = New StringBuilder
                 If downloadedReport.SuspendedHomePlayers.Count > 0 Then
@@ -407,7 +407,7 @@ Partial Public Class Form1
         Dim i = -1 'current index to iterate through rows to seek for TN ending place ;-)
         ' Holds the running end time that later penalties start from, kept in absolute game
         ' seconds.
-        Dim aftermath As GameTime = GameTime.FromSeconds(startOfFirstPenalty.Seconds) 'all next penalties begin after the first penalty (absolutized time)
+        Dim aftermath As GameTime = startOfFirstPenalty 'all next penalties begin after the first penalty (absolutized time)
         For Each nextPenalty In penalties
             i += 1
             ' Rows are appended when the penalties run past the grid's last row.
