@@ -306,8 +306,7 @@ Partial Public Class Form1
         dlgSave.FilterIndex = 1
         ' Only Cancel stops the export.
         If dlgSave.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
-        Dim sFile As String = dlgSave.FileName.ToString
-        ExportTeamRoster(sFile, "B")
+        ExportTeamRoster(dlgSave.FileName, "B")
     End Sub
 
     Private Sub mnuTeamAToServer_Click(sender As Object, e As EventArgs) Handles mnuTeamAToServer.Click
@@ -320,8 +319,7 @@ Partial Public Class Form1
         dlgSave.FilterIndex = 1
 
         If dlgSave.ShowDialog = Windows.Forms.DialogResult.Cancel Then Exit Sub
-        Dim sFile As String = dlgSave.FileName.ToString
-        ExportTeamRoster(sFile, "A")
+        ExportTeamRoster(dlgSave.FileName, "A")
     End Sub
 
 

@@ -141,7 +141,7 @@ Partial Public Class Form1
         ZeitAssistentenVerwendenToolStripMenuItem.Checked = Session.Current.Settings.SETT_TIME_WIZARD
 
 
-        txtMyName.Text = System.Windows.Forms.SystemInformation.ComputerName.ToString & "[e-grep]"
+        txtMyName.Text = System.Windows.Forms.SystemInformation.ComputerName & "[e-grep]"
         'allow wstb
         If Session.Current.Settings.SETT_ALLOW_WSTB = False Then
             'tab entfernen

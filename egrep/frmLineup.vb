@@ -471,7 +471,7 @@ Public Class frmLineup
             val = entry.LineupLine + entry.Position
             lbl = RosterLayout.Controls.Cast(Of Object).Where(Function(ll) TypeOf (ll) Is Label AndAlso ll.tag IsNot Nothing AndAlso ll.Tag.ToString = val AndAlso Not String.IsNullOrEmpty(entry.JerseyNr) AndAlso IsNumeric(entry.JerseyNr) AndAlso Convert.ToInt32(entry.JerseyNr) > 0).FirstOrDefault
             If lbl IsNot Nothing Then
-                lbl.Text = "#" & entry.JerseyNr.ToString & " " & entry.Name
+                lbl.Text = "#" & entry.JerseyNr & " " & entry.Name
                 If entry.IsStartingPlayer = True Then
                     ' Starting players are marked with a 3D border.
                     lbl.BorderStyle = BorderStyle.Fixed3D
@@ -512,7 +512,7 @@ Public Class frmLineup
             val = entry.LineupLine + entry.Position
             lbl = RosterLayout.Controls.Cast(Of Object).Where(Function(ll) TypeOf (ll) Is Label AndAlso ll.tag IsNot Nothing AndAlso ll.Tag.ToString = val AndAlso Not String.IsNullOrEmpty(entry.JerseyNr) AndAlso IsNumeric(entry.JerseyNr) AndAlso Convert.ToInt32(entry.JerseyNr) > 0).FirstOrDefault
             If lbl IsNot Nothing Then
-                lbl.Text = "#" & entry.JerseyNr.ToString & " " & entry.Name
+                lbl.Text = "#" & entry.JerseyNr & " " & entry.Name
                 If entry.IsStartingPlayer = True Then
                     lbl.BorderStyle = BorderStyle.Fixed3D
                 Else
