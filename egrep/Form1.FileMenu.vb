@@ -90,7 +90,6 @@ Partial Public Class Form1
             Dim gameStartDate As DateTime
             Dim hours As Integer = 0
             Dim minutes As Integer = 0
-            Dim resultDate As Object
 
             Try
                 ' Parses "HH:MM" from the start-time box, so "19:30" on the chosen day gives that
@@ -105,9 +104,7 @@ Partial Public Class Form1
             ' The time of day is added onto the calendar's selected date.
             gameStartDate = e.Start
             gameStartDate = gameStartDate.AddHours(hours)
-            resultDate = gameStartDate.AddMinutes(minutes)
-            ' resultDate is an Object, so it is cast back to Date before being stored.
-            Session.Current.Data.Gamereport.gamedata.ScheduledGameStart = CType(resultDate, Date)
+            Session.Current.Data.Gamereport.gamedata.ScheduledGameStart = gameStartDate.AddMinutes(minutes)
         End If
 
         mcalGameDate.Visible = False

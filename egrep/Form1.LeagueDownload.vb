@@ -211,11 +211,9 @@ Partial Public Class Form1
             ' hits every "utf-16" in the text, not only the declaration.
             xmlDataAsString = xmlDataAsString.Replace("utf-16", "utf-8")
             Try
-                Dim cleanString As String = xmlDataAsString
-
                 Dim utf8 As UTF8Encoding = New UTF8Encoding(False)
                 Dim compressor As clsCompressedString = New clsCompressedString(utf8, "HD")
-                compressor.UnCompressed = cleanString
+                compressor.UnCompressed = xmlDataAsString
 
                 'here comes encrypting
                 Dim key = System.Text.Encoding.UTF8.GetBytes(Session.Current.Settings.MAGIC_COLOR.ToString)

@@ -229,9 +229,7 @@ Partial Public Class Form1
             ' on the next day.
             start = New Date(start.Year, start.Month, start.Day)
             start = start.AddHours(hour)
-            Dim value = start.AddMinutes(minutes)
-
-            Session.Current.Data.Gamereport.gamedata.ScheduledGameStart = value
+            Session.Current.Data.Gamereport.gamedata.ScheduledGameStart = start.AddMinutes(minutes)
         End If
     End Sub
 
