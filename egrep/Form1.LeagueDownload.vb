@@ -394,7 +394,6 @@ Partial Public Class Form1
             If String.IsNullOrEmpty(CStr(dgv.Item("P01", i).Value)) Then
                 Return i
             End If
-            Dim currentRow = dgv.Item("P01", i).Value.ToString.Trim
         Next
         Return -1
     End Function

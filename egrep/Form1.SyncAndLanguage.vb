@@ -359,7 +359,6 @@ Partial Public Class Form1
         ' time.
         SyncLock locker
 
-            Dim timeThen = Date.Now
             ' Any exception ends the update silently and leaves the labels as far as they got.
             Try
 

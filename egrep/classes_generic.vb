@@ -17,9 +17,7 @@ Namespace talveno
             ' "12:34" becomes 12 * 60 + 34 = 754. One or two digits are seconds only, and an
             ' empty string gives 0.
             zeit = returnNumbersOnly(zeit)
-            Dim tmpmin As String = 0
             Dim tmpmin_int As Integer
-            Dim tmpsec As String = 0
             Dim tmpsec_int As Integer
             If zeit.Length = 1 Then tmpsec_int = (Int(zeit))
             If zeit.Length = 2 Then tmpsec_int = (Int(zeit))
