@@ -409,10 +409,10 @@ Partial Public Class Form1
             i += 1
             ' Rows are appended when the penalties run past the grid's last row.
             If firstRowIndex + i > dgv.Rows.Count - 1 Then dgv.Rows.Add()
-            dgv(22, firstRowIndex + i).Value = nextPenalty.OffenderJerseyNumber
+            dgv(GoalPenaltyDatagridView.ColPenaltyJersey, firstRowIndex + i).Value = nextPenalty.OffenderJerseyNumber
             ' Minutes may be fractional, e.g. 90 seconds gives 1.5.
-            dgv(23, firstRowIndex + i).Value = nextPenalty.PenaltyLengthInSeconds / 60.0
-            dgv(24, firstRowIndex + i).Value = nextPenalty.Offence
+            dgv(GoalPenaltyDatagridView.ColPenaltyMinutes, firstRowIndex + i).Value = nextPenalty.PenaltyLengthInSeconds / 60.0
+            dgv(GoalPenaltyDatagridView.ColOffence, firstRowIndex + i).Value = nextPenalty.Offence
             If Not String.IsNullOrEmpty(nextPenalty.OffenceReason) Then
                 dgv("P08", firstRowIndex + i).Value = nextPenalty.OffenceReason
             Else
@@ -427,33 +427,33 @@ Partial Public Class Form1
             ' Penalty shot rows take the start time for both columns and leave the chained end
             ' time unchanged, so following rows continue from the previous penalty.
             If nextPenalty.PenaltyType.ToUpper = "GAMI" Or nextPenalty.PenaltyType.ToUpper = "GA-MI" Then ' Freischuss
-                dgv(21, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
-                dgv(25, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
+                dgv(GoalPenaltyDatagridView.ColPenaltyTime, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
+                dgv(GoalPenaltyDatagridView.ColPenaltyStart, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
             ElseIf i = 0 Then ' inclusive elapsed power play... offence ends probably before even starting the power play? So don't add aftermath because this results into non-positive game times.
-                dgv(21, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
-                dgv(25, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
+                dgv(GoalPenaltyDatagridView.ColPenaltyTime, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
+                dgv(GoalPenaltyDatagridView.ColPenaltyStart, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
                 ' The first row is stamped at the start time itself, and only its end becomes the
                 ' base for later rows, so no row gets a time before the first penalty.
                 aftermath = GameTime.FromSeconds(startOfFirstPenalty.Seconds + nextPenalty.PenaltyLengthInSeconds) 'add end of power play as starting base for successive penalties
             Else
-                ' Column 21 holds the same start time on every row of this batch.
-                dgv(21, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
+                ' The penalty-time column holds the same start time on every row of this batch.
+                dgv(GoalPenaltyDatagridView.ColPenaltyTime, firstRowIndex + i).Value = startOfFirstPenalty.MMSS
                 ' Each later row starts where the previous penalty ended, for example first
                 ' penalty at 600 s for 120 s and a second of 120 s: row 0 ends at 600 s, row 1
                 ' starts at 720 s, and the base moves to 840 s.
-                dgv(25, firstRowIndex + i).Value = aftermath.MMSS '1206-1205 --> 1206-1204 --> 1108 - 1204
+                dgv(GoalPenaltyDatagridView.ColPenaltyStart, firstRowIndex + i).Value = aftermath.MMSS '1206-1205 --> 1206-1204 --> 1108 - 1204
                 aftermath = GameTime.FromSeconds(aftermath.Seconds + nextPenalty.PenaltyLengthInSeconds)
             End If
 
             ' The base is capped at the maximum goal time after the current row is written, so the
-            ' cap affects the next rows and the zero-length end column, never this row's column
-            ' 25.
+            ' cap affects the next rows and the zero-length end column, never this row's
+            ' penalty-start column.
             If aftermath > maximumGoalGametime Then aftermath = maximumGoalGametime
             ' A zero-length penalty shows "0" minutes and gets an end time equal to the current
             ' base: the start time on row 0, otherwise the previous penalty's end.
             If nextPenalty.PenaltyLengthInSeconds = 0 Then
-                dgv(23, firstRowIndex + i).Value = "0"
-                dgv(26, firstRowIndex + i).Value = aftermath.MMSS
+                dgv(GoalPenaltyDatagridView.ColPenaltyMinutes, firstRowIndex + i).Value = "0"
+                dgv(GoalPenaltyDatagridView.ColPenaltyEnd, firstRowIndex + i).Value = aftermath.MMSS
             End If
 
         Next

@@ -79,7 +79,7 @@ Partial Public Class Form1
             For i = 0 To Me.dgvGoPeA.RowCount - 1
                 ' Reuses the first row whose time cell is empty; a new row is appended only when
                 ' every row already has a time.
-                If IsNothing(dgvGoPeA(1, i).Value) OrElse String.IsNullOrEmpty(dgvGoPeA(1, i).Value.ToString) Then
+                If IsNothing(dgvGoPeA(GoalPenaltyDatagridView.ColGoalTime, i).Value) OrElse String.IsNullOrEmpty(dgvGoPeA(GoalPenaltyDatagridView.ColGoalTime, i).Value.ToString) Then
                     changedRowIndex = i
                     Exit For
                 End If
@@ -93,15 +93,15 @@ Partial Public Class Form1
 
             ' The goal time is the end of regulation plus overtime. For example, 3 periods of 20
             ' min + 0 s plus 5 min overtime give 3 × 1200 + 300 = 3900 seconds.
-            Me.dgvGoPeA(1, changedRowIndex).Value = GameTime.FromSeconds(Session.Current.Settings.PERIOD_NUM * (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) + Session.Current.Settings.OVT_LENGTH * 60).MMSS
-            Me.dgvGoPeA(2, changedRowIndex).Value = changedRowGws.player.ToString
-            Me.dgvGoPeA(5, changedRowIndex).Value = "EQ"
-            Me.dgvGoPeA(6, changedRowIndex).Value = "PS"
+            Me.dgvGoPeA(GoalPenaltyDatagridView.ColGoalTime, changedRowIndex).Value = GameTime.FromSeconds(Session.Current.Settings.PERIOD_NUM * (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) + Session.Current.Settings.OVT_LENGTH * 60).MMSS
+            Me.dgvGoPeA(GoalPenaltyDatagridView.ColScorer, changedRowIndex).Value = changedRowGws.player.ToString
+            Me.dgvGoPeA(GoalPenaltyDatagridView.ColStrength, changedRowIndex).Value = "EQ"
+            Me.dgvGoPeA(GoalPenaltyDatagridView.ColGoalType, changedRowIndex).Value = "PS"
 
-            ' Columns 7 and 18 are filled only while plus/minus entry is shown.
+            ' The first and last on-ice columns are filled only while plus/minus entry is shown.
             If mnuShowPlusMinus.Checked = True Then
-                Me.dgvGoPeA(7, changedRowIndex).Value = changedRowGws.player.ToString
-                Me.dgvGoPeA(18, changedRowIndex).Value = changedRowGws.goalie.ToString
+                Me.dgvGoPeA(GoalPenaltyDatagridView.ColFirstOnIce, changedRowIndex).Value = changedRowGws.player.ToString
+                Me.dgvGoPeA(GoalPenaltyDatagridView.ColLastOnIce, changedRowIndex).Value = changedRowGws.goalie.ToString
             End If
 
             tabBottom.SelectedTab = tabSummary
@@ -113,7 +113,7 @@ Partial Public Class Form1
             Dim changedRowGws = scoredGuest(scoredHome.Count)
             'find empty row
             For i = 0 To Me.dgvGoPeB.RowCount - 1
-                If IsNothing(dgvGoPeB(1, i).Value) OrElse String.IsNullOrEmpty(dgvGoPeB(1, i).Value.ToString) Then
+                If IsNothing(dgvGoPeB(GoalPenaltyDatagridView.ColGoalTime, i).Value) OrElse String.IsNullOrEmpty(dgvGoPeB(GoalPenaltyDatagridView.ColGoalTime, i).Value.ToString) Then
                     changedRowIndex = i
                     Exit For
                 End If
@@ -125,14 +125,14 @@ Partial Public Class Form1
             End If
 
 
-            Me.dgvGoPeB(1, changedRowIndex).Value = GameTime.FromSeconds(Session.Current.Settings.PERIOD_NUM * (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) + Session.Current.Settings.OVT_LENGTH * 60).MMSS
-            Me.dgvGoPeB(2, changedRowIndex).Value = changedRowGws.player.ToString
-            Me.dgvGoPeB(5, changedRowIndex).Value = "EQ"
-            Me.dgvGoPeB(6, changedRowIndex).Value = "PS"
+            Me.dgvGoPeB(GoalPenaltyDatagridView.ColGoalTime, changedRowIndex).Value = GameTime.FromSeconds(Session.Current.Settings.PERIOD_NUM * (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) + Session.Current.Settings.OVT_LENGTH * 60).MMSS
+            Me.dgvGoPeB(GoalPenaltyDatagridView.ColScorer, changedRowIndex).Value = changedRowGws.player.ToString
+            Me.dgvGoPeB(GoalPenaltyDatagridView.ColStrength, changedRowIndex).Value = "EQ"
+            Me.dgvGoPeB(GoalPenaltyDatagridView.ColGoalType, changedRowIndex).Value = "PS"
 
             If mnuShowPlusMinus.Checked = True Then
-                Me.dgvGoPeB(7, changedRowIndex).Value = changedRowGws.player.ToString
-                Me.dgvGoPeB(18, changedRowIndex).Value = changedRowGws.goalie.ToString
+                Me.dgvGoPeB(GoalPenaltyDatagridView.ColFirstOnIce, changedRowIndex).Value = changedRowGws.player.ToString
+                Me.dgvGoPeB(GoalPenaltyDatagridView.ColLastOnIce, changedRowIndex).Value = changedRowGws.goalie.ToString
             End If
 
             tabBottom.SelectedTab = tabSummary

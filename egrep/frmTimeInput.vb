@@ -268,21 +268,21 @@ Public Class frmTimeInput
     Private Sub OKPressed()
         Select Case Session.Current.Settings.VAR_SOURCE_GRID
             Case "dgvGoPeA"
-                ' For column 21 the same value is also written to column 25 of that row.
+                ' A penalty-time value is also written to the penalty-start cell of that row.
                 Form1.dgvGoPeA.Item(Session.Current.Settings.VAR_CURRENT_CELL_X, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = txtAbsUp.Text
-                If Session.Current.Settings.VAR_CURRENT_CELL_X = 21 Then Form1.dgvGoPeA.Item(25, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = txtAbsUp.Text
+                If Session.Current.Settings.VAR_CURRENT_CELL_X = GoalPenaltyDatagridView.ColPenaltyTime Then Form1.dgvGoPeA.Item(GoalPenaltyDatagridView.ColPenaltyStart, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = txtAbsUp.Text
                 Form1.dgvGoPeA.RefreshEdit()
             Case "dgvGoPeB"
                 Form1.dgvGoPeB.Item(Session.Current.Settings.VAR_CURRENT_CELL_X, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = txtAbsUp.Text
-                If Session.Current.Settings.VAR_CURRENT_CELL_X = 21 Then Form1.dgvGoPeB.Item(25, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = txtAbsUp.Text
+                If Session.Current.Settings.VAR_CURRENT_CELL_X = GoalPenaltyDatagridView.ColPenaltyTime Then Form1.dgvGoPeB.Item(GoalPenaltyDatagridView.ColPenaltyStart, Session.Current.Settings.VAR_CURRENT_CELL_Y).Value = txtAbsUp.Text
                 Form1.dgvGoPeB.RefreshEdit()
             Case "liveTime"
                 Form1.txtLiveTime.Text = txtAbsUp.Text
 
         End Select
-        ' Every source except a column 26 cell also updates the live time field, so the "liveTime"
-        ' source is written twice.
-        If Session.Current.Settings.VAR_CURRENT_CELL_X <> 26 Then Form1.txtLiveTime.Text = txtAbsUp.Text
+        ' Every source except a penalty-end cell also updates the live time field, so the
+        ' "liveTime" source is written twice.
+        If Session.Current.Settings.VAR_CURRENT_CELL_X <> GoalPenaltyDatagridView.ColPenaltyEnd Then Form1.txtLiveTime.Text = txtAbsUp.Text
 
 
         Me.Close()
@@ -333,8 +333,8 @@ Public Class frmTimeInput
     End Sub
 
     Private Sub DoAutoFill()
-        ' Only column 26 cells are filled; the cells at X-1, X-2 and X-3 of the same row are read.
-        If Not Session.Current.Settings.VAR_CURRENT_CELL_X = 26 Then Exit Sub
+        ' Only penalty-end cells are filled; the cells at X-1, X-2 and X-3 of the same row are read.
+        If Not Session.Current.Settings.VAR_CURRENT_CELL_X = GoalPenaltyDatagridView.ColPenaltyEnd Then Exit Sub
 
         ' wenn live time gelesen wird, dann letzten livetime wert nehmen 
         Dim latestGameSeconds As Object = Form1.getSecFromTimeAbs(Form1.getHighestGametimeValue)
