@@ -413,7 +413,7 @@ Public Class frmTimeInput
 
     Private Sub DoAutoFillLiveTime()
         ' Writes the last live time to any column of the target grid; for the "liveTime" source
-        ' nothing is written but the form still hides.
+        ' nothing is written but the form still closes.
         Dim time As String = clsFormula.sec2mmss(Session.Current.Settings.SETT_LAST_LIVETIME_SEK)
 
         Select Case Session.Current.Settings.VAR_SOURCE_GRID
