@@ -43,9 +43,9 @@ Partial Public Class Form1
             ' Clear runs before Deserialize, so if the XML fails to parse, the session list is
             ' left empty while the grid still shows the old rows.
             Dim reader As XmlSerializer = New XmlSerializer(GetType(List(Of clsSinglePlayer)))
-            Dim Rstream As StringReader = New StringReader(xmlstring)
+            Dim xmlStringReader As StringReader = New StringReader(xmlstring)
             Session.Current.Data.Gamereport.playersHome.Clear()
-            Session.Current.Data.Gamereport.playersHome.AddRange(CType(reader.Deserialize(Rstream), List(Of clsSinglePlayer)))
+            Session.Current.Data.Gamereport.playersHome.AddRange(CType(reader.Deserialize(xmlStringReader), List(Of clsSinglePlayer)))
 
             ' The grid is rebuilt from the session list, so the rows match the list exactly.
             dgvTeamA.Rows.Clear()
@@ -63,9 +63,9 @@ Partial Public Class Form1
             End If
 
             Dim reader As XmlSerializer = New XmlSerializer(GetType(List(Of clsSinglePlayer)))
-            Dim Rstream As StringReader = New StringReader(xmlstring)
+            Dim xmlStringReader As StringReader = New StringReader(xmlstring)
             Session.Current.Data.Gamereport.playersAway.Clear()
-            Session.Current.Data.Gamereport.playersAway.AddRange(CType(reader.Deserialize(Rstream), List(Of clsSinglePlayer)))
+            Session.Current.Data.Gamereport.playersAway.AddRange(CType(reader.Deserialize(xmlStringReader), List(Of clsSinglePlayer)))
 
             dgvTeamB.Rows.Clear()
             For Each nextPlayer As clsSinglePlayer In Session.Current.Data.Gamereport.playersAway

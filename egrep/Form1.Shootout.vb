@@ -150,11 +150,11 @@ Partial Public Class Form1
     Private Sub tabBottom_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tabBottom.SelectedIndexChanged
 
         If tabBottom.SelectedIndex = 1 Then
-            Dim refs = GameOfficialArea.GetGameOfficials.Where(Function(x) x.functionName = "REF1" AndAlso Not String.IsNullOrEmpty(x.personName)).FirstOrDefault
+            Dim referee = GameOfficialArea.GetGameOfficials.Where(Function(x) x.functionName = "REF1" AndAlso Not String.IsNullOrEmpty(x.personName)).FirstOrDefault
 
             ' The officials dialog opens on tab 1 only when no REF1 name is filled and no dialog
             ' instance is held in officialsOverlay.
-            If refs Is Nothing AndAlso officialsOverlay Is Nothing Then
+            If referee Is Nothing AndAlso officialsOverlay Is Nothing Then
 
                 If officialsOverlay Is Nothing Then
                     officialsOverlay = New ui.GameOfficialTable

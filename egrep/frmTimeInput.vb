@@ -86,7 +86,7 @@ Public Class frmTimeInput
     ''' it.
     ''' </summary>
     Private Sub InversePeriodCellValue(up2down As Boolean)
-        Dim anpfiff As Integer
+        Dim oppositeClockSeconds As Integer
         Dim absoluteSeconds As Integer
         Dim time As String = ""
 
@@ -126,7 +126,7 @@ Public Class frmTimeInput
             Case False
                 ' Count-down: period length 20:00, period 2, remaining 05:00 gives 15:00 counted
                 ' up and 35:00 absolute (2400 - 300 seconds).
-                anpfiff = Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC - Form1.getSecFromTimeAbs(time)
+                oppositeClockSeconds = Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC - Form1.getSecFromTimeAbs(time)
                 If period < 10 Then absoluteSeconds = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * period - Form1.getSecFromTimeAbs(time)
                 ' Overtime adds no PERIOD_LENGTH_ADDSEC; OT-2 and OT-3 have no formula here and
                 ' keep absoluteSeconds at 0.
@@ -134,13 +134,13 @@ Public Class frmTimeInput
             Case True
                 ' Count-up: period 3, 12:30 elapsed, 20 minute periods gives 52:30 absolute (2400
                 ' + 750) and 07:30 remaining.
-                anpfiff = Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC - Form1.getSecFromTimeAbs(time)
+                oppositeClockSeconds = Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC - Form1.getSecFromTimeAbs(time)
                 If period < 10 Then absoluteSeconds = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * (period - 1) + Form1.getSecFromTimeAbs(time)
                 If period = 11 Then absoluteSeconds = (Session.Current.Settings.PERIOD_LENGTH * 60 + Session.Current.Settings.PERIOD_LENGTH_ADDSEC) * Session.Current.Settings.PERIOD_NUM + Form1.getSecFromTimeAbs(time)
         End Select
 
         txtAbsUp.Text = GameTime.SecToMMSS(absoluteSeconds, "")
-        time = GameTime.SecToMMSS(anpfiff, "")
+        time = GameTime.SecToMMSS(oppositeClockSeconds, "")
         ' Only the opposite box is written, so the text being typed is never replaced.
         Select Case up2down
             Case False
