@@ -409,7 +409,7 @@ namespace e_grep.ui.Controls.Summary
 			if(data == null)
                 return;
 
-			var liste1 = new List<string> { string.Format("Imported {0} action(s) from EGA @ {1}", liste.Count, DateTime.Now.ToString("dd.MM.yyyy HH:mm:ss")), "-------------------------------------------------" };
+			var importLog = new List<string> { string.Format("Imported {0} action(s) from EGA @ {1}", liste.Count, DateTime.Now.ToString("dd.MM.yyyy HH:mm:ss")), "-------------------------------------------------" };
 
 			var homeGkPrim = data.HomePlayers.FirstOrDefault(p => p.positionAsString == "G" && p.LineupLine == 1 && p.JerseyNumberInt > 0);
 			var homeGkSec = data.HomePlayers.FirstOrDefault(p => p.positionAsString == "G" && p.LineupLine == 2 && p.JerseyNumberInt > 0);
@@ -423,8 +423,8 @@ namespace e_grep.ui.Controls.Summary
                 if (entry.GetType() == typeof(EvsaRen.ShotAction) && (entry.ActionSubType == "GOAL!" || entry.ActionSubType == "GOAL"))
                 {
                     if (entry.Team == EvsaRen.TeamSide.AWAY)
-                        liste1.Add(string.Format("{0}/{1}:GOAL scored by #{2} from team {3}.", entry.Period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.AwayTeam.teamName));
-                    else liste1.Add(string.Format("{0}/{1}:GOAL scored by #{2} from team {3}.", entry.Period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.HomeTeam.teamName));
+                        importLog.Add(string.Format("{0}/{1}:GOAL scored by #{2} from team {3}.", entry.Period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.AwayTeam.teamName));
+                    else importLog.Add(string.Format("{0}/{1}:GOAL scored by #{2} from team {3}.", entry.Period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.HomeTeam.teamName));
                 }
                 else if (entry.GetType() == typeof(EvsaRen.ShotAction) && entry.ActionSubType == "SAVE")
                 {
@@ -465,7 +465,7 @@ namespace e_grep.ui.Controls.Summary
                             // no keeper is recorded at all.
                             gk = "EMERGENCY"; newCol = 2;
                         }
-						liste1.Add(string.Format("{0}/{1}:SHOT SAVE taken by #{2} from team {3}, saved by {4}.", period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.AwayTeam.teamName, gk));
+						importLog.Add(string.Format("{0}/{1}:SHOT SAVE taken by #{2} from team {3}, saved by {4}.", period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.AwayTeam.teamName, gk));
 					}
 
                     if (entry.Team == EvsaRen.TeamSide.HOME)
@@ -482,7 +482,7 @@ namespace e_grep.ui.Controls.Summary
                             gk = "#" + awayGkSec.playerJerseyNr + " " + awayGkSec.lastName + " " + awayGkSec.firstName + " [SECONDARY]";
                         }
                         else { newCol = 5; gk = "EMERGENCY"; }
-						liste1.Add(string.Format("{0}/{1}:SHOT SAVE taken by #{2} from team {3}, saved by {4}.", period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.HomeTeam.teamName, gk));
+						importLog.Add(string.Format("{0}/{1}:SHOT SAVE taken by #{2} from team {3}, saved by {4}.", period, entry.GametimeMMSS, entry.PlayerNr, Session.Current.Data.Gamereport.HomeTeam.teamName, gk));
 					}
 
                     var currentValue = Convert.ToInt32(dgvSaves[newCol, newRow].Value.ToString());
@@ -490,8 +490,8 @@ namespace e_grep.ui.Controls.Summary
                 }
                 else if (entry.GetType() == typeof(EvsaRen.FaceoffAction))
                 {
-                    if (entry.Team == EvsaRen.TeamSide.HOME) liste1.Add(string.Format("{0}/{1}:FACEOFF #{2} vs. #{3}, won by {4}", entry.Period, entry.GametimeMMSS, entry.PlayerNr, entry.OpponentPlayerNr, Session.Current.Data.Gamereport.HomeTeam.teamName));
-                    else liste1.Add(string.Format("{0}/{1}:FACEOFF #{2} vs. #{3}, won by {4}", entry.Period, entry.GametimeMMSS, entry.PlayerNr, entry.OpponentPlayerNr, Session.Current.Data.Gamereport.AwayTeam.teamName));
+                    if (entry.Team == EvsaRen.TeamSide.HOME) importLog.Add(string.Format("{0}/{1}:FACEOFF #{2} vs. #{3}, won by {4}", entry.Period, entry.GametimeMMSS, entry.PlayerNr, entry.OpponentPlayerNr, Session.Current.Data.Gamereport.HomeTeam.teamName));
+                    else importLog.Add(string.Format("{0}/{1}:FACEOFF #{2} vs. #{3}, won by {4}", entry.Period, entry.GametimeMMSS, entry.PlayerNr, entry.OpponentPlayerNr, Session.Current.Data.Gamereport.AwayTeam.teamName));
                 }
             }
 
@@ -508,7 +508,7 @@ namespace e_grep.ui.Controls.Summary
 
             // The log list goes to the subscriber. Its first two entries are a header and a
             // separator line.
-            RaiseImportSavesFromEga(liste1);
+            RaiseImportSavesFromEga(importLog);
         }
         #endregion
 
@@ -591,12 +591,12 @@ namespace e_grep.ui.Controls.Summary
             for (int row = 0; row < 6; row++)
                 dgvGameSummary[column, row].Value = "0:0";
 
-            var dict = goals
+            var rowTotals = goals
                 .Select(g => new { Period = settings.GetPeriodFromGametime((GameTime)g.gametime), IsHome = g.scoredByHomeTeam })
                 .GroupBy(g => g.Period)
                 .Select(g => new { Row = GetRowForPeriod(g.Key), HomeCount = g.Count(goal => goal.IsHome), AwayCount = g.Count(goal => !goal.IsHome) });
 
-            foreach (var row in dict)
+            foreach (var row in rowTotals)
             {
                 dgvGameSummary[column, row.Row].Value = string.Format("{0}:{1}", row.HomeCount, row.AwayCount);
             }
@@ -615,19 +615,19 @@ namespace e_grep.ui.Controls.Summary
             for (int row = 0; row < 6; row++)
                 dgvGameSummary[3, row].Value = "0:0";
 
-            var dict = penalties
+            var rowTotals = penalties
                 .Select(g => new { Period = settings.GetPeriodFromGametime((GameTime)g.gametime), IsHome = g.isHomeTeam, Minutes = g.penaltyLengthSeconds / 60 })
                 .GroupBy(g => g.Period)
                 .Select(g => new { Row = GetRowForPeriod(g.Key), HomeCount = g.Where(pen => pen.IsHome).Sum(p => p.Minutes), AwayCount = g.Where(pen => !pen.IsHome).Sum(p => p.Minutes) });
 
-            foreach (var row in dict)
+            foreach (var row in rowTotals)
             {
                 dgvGameSummary[3, row.Row].Value = string.Format("{0}:{1}", row.HomeCount, row.AwayCount);
             }
 
-            // The total is the sum of the per-period sums; the dict query is evaluated again here.
-            var homeCount = dict.Sum(p => p.HomeCount);
-            var awayCount = dict.Sum(p => p.AwayCount);
+            // The total is the sum of the per-period sums; the rowTotals query is evaluated again here.
+            var homeCount = rowTotals.Sum(p => p.HomeCount);
+            var awayCount = rowTotals.Sum(p => p.AwayCount);
             dgvGameSummary[3, 6].Value = string.Format("{0}:{1}", homeCount,awayCount); // write total hits
         }
 
@@ -647,7 +647,7 @@ namespace e_grep.ui.Controls.Summary
             var gkChanges = GetGKChanges();
             var settings = Session.Current.Settings;
 
-            int initialPeriod = 0;
+            int filledRows = 0;
             string lastHomeGk = null;
             string lastAwayGk = null;
 
@@ -664,16 +664,16 @@ namespace e_grep.ui.Controls.Summary
                 // This walk is driven by grid rows, not period numbers. Rows 0-3 are periods 1-4,
                 // row 4 is overtime and row 5 is the shootout. Each index of periodHomeGkList and
                 // periodAwayGkList ends up holding the set of keepers for that row.
-                var currentPeriod = GetRowForPeriod(settings.GetPeriodFromGametime(gkChange.gametime));
+                var changeRow = GetRowForPeriod(settings.GetPeriodFromGametime(gkChange.gametime));
 
                 // period change
-                if (currentPeriod != initialPeriod)
+                if (changeRow != filledRows)
                 {
                     // Each row that is passed over is closed with the set built so far. The next
                     // row starts with the keeper still on ice, because a keeper who plays through
                     // a period break also played in the new period. Example: changes only in rows
                     // 0 and 2 close row 0, then carry the last keeper through row 1 into row 2.
-                    while (initialPeriod < currentPeriod)
+                    while (filledRows < changeRow)
                     {
                         periodHomeGkList.Add(resultHomeGkList);
                         periodAwayGkList.Add(resultAwayGkList);
@@ -686,7 +686,7 @@ namespace e_grep.ui.Controls.Summary
                         if (lastAwayGk != null)
                             resultAwayGkList.Add(lastAwayGk);
 
-                        initialPeriod++;
+                        filledRows++;
                     }
                 }
 
@@ -699,14 +699,14 @@ namespace e_grep.ui.Controls.Summary
                     {
                         resultHomeGkList.Add(gkChange.jerseyNrHome);
                         
-                        if (initialPeriod > 0 && lastHomeGk != null) // handle special case when the GK change is placed exactly at period change time (make sure, that the GK from prev. period is not automatically assigned to current period)
+                        if (filledRows > 0 && lastHomeGk != null) // handle special case when the GK change is placed exactly at period change time (make sure, that the GK from prev. period is not automatically assigned to current period)
                         {
                             // The second before the change decides. If that second lies in an
                             // earlier period, the change sits exactly on the period start, so the
                             // keeper carried over the break never played in this period and is
                             // removed again.
-                            var prevPeriod = GetRowForPeriod(settings.GetPeriodFromGametime((GameTime)(gkChange.gametime.Seconds - 1)));
-                            if (initialPeriod != prevPeriod)
+                            var prevRow = GetRowForPeriod(settings.GetPeriodFromGametime((GameTime)(gkChange.gametime.Seconds - 1)));
+                            if (filledRows != prevRow)
                                 resultHomeGkList.Remove(lastHomeGk);
                         }
 
@@ -722,10 +722,10 @@ namespace e_grep.ui.Controls.Summary
                     {
                         resultAwayGkList.Add(gkChange.jerseyNrAway);
                         
-                        if (initialPeriod > 0 && lastAwayGk != null) // handle special case when the GK change is placed exactly at period change time (make sure, that the GK from prev. period is not automatically assigned to current period)
+                        if (filledRows > 0 && lastAwayGk != null) // handle special case when the GK change is placed exactly at period change time (make sure, that the GK from prev. period is not automatically assigned to current period)
                         {
-                            var prevPeriod = GetRowForPeriod(settings.GetPeriodFromGametime((GameTime)(gkChange.gametime.Seconds - 1)));
-                            if (initialPeriod != prevPeriod)
+                            var prevRow = GetRowForPeriod(settings.GetPeriodFromGametime((GameTime)(gkChange.gametime.Seconds - 1)));
+                            if (filledRows != prevRow)
                                 resultAwayGkList.Remove(lastAwayGk);
                         }
 
@@ -736,7 +736,7 @@ namespace e_grep.ui.Controls.Summary
             }
 
             // fill up remaining list elements
-            while (initialPeriod < 6)
+            while (filledRows < 6)
             {
                 periodHomeGkList.Add(resultHomeGkList);
                 periodAwayGkList.Add(resultAwayGkList);
@@ -749,7 +749,7 @@ namespace e_grep.ui.Controls.Summary
                 if (lastAwayGk != null)
                     resultAwayGkList.Add(lastAwayGk);
 
-                initialPeriod++;
+                filledRows++;
             }
           
             int offset = 0;
@@ -1190,14 +1190,14 @@ namespace e_grep.ui.Controls.Summary
                 }
             }
 
-            // calc indexers
+            // calc slots
             var data = RaiseFetchRosters();
             // Without a roster subscriber, the computed records are discarded and the grid is not
             // touched.
             if (data == null)
                 return;
 
-            int indexer = 0;
+            int slot = 0;
             var homeGkPrim = data.HomePlayers.FirstOrDefault(p => p.positionAsString == "G" && p.LineupLine == 1 && p.JerseyNumberInt > 0);
             var homeGkSec = data.HomePlayers.FirstOrDefault(p => p.positionAsString == "G" && p.LineupLine == 2 && p.JerseyNumberInt > 0);
             var awayGkPrim = data.AwayPlayers.FirstOrDefault(p => p.positionAsString == "G" && p.LineupLine == 1 && p.JerseyNumberInt > 0);
@@ -1211,29 +1211,29 @@ namespace e_grep.ui.Controls.Summary
                 {
                     if (homeGkPrim != null && gkr.goalKeeper == homeGkPrim.JerseyNumberInt)
                     {
-                        indexer = 0;
+                        slot = 0;
                     }
                     else if (homeGkSec != null && gkr.goalKeeper == homeGkSec.JerseyNumberInt)
                     {
-                        indexer = 1;
+                        slot = 1;
                     }
-                    else indexer = 2;
+                    else slot = 2;
 
-                    if (!recordsHome.ContainsKey(indexer)) recordsHome.Add(indexer, gkr);
+                    if (!recordsHome.ContainsKey(slot)) recordsHome.Add(slot, gkr);
                 }
                 else // GkHome == false
                 {
                     if (awayGkPrim != null && gkr.goalKeeper == awayGkPrim.JerseyNumberInt)
                     {
-                        indexer = 0;
+                        slot = 0;
                     }
                     else if (awayGkSec != null && gkr.goalKeeper == awayGkSec.JerseyNumberInt)
                     {
-                        indexer = 1;
+                        slot = 1;
                     }
-                    else indexer = 2;
+                    else slot = 2;
 
-                    if (!recordsAway.ContainsKey(indexer)) recordsAway.Add(indexer, gkr);
+                    if (!recordsAway.ContainsKey(slot)) recordsAway.Add(slot, gkr);
                 }
             }
             SetGkRecords(recordsHome, recordsAway);
@@ -1506,10 +1506,10 @@ namespace e_grep.ui.Controls.Summary
                 var text = dgvGameSummary[0, rowIndex].Value.ToString(); // this is the period key (1, 2, 3, 4, OT, SO etc)
                 var period = GetPeriodFromGameSummary(text);
                 var gkStatus = CalculateAllGoalkeepersInThisPeriod(period);
-                var periodGrid = "SHOTS ON GOAL PER TEAM" + Environment.NewLine + "PERIOD " + text;
-                var sogGrid = "SHOTS AGAINST";
+                var periodTitle = "SHOTS ON GOAL PER TEAM" + Environment.NewLine + "PERIOD " + text;
+                var shotsAgainstTitle = "SHOTS AGAINST";
 
-                frm.InitializeForm(periodGrid, sogGrid, currentCellValue, 
+                frm.InitializeForm(periodTitle, shotsAgainstTitle, currentCellValue, 
                     new TeamColor(ColorHomeFG, ColorHomeBG), new TeamColor(ColorAwayFG, ColorAwayBG), 
                     gkStatus, GetAllEmptyNetGoalsInPeriod(true, period), GetAllEmptyNetGoalsInPeriod(false, period), period);
                 frm.ShowDialog();
@@ -1685,8 +1685,8 @@ namespace e_grep.ui.Controls.Summary
             var settings = Session.Current.Settings;
             // Goals against a team are those scored by the other team. Empty-net goals are
             // excluded.
-            var dict = RaiseFetchGoalsAndPenalties().Goals.Where(g => g.scoredByHomeTeam == !isHomeTeam && !g.isEmptyNet).ToList();
-            foreach (var goal in dict)
+            var goalsAgainstTeam = RaiseFetchGoalsAndPenalties().Goals.Where(g => g.scoredByHomeTeam == !isHomeTeam && !g.isEmptyNet).ToList();
+            foreach (var goal in goalsAgainstTeam)
             {
                 // This uses the goal's MM:SS text, while the other counters use its seconds value.
                 GameTime gametime = GameTime.FromMMSS(goal.GameTimeMMSS);
@@ -1808,10 +1808,10 @@ namespace e_grep.ui.Controls.Summary
             if (gkcDialogResult == DialogResult.Cancel)
                 return; // user canceled the goalkeeper change form
 
-            var liste = new clsGKchange();
-            liste.gametime = GameTime.FromMMSS(gkcForm.GametimeMMSS);
-            liste.jerseyNrHome = gkcForm.GoalkeeperHome;
-            liste.jerseyNrAway = gkcForm.GoalkeeperAway;
+            var newChange = new clsGKchange();
+            newChange.gametime = GameTime.FromMMSS(gkcForm.GametimeMMSS);
+            newChange.jerseyNrHome = gkcForm.GoalkeeperHome;
+            newChange.jerseyNrAway = gkcForm.GoalkeeperAway;
 
             // The live time follows the wizard's time before the change is stored.
             RaiseChangeLivetime(GameTime.FromMMSS(gkcForm.GametimeMMSS));
@@ -1819,31 +1819,31 @@ namespace e_grep.ui.Controls.Summary
             // The new change is appended to the current grid contents and the whole grid is
             // rewritten.
             var changes = GetGKChanges();
-            changes.Add(liste);
+            changes.Add(newChange);
             SetGkChanges(changes);
 
-            int lastRow = 0;
+            int savesColumn = 0;
             int period = settings.GetPeriodFromGametime(GameTime.FromMMSS(gkcForm.GametimeMMSS));
             int row = GetRowForPeriod(period);
 
             // The outgoing keeper's saves for the change's period go into the saves column for his
-            // role. lastRow holds a column index: 0-2 for home and 3-5 for away.
+            // role. savesColumn holds a column index: 0-2 for home and 3-5 for away.
             if (gkcForm.LastGoalkeeperHome != null && gkcForm.LastGoalkeeperHome.Goalkeeper != null)
             {
-                if (gkcForm.LastGoalkeeperHome.Hierarchy == GoalKeeperHierarchy.PRIMARY) { lastRow = 0; }
-                if (gkcForm.LastGoalkeeperHome.Hierarchy == GoalKeeperHierarchy.SECONDARY) { lastRow = 1; }
-                if (gkcForm.LastGoalkeeperHome.Hierarchy == GoalKeeperHierarchy.EMERGENCY) { lastRow = 2; }
+                if (gkcForm.LastGoalkeeperHome.Hierarchy == GoalKeeperHierarchy.PRIMARY) { savesColumn = 0; }
+                if (gkcForm.LastGoalkeeperHome.Hierarchy == GoalKeeperHierarchy.SECONDARY) { savesColumn = 1; }
+                if (gkcForm.LastGoalkeeperHome.Hierarchy == GoalKeeperHierarchy.EMERGENCY) { savesColumn = 2; }
 
-                dgvSaves[lastRow, row].Value = gkcForm.LastGoalkeeperHome.SavesValue;
+                dgvSaves[savesColumn, row].Value = gkcForm.LastGoalkeeperHome.SavesValue;
             }
 
             if (gkcForm.LastGoalkeeperAway != null && gkcForm.LastGoalkeeperAway.Goalkeeper != null)
             {
-                if (gkcForm.LastGoalkeeperAway.Hierarchy == GoalKeeperHierarchy.PRIMARY) { lastRow = 3; }
-                if (gkcForm.LastGoalkeeperAway.Hierarchy == GoalKeeperHierarchy.SECONDARY) { lastRow = 4; }
-                if (gkcForm.LastGoalkeeperAway.Hierarchy == GoalKeeperHierarchy.EMERGENCY) { lastRow = 5; }
+                if (gkcForm.LastGoalkeeperAway.Hierarchy == GoalKeeperHierarchy.PRIMARY) { savesColumn = 3; }
+                if (gkcForm.LastGoalkeeperAway.Hierarchy == GoalKeeperHierarchy.SECONDARY) { savesColumn = 4; }
+                if (gkcForm.LastGoalkeeperAway.Hierarchy == GoalKeeperHierarchy.EMERGENCY) { savesColumn = 5; }
 
-                dgvSaves[lastRow, row].Value = gkcForm.LastGoalkeeperAway.SavesValue;
+                dgvSaves[savesColumn, row].Value = gkcForm.LastGoalkeeperAway.SavesValue;
             }
 
             // The saves row is repainted and the records are recomputed, so both reflect the new
