@@ -633,8 +633,8 @@ Partial Public Class Form1
 
     Private Sub gspGameSummary_TimeoutChanged(sender As Object, e As EventArgs) Handles gspGameSummary.TimeoutHomeChanged, gspGameSummary.TimeoutAwayChanged
         ' The report's teams follow the timeout boxes at once, as the next save would do.
-        Session.Current.Data.Gamereport.HomeTeam.arrayOfTimeouts = gspGameSummary.WriteTimeoutToGameReport(New List(Of String) From {gspGameSummary.TimeoutHome})
-        Session.Current.Data.Gamereport.AwayTeam.arrayOfTimeouts = gspGameSummary.WriteTimeoutToGameReport(New List(Of String) From {gspGameSummary.TimeoutAway})
+        Session.Current.Data.Gamereport.HomeTeam.arrayOfTimeouts = gspGameSummary.TimeoutsToSeconds(New List(Of String) From {gspGameSummary.TimeoutHome})
+        Session.Current.Data.Gamereport.AwayTeam.arrayOfTimeouts = gspGameSummary.TimeoutsToSeconds(New List(Of String) From {gspGameSummary.TimeoutAway})
     End Sub
 #End Region
 

@@ -185,7 +185,7 @@ namespace e_grep.ui.Controls.Summary
             return changes;
         }
 
-        public int[] WriteTimeoutToGameReport(List<string> timeouts)
+        public int[] TimeoutsToSeconds(List<string> timeouts)
         {
             // Only digits are passed on, so "12:34" becomes "1234". There is one entry per box,
             // including empty boxes.
@@ -197,8 +197,8 @@ namespace e_grep.ui.Controls.Summary
         /// </summary>
         public void SaveShotsOnGoalAndTimeouts(clsTeam homeTeam, clsTeam awayTeam)
         {
-            homeTeam.arrayOfTimeouts = WriteTimeoutToGameReport(new List<string>(){txtTOA.Text, txtTOA2.Text});
-            awayTeam.arrayOfTimeouts = WriteTimeoutToGameReport(new List<string>(){txtTOB.Text, txtTOB2.Text});
+            homeTeam.arrayOfTimeouts = TimeoutsToSeconds(new List<string>(){txtTOA.Text, txtTOA2.Text});
+            awayTeam.arrayOfTimeouts = TimeoutsToSeconds(new List<string>(){txtTOB.Text, txtTOB2.Text});
 
             // Empty shot cells in rows 0-5 become "0:0" in the grid, so the parsing below sees
             // "home:away" in every row.
