@@ -494,7 +494,7 @@ namespace e_grep.ui
             }
 
             // Both initials are empty when the player is not set or has no first name.
-            string offenderInitial = selectedServedByPlayer != null && !string.IsNullOrEmpty(selectedServedByPlayer.firstName) ? selectedServedByPlayer.firstName.Substring(0, 1) + "." : "";
+            string servedByInitial = selectedServedByPlayer != null && !string.IsNullOrEmpty(selectedServedByPlayer.firstName) ? selectedServedByPlayer.firstName.Substring(0, 1) + "." : "";
             string offendingPlayerInitial = selectedOffendingPlayer != null && !string.IsNullOrEmpty(selectedOffendingPlayer.firstName) ? selectedOffendingPlayer.firstName.Substring(0, 1) + "." : "";
 
             // At least one of the two players must be set, or the team lookups below throw. Every
@@ -511,7 +511,7 @@ namespace e_grep.ui
                 PenaltyLengthInSeconds = penaltySeconds,
                 DisplayString = penaltyDisplayString,
                 ServedByJerseyNumber = selectedServedByPlayer != null ? selectedServedByPlayer.playerJerseyNr : "",
-                ServedByPlayerName = selectedServedByPlayer != null ? selectedServedByPlayer.lastName.ToUpper() + " " + offenderInitial : "",
+                ServedByPlayerName = selectedServedByPlayer != null ? selectedServedByPlayer.lastName.ToUpper() + " " + servedByInitial : "",
                 PenaltyType = selectedPenaltyLength
             };
 
@@ -556,8 +556,8 @@ namespace e_grep.ui
                 dgvNewPenalties.Rows[i].Selected = false;
                 // A true AgainstHomeTeam value gives the home colours. The colours are read from
                 // the header labels, so PrepareWizardForInput must have run first.
-                bool assignedToRight = Convert.ToBoolean(dgvNewPenalties.Rows[i].Cells["AgainstHomeTeam"].Value.ToString());
-                if (assignedToRight)
+                bool isHomeTeamPenalty = Convert.ToBoolean(dgvNewPenalties.Rows[i].Cells["AgainstHomeTeam"].Value.ToString());
+                if (isHomeTeamPenalty)
                 {
                     dgvNewPenalties.Rows[i].DefaultCellStyle.BackColor = lblHomeTeamHeader.BackColor;
                     dgvNewPenalties.Rows[i].DefaultCellStyle.ForeColor = lblHomeTeamHeader.ForeColor;
@@ -854,9 +854,9 @@ namespace e_grep.ui
             PenaltyList = new BindingList<InfoData>(AllPenaltyList.Where(a => !string.IsNullOrEmpty(a.iihf)).ToList());
             // A bench minor preselects the BENCH entry. The entry chosen at add time becomes the
             // reason.
-            int r_index = PenaltyList.IndexOf(AllPenaltyList.Where(a => a.iihf.ToUpper() == "BENCH").FirstOrDefault());
+            int bench_index = PenaltyList.IndexOf(AllPenaltyList.Where(a => a.iihf.ToUpper() == "BENCH").FirstOrDefault());
             lisPenaltyTypes.DataSource = PenaltyList;
-            lisPenaltyTypes.SelectedIndex = r_index;
+            lisPenaltyTypes.SelectedIndex = bench_index;
         }
         #endregion
     }
