@@ -224,7 +224,7 @@ namespace e_grep.ui
             this.btnAutoFillLivetime.Text = "Auto Fill Live Time [F8]";
             this.btnAutoFillLivetime.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText;
             this.btnAutoFillLivetime.UseVisualStyleBackColor = false;
-            this.btnAutoFillLivetime.Click += new System.EventHandler(this.Button1_Click);
+            this.btnAutoFillLivetime.Click += new System.EventHandler(this.btnAutoFillLivetime_Click);
             // 
             // btnAutoFill
             // 

@@ -40,15 +40,15 @@ namespace e_grep.ui
         {
             if (periods == null) periods = new List<PeriodDefinition>();
 
-            var settingsx = Session.Current.Settings;
-            for (var i = 1; i <= settingsx.PERIOD_NUM; i++)
+            var settings = Session.Current.Settings;
+            for (var i = 1; i <= settings.PERIOD_NUM; i++)
                 periods.Add(new PeriodDefinition {
                     PeriodCode=i,
                     DisplayName=i.ToString(),
                     IsOvertime=false
                 });
 
-            if (settingsx.OVT_NUM == 1)
+            if (settings.OVT_NUM == 1)
             {
                 periods.Add(new PeriodDefinition {
                     PeriodCode = 11,
@@ -57,7 +57,7 @@ namespace e_grep.ui
                 });
             }
 
-            if (settingsx.OVT_NUM > 1)
+            if (settings.OVT_NUM > 1)
             {
                 // With more than one overtime, nine overtime entries are offered, OT-1 to OT-9,
                 // with codes 11 to 19.
@@ -91,8 +91,6 @@ namespace e_grep.ui
             // The button appears only when a suggested time exists. Without one, F9 also does
             // nothing, because DoAutoFill returns early.
             this.btnAutoFill.Visible = TimeWizard.AutofillAbsoluteGametime.HasValue;
-
-            var settings = Session.Current.Settings;
 
             var infolist = new List<String>();
             infolist.Add(String.Format("{0} x {1} min", settings.PERIOD_NUM, settings.PERIOD_LENGTH));
@@ -333,7 +331,7 @@ namespace e_grep.ui
             this.txtAbsoluteUp.Text = this.CalcAbsoluteGametimeFromRelativeTime(this.txtRelativeTime.Text);
         }
 
-        private void Button1_Click(object sender, EventArgs e)
+        private void btnAutoFillLivetime_Click(object sender, EventArgs e)
         {
             DoAutoFillLiveTime();
         }
