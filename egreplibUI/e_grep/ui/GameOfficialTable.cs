@@ -55,7 +55,7 @@ namespace e_grep.ui
         /// </summary>
         public static GameOfficialTable ShowOverForm(Form mainForm)
         {
-            GameOfficialTable gof = new GameOfficialTable();
+            GameOfficialTable overlay = new GameOfficialTable();
             int paddingLeftRight = 20;
             if ((mainForm.ClientRectangle.Width  > 1920))
                  paddingLeftRight = (mainForm.ClientRectangle.Width - 1920) / 2;
@@ -64,40 +64,40 @@ namespace e_grep.ui
              if ((mainForm.ClientRectangle.Height > 600))
                  paddingTopBottom = (mainForm.ClientRectangle.Height - 600) / 2;
 
-            gof.pAllControls.Padding = new System.Windows.Forms.Padding(paddingLeftRight, paddingTopBottom, paddingLeftRight, paddingTopBottom);
+            overlay.pAllControls.Padding = new System.Windows.Forms.Padding(paddingLeftRight, paddingTopBottom, paddingLeftRight, paddingTopBottom);
             // The top bar holds the OK button and is hidden by default, so it appears only in this
             // overlay mode.
-            gof.pTop.Visible = true;
+            overlay.pTop.Visible = true;
 
             // Sized before it joins the form, so its window is made at full size: under Mono a late
             // notice of the designer size would shrink it again and leave pAllControls at that size.
-            gof.SetBounds(0, 0, mainForm.ClientRectangle.Width, mainForm.ClientRectangle.Height);
-            mainForm.Controls.Add(gof);
+            overlay.SetBounds(0, 0, mainForm.ClientRectangle.Width, mainForm.ClientRectangle.Height);
+            mainForm.Controls.Add(overlay);
             // Keeps the overlay sized to the client area. The padding is the value computed at
             // opening and is not recalculated on resize.
             EventHandler resize = (sender, e) =>
             {
-                gof.SetBounds(0, 0, mainForm.ClientRectangle.Width, mainForm.ClientRectangle.Height);
-                gof.pAllControls.Padding = new System.Windows.Forms.Padding(paddingLeftRight, paddingTopBottom, paddingLeftRight, paddingTopBottom);
+                overlay.SetBounds(0, 0, mainForm.ClientRectangle.Width, mainForm.ClientRectangle.Height);
+                overlay.pAllControls.Padding = new System.Windows.Forms.Padding(paddingLeftRight, paddingTopBottom, paddingLeftRight, paddingTopBottom);
             };
             mainForm.Resize += resize;
-            gof.Visible = true;
+            overlay.Visible = true;
 
             isAlreadyVisible = true;
-            gof.BringToFront();
-            gof.Focus();
+            overlay.BringToFront();
+            overlay.Focus();
             
             // The resize handler is unhooked before disposing, so the main form keeps no reference
             // to the removed control.
-            gof.Closed += (sender, e) =>
+            overlay.Closed += (sender, e) =>
             {
                 mainForm.Resize -= resize;
-                mainForm.Controls.Remove(gof);
-                gof.Visible = false;
+                mainForm.Controls.Remove(overlay);
+                overlay.Visible = false;
                 isAlreadyVisible = false;
-                gof.Dispose();
+                overlay.Dispose();
             };
-            return gof;
+            return overlay;
         }
         public GameOfficialTable()
         {
@@ -232,7 +232,7 @@ namespace e_grep.ui
             // Fills goffTable row by row across four columns, so 20 entries make the five designer
             // rows. UNUSED pads the home and away staff rows so each starts a new row. Adding or
             // reordering entries shifts every later cell.
-            List<string> firstRow = new List<string>
+            List<string> officialFunctions = new List<string>
             {
                 "REF1", "LINESMAN1", "GOALJUDGE1", "SCOREKEEPER", 
                 "REF2", "LINESMAN2", "GOALJUDGE2", "TIMEKEEPER", 
@@ -243,7 +243,7 @@ namespace e_grep.ui
             };
 
             dateTable.Controls.Clear();
-            List<string> commPerrmitRow = new List<string>
+            List<string> permitFunctions = new List<string>
             {
                 "COMMERCIALPERMITHOME", "COMMERCIALPERMITAWAY"
             };
@@ -262,7 +262,7 @@ namespace e_grep.ui
                 videoGoalJudge.fullPersonName = "";
             }
 
-            foreach (string entry in firstRow)
+            foreach (string entry in officialFunctions)
             {
                 // UNUSED cells get an empty label so the grid keeps its positions.
                 if(entry != "UNUSED")
@@ -309,7 +309,7 @@ namespace e_grep.ui
                 }
             }
 
-            foreach (string entry in commPerrmitRow)
+            foreach (string entry in permitFunctions)
             {
                 if(entry != "UNUSED")
                 {
@@ -381,30 +381,30 @@ namespace e_grep.ui
             else
                 textBox.Modified = false;
             string function = textBox.Tag.ToString();
-            clsGameOfficial go = gameOfficials.Where(g => g.functionName == function).FirstOrDefault();
+            clsGameOfficial official = gameOfficials.Where(g => g.functionName == function).FirstOrDefault();
 
             // The first edit of a function with no official creates one and adds it to the list.
-            if (go == null)
+            if (official == null)
             {
-                go = new clsGameOfficial { functionName = function };
-                gameOfficials.Add(go);
+                official = new clsGameOfficial { functionName = function };
+                gameOfficials.Add(official);
             }
 
-            if (go != null)
+            if (official != null)
             {
                 GameOfficialParser goff_parser = GameOfficialParser.Create();
-                clsGameOfficial additional = goff_parser.ParseGameOfficial(textBox.Text);
+                clsGameOfficial parsed = goff_parser.ParseGameOfficial(textBox.Text);
                 // When parsing yields null, the official keeps its earlier values.
-                if (additional != null)
+                if (parsed != null)
                 {
-                    go.personName = additional.personName;
-                    go.personFirstName = additional.personFirstName;
-                    go.goffNr = additional.goffNr;
-                    go.functionName = function;
+                    official.personName = parsed.personName;
+                    official.personFirstName = parsed.personFirstName;
+                    official.goffNr = parsed.goffNr;
+                    official.functionName = function;
                 }
                 // The box is rewritten in the parser's format, so text that did not parse is
                 // replaced by the stored values.
-                textBox.Text = goff_parser.FormatGameOfficial(go);
+                textBox.Text = goff_parser.FormatGameOfficial(official);
             }
         }
 
