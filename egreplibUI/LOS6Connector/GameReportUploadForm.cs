@@ -67,12 +67,12 @@ namespace LOS6Connector
 	        int awayTeamId = Convert.ToInt32(savedata.AwayTeam.teamid);
 
             var wc = new WebClient();
-            string losConnectionDataRaw_Json = System.IO.File.ReadAllText(System.IO.Path.Combine(Application.StartupPath, "losConnection.dat"));
-            LosConnectionData losConnectionData_Json = JsonConvert.DeserializeObject<LosConnectionData>(losConnectionDataRaw_Json);
+            string losConnectionJson = System.IO.File.ReadAllText(System.IO.Path.Combine(Application.StartupPath, "losConnection.dat"));
+            LosConnectionData losConnectionData = JsonConvert.DeserializeObject<LosConnectionData>(losConnectionJson);
 
 	        try
 	        {
-	            var downloadString = wc.DownloadString(string.Format("{0}/CheckGameOkStatusBeforeUpload?gameId={1}&homeId={2}&awayId={3}", losConnectionData_Json.ApiServerUrlPrefix, _myGameId, homeTeamId, awayTeamId));
+	            var downloadString = wc.DownloadString(string.Format("{0}/CheckGameOkStatusBeforeUpload?gameId={1}&homeId={2}&awayId={3}", losConnectionData.ApiServerUrlPrefix, _myGameId, homeTeamId, awayTeamId));
 	            var egrepUploadPreCheckData = JsonConvert.DeserializeObject<EgrepUploadPreCheckData>(downloadString);
 
 	            // GameIsOk is false when the server does not know the game. If the request throws,
@@ -225,8 +225,8 @@ namespace LOS6Connector
         {
             try
             {
-                string losConnectionDataRaw_Json = System.IO.File.ReadAllText(System.IO.Path.Combine(Application.StartupPath, "losConnection.dat"));
-                LosConnectionData losConnectionData_Json = JsonConvert.DeserializeObject<LosConnectionData>(losConnectionDataRaw_Json);
+                string losConnectionJson = System.IO.File.ReadAllText(System.IO.Path.Combine(Application.StartupPath, "losConnection.dat"));
+                LosConnectionData losConnectionData = JsonConvert.DeserializeObject<LosConnectionData>(losConnectionJson);
 
                 // isHomeTeam is sent as "1" or "0".
                 using (var client = new WebClient())
@@ -238,7 +238,7 @@ namespace LOS6Connector
                         , {"gameId", gameId.ToString() }
                     };
 
-                    byte[] response = client.UploadValues(losConnectionData_Json.ApiServerUrlPrefix + "/SavePlayerRosterForGame", values);
+                    byte[] response = client.UploadValues(losConnectionData.ApiServerUrlPrefix + "/SavePlayerRosterForGame", values);
                     return Encoding.UTF8.GetString(response);
                 }
             }
@@ -259,7 +259,7 @@ namespace LOS6Connector
             )
 		{
             #region item-4 
-            byte[] bxml2;
+            byte[] serializedReport;
             // BinaryFormatter needs CompleteGameReport, and every type it reaches, to be marked
             // [Serializable]. ToArray still works after Close on a MemoryStream.
             using (MemoryStream output = new MemoryStream())
@@ -267,17 +267,17 @@ namespace LOS6Connector
                 BinaryFormatter writer = new BinaryFormatter();
                 writer.Serialize(output, savedata);
                 output.Close();
-                bxml2 = output.ToArray();
+                serializedReport = output.ToArray();
             }
             #endregion
 
             #region item-5
             try
             {
-                string losConnectionDataRaw_Json = System.IO.File.ReadAllText(System.IO.Path.Combine(Application.StartupPath, "losConnection.dat"));
-                LosConnectionData losConnectionData_Json = JsonConvert.DeserializeObject<LosConnectionData>(losConnectionDataRaw_Json);
+                string losConnectionJson = System.IO.File.ReadAllText(System.IO.Path.Combine(Application.StartupPath, "losConnection.dat"));
+                LosConnectionData losConnectionData = JsonConvert.DeserializeObject<LosConnectionData>(losConnectionJson);
                 
-                string url = losConnectionData_Json.ApiServerUrlPrefix + "/DoGameReportUpload";
+                string url = losConnectionData.ApiServerUrlPrefix + "/DoGameReportUpload";
 
                 WebRequest request = WebRequest.Create(url);
                 request.Method = "POST";
@@ -285,11 +285,11 @@ namespace LOS6Connector
                 // The binary payload is URL-encoded twice: first as bytes, then again as a form
                 // value. Example: byte 0x00 becomes "%00", then "%2500". The server sees "%00"
                 // after form decoding.
-                bxml2 = WebUtility.UrlEncodeToBytes(bxml2, 0, bxml2.Length);
-                var bxml2Str = Encoding.UTF8.GetString(bxml2);
+                serializedReport = WebUtility.UrlEncodeToBytes(serializedReport, 0, serializedReport.Length);
+                var serializedReportText = Encoding.UTF8.GetString(serializedReport);
 
-                var encodedBxml2 = WebUtility.UrlEncode(bxml2Str);
-                string formData = string.Format("gameId={0}&serializedData={1}&status={2}&uploadUsername={3}&uploadedFileString={4}&egrepVersion={5}&blueCode={6}&redCode={7}&jsonEnabled=1", savedata.gamedata.gameid, xmlstring, status, user, encodedBxml2, savedata.gamedata.createdBy, this.txtBlueConfirmation.Text, this.txtRedConfirmation.Text);
+                var encodedSerializedReport = WebUtility.UrlEncode(serializedReportText);
+                string formData = string.Format("gameId={0}&serializedData={1}&status={2}&uploadUsername={3}&uploadedFileString={4}&egrepVersion={5}&blueCode={6}&redCode={7}&jsonEnabled=1", savedata.gamedata.gameid, xmlstring, status, user, encodedSerializedReport, savedata.gamedata.createdBy, this.txtBlueConfirmation.Text, this.txtRedConfirmation.Text);
                 byte[] byteArray = Encoding.UTF8.GetBytes(formData);
 
                 // Set the ContentType property of the WebRequest.
