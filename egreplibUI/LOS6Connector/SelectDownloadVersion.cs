@@ -42,14 +42,14 @@ namespace LOS6Connector
         /// <param name="lineupData">
         /// Contains HomeTeam- and Guestteamname and gameinformation.
         /// </param>
-        public void SetValues(LineupData lineupData, string text1, string text2, string infotext)
+        public void SetValues(LineupData lineupData, string regularLineupText, string savedLineupText, string infotext)
         {
             lblHome.Text = lineupData.HomeTeamLongname;    //Set Label - Display hometeamname
             lblAway.Text = lineupData.AwayTeamLongname;    //Set Label - Display guestteamname
             lblInfo.Text = infotext;                       //Set Label - Display info
 
             RadioButton rb = new RadioButton();            //Initialize radiobutton-object
-            rb.Text = text1;                               //Set Name of the radiobutton
+            rb.Text = regularLineupText;                   //Set Name of the radiobutton
             // The getters compare Tag with 0, so the regular button must keep Tag 0 and the saved
             // one any other number.
             rb.Tag = 0;                                    //Set tag of the radiobutton to faster find the right choice later on
@@ -70,7 +70,7 @@ namespace LOS6Connector
             {
                 rb = new RadioButton();                
                 // The weekday name follows the current culture.
-                rb.Text = text2 + Environment.NewLine + lineupData.SavedVersionHomeTimestamp.Value.ToString("dddd dd.MM.yyyy HH:mm:ss");   //show the second following radiobutton with the timestamp of saving
+                rb.Text = savedLineupText + Environment.NewLine + lineupData.SavedVersionHomeTimestamp.Value.ToString("dddd dd.MM.yyyy HH:mm:ss");   //show the second following radiobutton with the timestamp of saving
                 rb.Tag = 1;
                 rb.TextAlign = ContentAlignment.MiddleCenter;
                 rb.AutoSize = false;
@@ -83,7 +83,7 @@ namespace LOS6Connector
 
 
             rb = new RadioButton();
-            rb.Text = text1;
+            rb.Text = regularLineupText;
             rb.Tag = 0;
             rb.TextAlign = ContentAlignment.MiddleCenter;
             rb.AutoSize = false;
@@ -96,7 +96,7 @@ namespace LOS6Connector
             if (lineupData.SavedVersionAwayTimestamp.HasValue)      //Only add the second radiobutton, if a saved lineup exists
             {
                 rb = new RadioButton();
-                rb.Text = text2 + Environment.NewLine + lineupData.SavedVersionAwayTimestamp.Value.ToString("dddd dd.MM.yyyy HH:mm:ss");   //show the second following radiobutton with the timestamp of saving
+                rb.Text = savedLineupText + Environment.NewLine + lineupData.SavedVersionAwayTimestamp.Value.ToString("dddd dd.MM.yyyy HH:mm:ss");   //show the second following radiobutton with the timestamp of saving
                 rb.Tag = 1;
                 rb.TextAlign = ContentAlignment.MiddleCenter;
                 rb.AutoSize = false;
