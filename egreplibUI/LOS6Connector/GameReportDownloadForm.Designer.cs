@@ -121,13 +121,13 @@ namespace LOS6Connector
             txtFilter.Select();
             AcceptButton = btnGetGames;
         }
-        private void button3_Click(object sender, EventArgs e)
+        private void btnCancel_Click(object sender, EventArgs e)
         {
             _isOK = false;
             Close();
         }
 
-        private void button2_Click(object sender, EventArgs e)
+        private void btnGetGames_Click(object sender, EventArgs e)
         {
             string adminModeFilename = Path.Combine(Application.StartupPath, "adminmode.dat");
             bool fileExists = File.Exists(adminModeFilename);
@@ -376,14 +376,14 @@ namespace LOS6Connector
             if (positionId == 8) return "C";
             return "F";
         }
-        private void DisableAllButtons(bool enable = false, Control root = null)
+        private void SetAllButtonsEnabled(bool enabled = false, Control root = null)
         {
             if (root == null) root = this;
             foreach (Button c in root.Controls.OfType<Button>())
-                c.Enabled = enable;
+                c.Enabled = enabled;
             foreach (Control c in root.Controls.OfType<Control>())
             {
-                DisableAllButtons(enable, c);
+                SetAllButtonsEnabled(enabled, c);
             }
         }
 
@@ -392,7 +392,7 @@ namespace LOS6Connector
             try
             {
                 this.Cursor = Cursors.WaitCursor;
-                DisableAllButtons();
+                SetAllButtonsEnabled();
 
                 LOS6WebApi api = new LOS6WebApi(e_grep.Session.Current);
 
@@ -486,7 +486,7 @@ namespace LOS6Connector
             }
             finally
             {
-                DisableAllButtons(true);
+                SetAllButtonsEnabled(true);
                 this.Cursor = Cursors.Default;
             }
         }
@@ -771,7 +771,7 @@ namespace LOS6Connector
             this.btnGetGames.Text = "Get Games";
             this.btnGetGames.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText;
             this.btnGetGames.UseVisualStyleBackColor = true;
-            this.btnGetGames.Click += new System.EventHandler(this.button2_Click);
+            this.btnGetGames.Click += new System.EventHandler(this.btnGetGames_Click);
             // 
             // radioButton4
             // 
@@ -945,7 +945,7 @@ namespace LOS6Connector
             this.btnCancel.Text = "Cancel";
             this.btnCancel.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText;
             this.btnCancel.UseVisualStyleBackColor = true;
-            this.btnCancel.Click += new System.EventHandler(this.button3_Click);
+            this.btnCancel.Click += new System.EventHandler(this.btnCancel_Click);
             // 
             // lblDownloadProgress
             // 
