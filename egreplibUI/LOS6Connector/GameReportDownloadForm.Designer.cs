@@ -161,32 +161,32 @@ namespace LOS6Connector
 
                 if (!fileExists || Control.ModifierKeys == Keys.Shift)
                 {
-                    AskCredentialsForm acfrm = new AskCredentialsForm();
-                    acfrm.SetCredentials(new List<string>()
+                    AskCredentialsForm credentialsForm = new AskCredentialsForm();
+                    credentialsForm.SetCredentials(new List<string>()
                     {
                         e_grep.Session.Current.TempStoreUsername,
                         e_grep.Session.Current.TempStorePassword,
                         e_grep.Session.Current.TempStoreSpecificDate
                     });
-                    acfrm.ShowDialog();
-                    e_grep.Session.Current.TempStoreUsername = acfrm.GetCredentials[0];
-                    e_grep.Session.Current.TempStorePassword = acfrm.GetCredentials[1];
-                    e_grep.Session.Current.TempStoreSpecificDate = acfrm.GetCredentials[2];
+                    credentialsForm.ShowDialog();
+                    e_grep.Session.Current.TempStoreUsername = credentialsForm.GetCredentials[0];
+                    e_grep.Session.Current.TempStorePassword = credentialsForm.GetCredentials[1];
+                    e_grep.Session.Current.TempStoreSpecificDate = credentialsForm.GetCredentials[2];
                 }
 
                 if (e_grep.Session.Current.TempStoreSpecificDate == DateTime.Today.ToString("yyyy-MM-dd"))
                     e_grep.Session.Current.TempStoreSpecificDate = null;
 
-                WebClient clWeb = new WebClient();
-                var clUlr = e_grep.Session.Current.Settings.LOS_WEBSERVICE_URL +
+                WebClient webClient = new WebClient();
+                var leaguesOfAccountUrl = e_grep.Session.Current.Settings.LOS_WEBSERVICE_URL +
                             "/GetLeaguesOfAccount?email=" + HttpUtility.UrlEncode(e_grep.Session.Current.TempStoreUsername) + "&password=" +
                             HttpUtility.UrlEncode(e_grep.Session.Current.TempStorePassword);
                 if (!String.IsNullOrEmpty(e_grep.Session.Current.TempStoreSpecificDate))
-                    clUlr += "&specificDate=" + HttpUtility.UrlEncode(e_grep.Session.Current.TempStoreSpecificDate);
+                    leaguesOfAccountUrl += "&specificDate=" + HttpUtility.UrlEncode(e_grep.Session.Current.TempStoreSpecificDate);
                 List<JToken> adminLeaguesIds;
                 try
                 {
-                    var adminResult = clWeb.DownloadString(clUlr);
+                    var adminResult = webClient.DownloadString(leaguesOfAccountUrl);
                     adminLeaguesIds = JArray.Parse(adminResult).ToList();
                 }
                 catch (Exception ex)
@@ -247,10 +247,10 @@ namespace LOS6Connector
             }
             else
             {
-                egreplibUI.PasswordInputForm inpFrm = new egreplibUI.PasswordInputForm();
-                inpFrm.SetForm("Please enter the league password / Bitte das Liga Passwort eingeben", 600, "");
-                if (inpFrm.ShowDialog() != DialogResult.OK || String.IsNullOrEmpty(inpFrm.Password)) return;
-                pwd = inpFrm.Password;
+                egreplibUI.PasswordInputForm passwordForm = new egreplibUI.PasswordInputForm();
+                passwordForm.SetForm("Please enter the league password / Bitte das Liga Passwort eingeben", 600, "");
+                if (passwordForm.ShowDialog() != DialogResult.OK || String.IsNullOrEmpty(passwordForm.Password)) return;
+                pwd = passwordForm.Password;
                 e_grep.Session.Current.TempStorePassword = pwd;
             }
 
@@ -562,16 +562,16 @@ namespace LOS6Connector
                                 "No gamereport found on server", "Fehler beim download/download error");
                 return;
             }
-            EvsaRen.GameReportForEgrep paramx = JsonConvert.DeserializeObject<EvsaRen.GameReportForEgrep>(result);
-            if (paramx == null)
+            EvsaRen.GameReportForEgrep report = JsonConvert.DeserializeObject<EvsaRen.GameReportForEgrep>(result);
+            if (report == null)
             {
                 return;
             }
 
-            _xml = paramx.XmlData;
-            _gameRuleset = paramx.GameRuleset;
-            _penaltyRuleset = paramx.PenaltyRuleset;
-            _outputFormat = paramx.IsIihfLeague == false ? 2 : 1;
+            _xml = report.XmlData;
+            _gameRuleset = report.GameRuleset;
+            _penaltyRuleset = report.PenaltyRuleset;
+            _outputFormat = report.IsIihfLeague == false ? 2 : 1;
             _isOK = true;
             _directLoad = true;
             Close();
