@@ -55,9 +55,9 @@ namespace e_grep
 				return 400 + 17;
 
 			int _int;
-			bool schreibOK = int.TryParse(time, NumberStyles.AllowLeadingWhite | NumberStyles.AllowTrailingWhite, CultureInfo.CurrentCulture, out _int);
+			bool isNumber = int.TryParse(time, NumberStyles.AllowLeadingWhite | NumberStyles.AllowTrailingWhite, CultureInfo.CurrentCulture, out _int);
 
-			if (schreibOK == false) return 400 + 18;
+			if (isNumber == false) return 400 + 18;
 			return 0;
 		}
 
@@ -84,14 +84,14 @@ namespace e_grep
 			if (servedby == "TO")
 				return 400 + 20;
 
-			int ok;
-			bool schreibOK = int.TryParse(servedby, NumberStyles.AllowLeadingWhite | NumberStyles.AllowTrailingWhite, CultureInfo.CurrentCulture, out ok);
+			int number;
+			bool isNumber = int.TryParse(servedby, NumberStyles.AllowLeadingWhite | NumberStyles.AllowTrailingWhite, CultureInfo.CurrentCulture, out number);
 
-			if (schreibOK == false) return 400 + 21;
-			if (ok > 99) return 400 + 22;
+			if (isNumber == false) return 400 + 21;
+			if (number > 99) return 400 + 22;
 			// The roster holds jersey numbers as strings, so the parsed number is turned back into
 			// a string. This means " 07" matches "7".
-			if (!team.Contains(ok.ToString())) return 400 + 23;
+			if (!team.Contains(number.ToString())) return 400 + 23;
 			return 0;
 		}
 
@@ -108,10 +108,10 @@ namespace e_grep
 				return cellvalue.Trim();
 			}
 
-			int ok;
-			if (int.TryParse(cellvalue, out ok))
+			int number;
+			if (int.TryParse(cellvalue, out number))
 			{
-				return ok.ToString();
+				return number.ToString();
 			}
 
 			return "";
@@ -132,12 +132,12 @@ namespace e_grep
 					return 0;
 			}
 
-			int ok;
-			bool schreibOK = int.TryParse(field, NumberStyles.AllowLeadingWhite | NumberStyles.AllowTrailingWhite, CultureInfo.CurrentCulture, out ok);
+			int number;
+			bool isNumber = int.TryParse(field, NumberStyles.AllowLeadingWhite | NumberStyles.AllowTrailingWhite, CultureInfo.CurrentCulture, out number);
 
-			if (schreibOK == false) return 400 + 24;
-			if (ok > 99) return 400 + 22;
-			if (!team.Contains(ok.ToString())) return 400 + 23;
+			if (isNumber == false) return 400 + 24;
+			if (number > 99) return 400 + 22;
+			if (!team.Contains(number.ToString())) return 400 + 23;
 			return 0;
 		}
 
