@@ -367,11 +367,11 @@ Partial Public Class Form1
             If time <> "" Then
                 If scorer = "" Then
                     AddFinding(where, "scorer missing / Torschütze fehlt")
-                ElseIf IcehockeyHelper.IsValidJerseyNr(scorer, False, team) <> 0 Then
+                ElseIf IcehockeyHelper.JerseyNrErrorCheck(scorer, False, team) <> 0 Then
                     AddFinding(where, "scorer #" & scorer & " not on the roster / nicht im Kader")
                 End If
                 For Each assist As String In {assist1, assist2}
-                    If assist <> "" AndAlso IcehockeyHelper.IsValidJerseyNr(assist, False, team) <> 0 Then AddFinding(where, "assist #" & assist & " not on the roster / nicht im Kader")
+                    If assist <> "" AndAlso IcehockeyHelper.JerseyNrErrorCheck(assist, False, team) <> 0 Then AddFinding(where, "assist #" & assist & " not on the roster / nicht im Kader")
                 Next
             ElseIf scorer <> "" Or assist1 <> "" Or assist2 <> "" Then
                 AddFinding(where, "goal time missing / Torzeit fehlt")

@@ -62,11 +62,11 @@ namespace e_grep
 		}
 
 		/// <summary>
-		/// Only the first reason is checked. reason2 is taken but not looked at.
+		/// Only the offence is checked. reason is taken but not looked at.
 		/// </summary>
-		public static int ReasonErrorcheck(string reason, string reason2)
+		public static int OffenceErrorCheck(string offence, string reason)
 		{
-			if (string.IsNullOrEmpty(reason))
+			if (string.IsNullOrEmpty(offence))
 				return 400 + 19;
 
 			return 0;
@@ -74,7 +74,7 @@ namespace e_grep
 
 		/// <summary>
 		/// An empty served-by is allowed and returns 0. "TO" is rejected with 420, unlike
-		/// IsValidJerseyNr, where TO can pass.
+		/// JerseyNrErrorCheck, where TO can pass.
 		/// </summary>
 		public static int ServedByErrorCheck(string servedby, ArrayList team)
 		{
@@ -121,7 +121,7 @@ namespace e_grep
 		/// An empty field is valid. With withTO set, "TO" in any case passes. Otherwise the field
 		/// must be a number no higher than 99 and must be in the team list.
 		/// </summary>
-		public static int IsValidJerseyNr(string field, bool withTO, ArrayList team)
+		public static int JerseyNrErrorCheck(string field, bool withTO, ArrayList team)
 		{
 			if (string.IsNullOrEmpty(field))
 				return 0;
@@ -183,9 +183,9 @@ namespace e_grep
 			Fehlercode["P07"] = Fehlercode["P07"] == 415 ? 415 : ServedByErrorCheck(felder["P07"], team);
 
 			Fehlercode["P03"] = PenaltyMinutesErrorcheck(felder["P03"]);
-			Fehlercode["P04"] = ReasonErrorcheck(felder["P04"], felder["P08"]);
+			Fehlercode["P04"] = OffenceErrorCheck(felder["P04"], felder["P08"]);
 
-			Fehlercode["P02"] = IsValidJerseyNr(felder["P02"], true, team);
+			Fehlercode["P02"] = JerseyNrErrorCheck(felder["P02"], true, team);
 			Fehlercode["P01"] = GameTimeErrorCheck(felder["P01"]);
 
 			// P08 is never validated.
