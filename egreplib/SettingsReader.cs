@@ -243,18 +243,18 @@ namespace e_grep
 
 
 			// P07 and P08 are always made visible and editable, whatever the file says.
-			var served = settings.GoalkeeperPenaltyColumns.Where(g => g.Name == "P07").FirstOrDefault();
-			if (served != null)
+			var servedByColumn = settings.GoalkeeperPenaltyColumns.Where(g => g.Name == "P07").FirstOrDefault();
+			if (servedByColumn != null)
 			{
-				served.Visible = true;
-				served.Readonly = false;
+				servedByColumn.Visible = true;
+				servedByColumn.Readonly = false;
 			}
 
-			var servedby = settings.GoalkeeperPenaltyColumns.Where(g => g.Name == "P08").FirstOrDefault();
-			if (servedby != null)
+			var reasonColumn = settings.GoalkeeperPenaltyColumns.Where(g => g.Name == "P08").FirstOrDefault();
+			if (reasonColumn != null)
 			{
-				servedby.Visible = true;
-				servedby.Readonly = false;
+				reasonColumn.Visible = true;
+				reasonColumn.Readonly = false;
 			}
 		}
 
