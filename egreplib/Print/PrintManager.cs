@@ -88,11 +88,11 @@ namespace e_grep.Print
             // Replaces the global Engine.Razor on every call, so each report uses a fresh service.
             Engine.Razor = service;
 
-            string t4code = PrepareForEgrep(template);
+            string preparedTemplate = PrepareForEgrep(template);
 
             // The unmodified template text is the cache key, while the prepared text is what gets
             // compiled.
-            var result = Engine.Razor.RunCompile(new LoadedTemplateSource(t4code, TemplatePath(templateName)), template, typeof(PrintModel), model);
+            var result = Engine.Razor.RunCompile(new LoadedTemplateSource(preparedTemplate, TemplatePath(templateName)), template, typeof(PrintModel), model);
             return result;
         }
 
