@@ -13,7 +13,7 @@ namespace e_grep
         public EgrepSettings()
         {
             TeamTableSettings = new List<EgrepTableColumnSetting>();
-            GoalkeeperPenaltyColumns = new List<EgrepTableColumnSetting>();
+            GoalPenaltyColumns = new List<EgrepTableColumnSetting>();
             SETT_BENCH_MINOR_PENALTIES = new List<string>();
         }
 
@@ -92,7 +92,7 @@ namespace e_grep
         public string SETT_LACGRP { get; set; }
         public int SETT_MIN_PLAYERS { get; set; } = 22;
         public List<EgrepTableColumnSetting> TeamTableSettings { get; private set; }
-        public List<EgrepTableColumnSetting> GoalkeeperPenaltyColumns { get; private set; }
+        public List<EgrepTableColumnSetting> GoalPenaltyColumns { get; private set; }
         #endregion
 
         #region Servers

@@ -235,22 +235,22 @@ namespace e_grep
 
 		private void ReadGoalPenaltyTableSettings(EgrepSettings settings)
 		{
-			settings.GoalkeeperPenaltyColumns.Clear();
+			settings.GoalPenaltyColumns.Clear();
 
 			var nodes = XDoc.SelectNodes("//egrep/gopecolumns/column");
 			foreach (XmlNode node in nodes.OfType<XmlNode>())
-				settings.GoalkeeperPenaltyColumns.Add(ReadTableColumn(node));
+				settings.GoalPenaltyColumns.Add(ReadTableColumn(node));
 
 
 			// P07 and P08 are always made visible and editable, whatever the file says.
-			var servedByColumn = settings.GoalkeeperPenaltyColumns.Where(g => g.Name == "P07").FirstOrDefault();
+			var servedByColumn = settings.GoalPenaltyColumns.Where(g => g.Name == "P07").FirstOrDefault();
 			if (servedByColumn != null)
 			{
 				servedByColumn.Visible = true;
 				servedByColumn.Readonly = false;
 			}
 
-			var reasonColumn = settings.GoalkeeperPenaltyColumns.Where(g => g.Name == "P08").FirstOrDefault();
+			var reasonColumn = settings.GoalPenaltyColumns.Where(g => g.Name == "P08").FirstOrDefault();
 			if (reasonColumn != null)
 			{
 				reasonColumn.Visible = true;

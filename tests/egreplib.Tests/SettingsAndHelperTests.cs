@@ -26,7 +26,7 @@ namespace egreplib.Tests
             Assert.Equal(0, s.PERIOD_NUM);
             Assert.Null(s.OUTPUT_DESIGN);
             Assert.Equal(Path.Combine("start", "xml"), s.SETT_LOADSAVE_DIRECTORY);
-            var served = Assert.Single(s.GoalkeeperPenaltyColumns);
+            var served = Assert.Single(s.GoalPenaltyColumns);
             Assert.True(served.Visible && !served.Readonly);
         }
 

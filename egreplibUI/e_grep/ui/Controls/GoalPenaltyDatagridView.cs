@@ -77,7 +77,7 @@ namespace e_grep
                     "Time", "No", "Min", "Offence", "Start", "End", "Served", "Reason"
                 };
 
-                var settings = session?.Settings?.GoalkeeperPenaltyColumns ?? new List<EgrepTableColumnSetting>();
+                var settings = session?.Settings?.GoalPenaltyColumns ?? new List<EgrepTableColumnSetting>();
                 for (int i = 0; i < headers.Length; i++)
                 {
                     var column = new DataGridViewTextBoxColumn
