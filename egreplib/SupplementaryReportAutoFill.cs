@@ -26,21 +26,21 @@ namespace e_grep
             if (homePlayersWithoutLicense.Count() + awayPlayersWithoutLicense.Count() > 0)
             {
 
-                SupplementaryReport template = new SupplementaryReport { ReportName = "GastSpieler", Category = "MISSING_LICENSE", Reason = "" };
+                SupplementaryReport guestPlayerReport = new SupplementaryReport { ReportName = "GastSpieler", Category = "MISSING_LICENSE", Reason = "" };
 
                 // Reuses an existing sheet so repeated runs never add a second "GastSpieler"
                 // entry.
                 if (report.supplementaryReports.Any(s => s.ReportName == "GastSpieler")) // schon ein Zusatzblatt vorhanden
                 {
-                    template = report.supplementaryReports.Where(w => w.ReportName == "GastSpieler").First();
+                    guestPlayerReport = report.supplementaryReports.Where(w => w.ReportName == "GastSpieler").First();
                 }
                 else
                 {
-                    report.supplementaryReports.Add(template);
+                    report.supplementaryReports.Add(guestPlayerReport);
                 }
                 // The list is rebuilt on every run, so players who received a licence in the
                 // meantime drop off the sheet.
-                template.AffectedPersons = new List<AffectedPerson>();
+                guestPlayerReport.AffectedPersons = new List<AffectedPerson>();
                 foreach (clsSinglePlayer pers in homePlayersWithoutLicense)
                 {
                     // dateOfBirth.Value throws when a player without a licence has no birth date.
@@ -52,7 +52,7 @@ namespace e_grep
                         IsHomeTeam = true,
                         LicenseNumber = pers.gameLicenseID
                     };
-                    template.AffectedPersons.Add(person);
+                    guestPlayerReport.AffectedPersons.Add(person);
 
                 }
                 foreach (clsSinglePlayer pers in awayPlayersWithoutLicense)
@@ -65,7 +65,7 @@ namespace e_grep
                         IsHomeTeam = false,
                         LicenseNumber = pers.gameLicenseID
                     };
-                    template.AffectedPersons.Add(person);
+                    guestPlayerReport.AffectedPersons.Add(person);
                 }
                 return true;
             }
