@@ -421,7 +421,7 @@ namespace LOS6Connector
                     // nicht beide null, zwischensave ermöglichen
 
                     SelectDownloadVersion frmSelectLineup = new SelectDownloadVersion();
-                    frmSelectLineup.SetValues(lineupData, _langdata["347"].ToString(), _langdata["348"].ToString(), _langdata["346"].ToString());
+                    frmSelectLineup.SetValues(lineupData, _langdata["347"], _langdata["348"], _langdata["346"]);
                     frmSelectLineup.ShowDialog();
                     homeIsRegular = frmSelectLineup.IsRegularLineupHomeSelected;
                     awayIsRegular = frmSelectLineup.IsRegularLineupAwaySelected;
@@ -466,21 +466,21 @@ namespace LOS6Connector
                 {
 
                 }
-                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorBGred = Convert.ToInt16(homeColor.R);
-                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorBGgreen = Convert.ToInt16(homeColor.G);
-                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorBGblue = Convert.ToInt16(homeColor.B);
+                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorBGred = homeColor.R;
+                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorBGgreen = homeColor.G;
+                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorBGblue = homeColor.B;
                 Color theForeColor = PerceivedBrightness(homeColor) > 130 ? Color.Black : Color.White;
-                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorFGred = Convert.ToInt16(theForeColor.R);
-                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorFGgreen = Convert.ToInt16(theForeColor.G);
-                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorFGblue = Convert.ToInt16(theForeColor.B);
+                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorFGred = theForeColor.R;
+                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorFGgreen = theForeColor.G;
+                e_grep.Session.Current.Data.Gamereport.HomeTeam.colorFGblue = theForeColor.B;
 
-                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorBGred = Convert.ToInt16(awayColor.R);
-                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorBGgreen = Convert.ToInt16(awayColor.G);
-                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorBGblue = Convert.ToInt16(awayColor.B);
+                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorBGred = awayColor.R;
+                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorBGgreen = awayColor.G;
+                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorBGblue = awayColor.B;
                 theForeColor = PerceivedBrightness(awayColor) > 130 ? Color.Black : Color.White;
-                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorFGred = Convert.ToInt16(theForeColor.R);
-                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorFGgreen = Convert.ToInt16(theForeColor.G);
-                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorFGblue = Convert.ToInt16(theForeColor.B);
+                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorFGred = theForeColor.R;
+                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorFGgreen = theForeColor.G;
+                e_grep.Session.Current.Data.Gamereport.AwayTeam.colorFGblue = theForeColor.B;
 
                 Close();
             }
