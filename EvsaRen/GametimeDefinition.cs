@@ -68,9 +68,7 @@ namespace EvsaRen
                 }
             }
             
-            Gametime gt = new Gametime(period, absseconds);
-
-            return gt;
+            return new Gametime(period, absseconds);
         }
 
         public int GetPeriodFromMMSS(string mmss)

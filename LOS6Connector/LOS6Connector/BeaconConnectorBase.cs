@@ -32,9 +32,8 @@ namespace LOS6Connector
             else
             {
                 EventHandler handler = BeaconChanged;
-                BeaconConnectorBase sender = this;
                 if (handler != null)
-                    eventContext.Post(_ => handler(sender, EventArgs.Empty), null);
+                    eventContext.Post(_ => handler(this, EventArgs.Empty), null);
             }
         }
 

@@ -92,8 +92,7 @@ namespace e_grep.Print
 
             // The unmodified template text is the cache key, while the prepared text is what gets
             // compiled.
-            var result = Engine.Razor.RunCompile(new LoadedTemplateSource(preparedTemplate, TemplatePath(templateName)), template, typeof(PrintModel), model);
-            return result;
+            return Engine.Razor.RunCompile(new LoadedTemplateSource(preparedTemplate, TemplatePath(templateName)), template, typeof(PrintModel), model);
         }
 
         static readonly Regex CUT_EGREP = new Regex(@"@\* START EGREP \*@");

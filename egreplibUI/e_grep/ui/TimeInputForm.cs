@@ -368,9 +368,7 @@ namespace e_grep.ui
             var autoFillTimeVar = TimeWizard.AutofillAbsoluteGametime;
             if (!autoFillTimeVar.HasValue) return;
 
-            var autoFillTime = autoFillTimeVar.Value;
-
-            txtAbsoluteUp.Text = autoFillTime.MMSS;
+            txtAbsoluteUp.Text = autoFillTimeVar.Value.MMSS;
             StoreValuesAndClose();
         }
 

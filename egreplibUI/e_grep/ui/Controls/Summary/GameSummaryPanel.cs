@@ -555,9 +555,7 @@ namespace e_grep.ui.Controls.Summary
             // Without a subscriber nothing is recalculated.
             if (args == null)
                 return;
-            var goals = args.Goals;
-            var penalties = args.Penalties;
-            RecalcGameSummary(goals, penalties);
+            RecalcGameSummary(args.Goals, args.Penalties);
         }
 
         private void RecalcGameSummary(List<clsGoal> goals, List<clsPenalty> penalties)
@@ -766,8 +764,7 @@ namespace e_grep.ui.Controls.Summary
 
             // The HashSet holds each jersey once per period, so a keeper who left and came back is
             // still counted once.
-            var returnValue = calcForHome ? periodHomeGkList[offset] : periodAwayGkList[offset];
-            return returnValue;
+            return calcForHome ? periodHomeGkList[offset] : periodAwayGkList[offset];
         }
 
         private GoalkeepersOnIcePerPeriodObject GetGoalkeepersOnIcePerPeriodData(bool calcForHome, int period)
