@@ -322,9 +322,8 @@ namespace LOS6Connector
 
                 return returnStatus;
             }
-            catch (Exception ex)
+            catch (Exception)
             {
-                var errorTitle = ex.Message;
                 return "-3";
             }
             #endregion

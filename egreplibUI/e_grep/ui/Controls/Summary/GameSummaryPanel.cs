@@ -403,7 +403,8 @@ namespace e_grep.ui.Controls.Summary
                 }
             }
 
-			var changes = GetGKChanges();
+			// Only the side effect is used: null cells of the changes grid become "".
+			GetGKChanges();
 			var data = RaiseFetchRosters();
 			// Without a roster subscriber, the import stops here and the grid stays all zeros.
 			if(data == null)
