@@ -170,10 +170,10 @@ namespace e_grep.Print
             if (gamedata.overtimeNum > 0)
             {
                 if (x - gamedata.periodNum * gamedata.periodLengthSec >= 0) /*Wenn x Zeit mit Minuten usw. vom Start größer dann Maximaldaur der 3 Perioden ist, dann wird das erste Tor als OVT1 dargestellt, bei allenanderen Toren jeweils +1*/
-                    period = 11;
+                    period = PERIOD_OVERTIME;
                 for (int i = 12; i <= 98; i++)
                 {
-                    if (x - gamedata.periodNum * gamedata.periodLengthSec >= (gamedata.overtimeLengthSec * (i - 11)))
+                    if (x - gamedata.periodNum * gamedata.periodLengthSec >= (gamedata.overtimeLengthSec * (i - PERIOD_OVERTIME)))
                         period++;
                 }
 
@@ -186,7 +186,7 @@ namespace e_grep.Print
             if (gamedata.overtimeNum < 99 && gamedata.hasGWS)
             {
                 if (x >= gamedata.periodNum * gamedata.periodLengthSec + gamedata.overtimeNum * gamedata.overtimeLengthSec)
-                    period = 99;
+                    period = PERIOD_GWS;
             }
 
             // Every overtime number from 11 to 98 prints as a single "OVT".
