@@ -156,10 +156,9 @@ namespace e_grep.Print
             const int PERIOD_GWS = 99;
 
             int period = 1;
-            int x = gameTimeSeconds;
             for (int i = 1; i <= gamedata.periodNum; i++)
             {
-                if (x >= gamedata.periodLengthSec * i)
+                if (gameTimeSeconds >= gamedata.periodLengthSec * i)
                     period++;
             }
 
@@ -169,11 +168,11 @@ namespace e_grep.Print
 
             if (gamedata.overtimeNum > 0)
             {
-                if (x - gamedata.periodNum * gamedata.periodLengthSec >= 0) /*Wenn x Zeit mit Minuten usw. vom Start größer dann Maximaldaur der 3 Perioden ist, dann wird das erste Tor als OVT1 dargestellt, bei allenanderen Toren jeweils +1*/
+                if (gameTimeSeconds - gamedata.periodNum * gamedata.periodLengthSec >= 0) /*Wenn gameTimeSeconds Zeit mit Minuten usw. vom Start größer dann Maximaldaur der 3 Perioden ist, dann wird das erste Tor als OVT1 dargestellt, bei allenanderen Toren jeweils +1*/
                     period = PERIOD_OVERTIME;
                 for (int i = 12; i <= 98; i++)
                 {
-                    if (x - gamedata.periodNum * gamedata.periodLengthSec >= (gamedata.overtimeLengthSec * (i - PERIOD_OVERTIME)))
+                    if (gameTimeSeconds - gamedata.periodNum * gamedata.periodLengthSec >= (gamedata.overtimeLengthSec * (i - PERIOD_OVERTIME)))
                         period++;
                 }
 
@@ -185,7 +184,7 @@ namespace e_grep.Print
             //wennn eine Gewinnschuss dazukommt,
             if (gamedata.overtimeNum < 99 && gamedata.hasGWS)
             {
-                if (x >= gamedata.periodNum * gamedata.periodLengthSec + gamedata.overtimeNum * gamedata.overtimeLengthSec)
+                if (gameTimeSeconds >= gamedata.periodNum * gamedata.periodLengthSec + gamedata.overtimeNum * gamedata.overtimeLengthSec)
                     period = PERIOD_GWS;
             }
 
