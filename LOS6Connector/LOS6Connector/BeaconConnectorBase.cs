@@ -163,7 +163,7 @@ namespace LOS6Connector
             lock (threadLock)
             {
                 eventContext = SynchronizationContext.Current;
-                stopLoop = false; // a listener that ended by itself left it set (M14)
+                stopLoop = false; // CloseBeaconConnection leaves it set when the listener had already ended
 
                 loopThread = new Thread(Listen);
                 loopThread.Start();
