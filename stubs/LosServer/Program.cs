@@ -448,7 +448,7 @@ namespace LosServer
 
         // ---------- endpoints ----------
 
-        /// <summary>#1: the settings file of the access code, compressed; without one an &lt;egrep&gt; with an empty customer name.</summary>
+        /// <summary>The settings file of the access code, compressed; without one an &lt;egrep&gt; with an empty customer name.</summary>
         public string GetLeagueAccessCodes(string code)
         {
             string dir = Path.Combine(root, "settings");
@@ -461,7 +461,7 @@ namespace LosServer
             return new clsCompressedString(Encoding.UTF8, "HD") { UnCompressed = xml }.Compressed;
         }
 
-        /// <summary>#2: the leagues of the customer (a league with no Customers belongs to all).</summary>
+        /// <summary>The leagues of the customer (a league with no Customers belongs to all).</summary>
         public byte[] GetListOfAllLeagues(string customer)
         {
             var list = Leagues().Leagues
@@ -471,7 +471,7 @@ namespace LosServer
             return Serialize(new LOS6Connector.ListItemsContainer { Liste = list });
         }
 
-        /// <summary>#3: the league ids of an admin account; [] for unknown e-mail or wrong password.</summary>
+        /// <summary>The league ids of an admin account; [] for unknown e-mail or wrong password.</summary>
         public List<int> GetLeaguesOfAccount(string email, string password)
         {
             var a = Leagues().Accounts.FirstOrDefault(x => string.Equals(x.Email, email, StringComparison.OrdinalIgnoreCase) && x.Password == password);
@@ -479,7 +479,7 @@ namespace LosServer
         }
 
         /// <summary>
-        /// #4: the league's games for the date choice, status at most debugStatusLevel; 0 bytes when
+        /// The league's games for the date choice, status at most debugStatusLevel; 0 bytes when
         /// the password is neither the league's nor the master password.
         /// </summary>
         public byte[] GetAllGamesOfLeague(int leagueId, string password, int statusLevel, string option, string specificDate)
@@ -516,7 +516,7 @@ namespace LosServer
             return Serialize(new LOS6Connector.ListItemsContainer { Liste = rows });
         }
 
-        /// <summary>#5: team names and when a roster was saved for each team (SavePlayerRosterForGame).</summary>
+        /// <summary>Team names and when a roster was saved for each team (SavePlayerRosterForGame).</summary>
         public object GetPresavedGameReport(int gameId)
         {
             var g = LoadGame(gameId);
@@ -536,7 +536,7 @@ namespace LosServer
         }
 
         /// <summary>
-        /// #6: the game's report with the ruleset in its game data; a team's saved roster in place of
+        /// The game's report with the ruleset in its game data; a team's saved roster in place of
         /// the regular one when asked; late players added once the game has been downloaded before.
         /// </summary>
         public object GetEmptyGameReport(int gameId, bool homeIsRegular, bool awayIsRegular)
@@ -600,7 +600,7 @@ namespace LosServer
                     roster.Add(p);
         }
 
-        /// <summary>#7: team colours and commercial permits of the game.</summary>
+        /// <summary>Team colours and commercial permits of the game.</summary>
         public object GetAdditionalData(int gameId)
         {
             var g = LoadGame(gameId);
@@ -615,7 +615,7 @@ namespace LosServer
         }
 
         /// <summary>
-        /// #8: the last upload of that status; without one, the latest upload of a later status
+        /// The last upload of that status; without one, the latest upload of a later status
         /// (a live report that has since been completed); none: null (an empty reply).
         /// </summary>
         public object GetGameReport(int gameId, int status)
@@ -633,14 +633,14 @@ namespace LosServer
             return file == null ? null : ReportReply(g, File.ReadAllText(file, Encoding.UTF8));
         }
 
-        /// <summary>#9</summary>
+        /// <summary>The access code of the game; null for an unknown game or one without a code.</summary>
         public object GetGameAccessCode(int gameId)
         {
             var g = LoadGame(gameId);
             return g == null || string.IsNullOrEmpty(g.GameAccessCode) ? null : new LOS6Connector.GameAccessCodeData { GameAccessCode = g.GameAccessCode };
         }
 
-        /// <summary>#10: the add-on actions (shots, saves, faceoffs) recorded for the game.</summary>
+        /// <summary>The add-on actions (shots, saves, faceoffs) recorded for the game.</summary>
         public object GetAddOnActions(int gameId)
         {
             if (LoadGame(gameId) == null) return null;
@@ -648,7 +648,7 @@ namespace LosServer
                    ?? new LOS6Connector.GameReportAddOnDataPackage { actions = new List<LOS6Connector.AddOnAction>() };
         }
 
-        /// <summary>#11: birth dates of the players of every game's rosters (null when unknown).</summary>
+        /// <summary>Birth dates of the players of every game's rosters (null when unknown).</summary>
         public List<PersonBirthdateInfo> GetBirthdates(List<int> ids)
         {
             var known = new Dictionary<int, DateTime?>();
@@ -664,7 +664,7 @@ namespace LosServer
         }
 
         /// <summary>
-        /// #12: whether the game exists with these teams (0 = not given), its status, and the
+        /// Whether the game exists with these teams (0 = not given), its status, and the
         /// overtimes and shootout shots of the last uploaded report.
         /// </summary>
         public LOS6Connector.EgrepUploadPreCheckData CheckGameOkStatus(int gameId, int homeId, int awayId)
@@ -707,7 +707,7 @@ namespace LosServer
         }
 
         /// <summary>
-        /// #13: stores the report under its status. Status 0/1 (pre-game, live) answers "1"; a
+        /// Stores the report under its status. Status 0/1 (pre-game, live) answers "1"; a
         /// completed report (3) answers "3", or "4" when the referee codes match the game's
         /// signatures; with SMS confirmation a code is handed out. "-1" unknown game, "-2" game
         /// final or confirmed (unless calculation ruleset 2), "-4" no readable report.
@@ -769,7 +769,7 @@ namespace LosServer
         }
 
         /// <summary>
-        /// #14: stores a team's roster (XmlSerializer List&lt;clsSinglePlayer&gt;, or a report XML whose
+        /// Stores a team's roster (XmlSerializer List&lt;clsSinglePlayer&gt;, or a report XML whose
         /// players of that side are taken); a later download may pick it as the saved version.
         /// </summary>
         public string SaveRoster(int gameId, bool isHome, string xml)
