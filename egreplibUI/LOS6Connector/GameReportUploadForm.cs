@@ -258,7 +258,7 @@ namespace LOS6Connector
             string blueCode = ""
             )
 		{
-            #region item-4 
+            #region Serialize the report
             byte[] serializedReport;
             // BinaryFormatter needs CompleteGameReport, and every type it reaches, to be marked
             // [Serializable]. ToArray still works after Close on a MemoryStream.
@@ -271,7 +271,7 @@ namespace LOS6Connector
             }
             #endregion
 
-            #region item-5
+            #region Post the upload and read the status
             try
             {
                 string losConnectionJson = System.IO.File.ReadAllText(System.IO.Path.Combine(Application.StartupPath, "losConnection.dat"));
