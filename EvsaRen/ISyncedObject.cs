@@ -4,7 +4,7 @@ using System.ComponentModel;
 namespace EvsaRen
 {
     /// <summary>
-    /// It ensures all object has a inique Id and it also extends the INotifyPropertyChange interface.
+    /// It ensures all object has a unique Id and it also extends the INotifyPropertyChanged interface.
     /// The Guid is the object unique Id
     /// </summary>
     public interface ISyncedObject : INotifyPropertyChanged
