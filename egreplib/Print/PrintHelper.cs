@@ -1,4 +1,5 @@
 using e_grep.Gamereport;
+using e_grep.Timing;
 using System;
 
 namespace e_grep.Print
@@ -147,7 +148,7 @@ namespace e_grep.Print
         }
 
         /// <summary>
-        /// Same period rule as PeriodCalcExtensions, reduced to a printed label: "1".."4", "OVT" or
+        /// The period that PeriodCalcExtensions gives, reduced to a printed label: "1".."4", "OVT" or
         /// "GWS"; any other period gives "".
         /// </summary>
         public static string PeriodAsString(int gameTimeSeconds, clsGamedata gamedata)
@@ -155,38 +156,7 @@ namespace e_grep.Print
             const int PERIOD_OVERTIME = 11;
             const int PERIOD_GWS = 99;
 
-            int period = 1;
-            for (int i = 1; i <= gamedata.periodNum; i++)
-            {
-                if (gameTimeSeconds >= gamedata.periodLengthSec * i)
-                    period++;
-            }
-
-            if (gamedata.overtimeNum == 0 && !gamedata.hasGWS && period > gamedata.periodNum)
-                period = gamedata.periodNum;
-
-
-            if (gamedata.overtimeNum > 0)
-            {
-                if (gameTimeSeconds - gamedata.periodNum * gamedata.periodLengthSec >= 0) /*Wenn gameTimeSeconds Zeit mit Minuten usw. vom Start größer dann Maximaldaur der 3 Perioden ist, dann wird das erste Tor als OVT1 dargestellt, bei allenanderen Toren jeweils +1*/
-                    period = PERIOD_OVERTIME;
-                for (int i = 12; i <= 98; i++)
-                {
-                    if (gameTimeSeconds - gamedata.periodNum * gamedata.periodLengthSec >= (gamedata.overtimeLengthSec * (i - PERIOD_OVERTIME)))
-                        period++;
-                }
-
-                if (!gamedata.hasGWS && period > 10 + gamedata.overtimeNum)
-                    period = 10 + gamedata.overtimeNum;
-
-            }
-
-            //wennn eine Gewinnschuss dazukommt,
-            if (gamedata.overtimeNum < 99 && gamedata.hasGWS)
-            {
-                if (gameTimeSeconds >= gamedata.periodNum * gamedata.periodLengthSec + gamedata.overtimeNum * gamedata.overtimeLengthSec)
-                    period = PERIOD_GWS;
-            }
+            int period = PeriodCalcExtensions.GetPeriodFromGametime(gameTimeSeconds, gamedata.periodNum, gamedata.periodLengthSec, gamedata.overtimeNum, gamedata.overtimeLengthSec, gamedata.hasGWS);
 
             // Every overtime number from 11 to 98 prints as a single "OVT".
             if (period >= PERIOD_OVERTIME && period <= 98)
