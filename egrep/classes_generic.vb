@@ -104,31 +104,8 @@ Namespace talveno
                     Case "BREAK" : Return 0
                 End Select
             End If
-            ' Starts at period 1 and adds one per completed period length. A time exactly on a
-            ' boundary belongs to the next period: with 1200 s periods, 1200 s gives period 2.
-            Dim period As Integer = 1
-            Dim time_sec As Integer = anytime2sec(time)
-            For i As Integer = 1 To periodNum
-                If time_sec >= periodLengthSec * i Then period += 1
-            Next
-            ' With no overtime and no shootout, time past regulation stays in the last regular
-            ' period.
-            If ovtNum = 0 And hasGWS = False And period > periodNum Then period = periodNum
-            If ovtNum > 0 Then
-                ' Overtimes are numbered from 11. With 3 periods of 1200 s and 300 s
-                ' overtimes, 3900 s is 300 s past regulation and gives 12.
-                If time_sec - periodNum * periodLengthSec >= 0 Then period = 11
-                For i As Integer = 12 To 98
-                    If time_sec - periodNum * periodLengthSec >= ovtLengthSec * (i - 11) Then period += 1
-                Next
-                ' Without a shootout, time is capped at the last allowed overtime, 10 +
-                ' ovtNum.
-                If hasGWS = False And period > 10 + ovtNum Then period = 10 + ovtNum
-            End If
-            ' Time at or after the end of all regulation and overtime is the shootout, period
-            ' 99.
-            If ovtNum < 99 And hasGWS = True And time_sec >= periodNum * periodLengthSec + ovtNum * ovtLengthSec Then period = 99
-            Return period
+            ' The same rule as for a game time: PeriodCalcExtensions.GetPeriodFromGametime.
+            Return e_grep.Timing.PeriodCalcExtensions.GetPeriodFromGametime(anytime2sec(time), periodNum, periodLengthSec, ovtNum, ovtLengthSec, hasGWS)
         End Function
 
         Public Shared Function GetHumanReadablePeriod(ByVal period As Integer) As String
