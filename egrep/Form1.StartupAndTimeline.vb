@@ -294,7 +294,7 @@ Partial Public Class Form1
         ElseIf Session.Current.Settings.OVT_NUM < 1 Then
             Me.TimelineBar.OvertimeCount = Session.Current.Settings.OVT_NUM
         Else
-            Session.Current.Settings.OVT_NUM = 1
+            Me.TimelineBar.OvertimeCount = 1
         End If
 
         Me.TimelineBar.OvertimeDurationSeconds = Session.Current.Settings.OVT_LENGTH * 60
@@ -315,9 +315,9 @@ Partial Public Class Form1
     Private Sub PutCurrentLiveTimeOnTimeline(ByVal livetimeStr As String)
         Dim parsedGametime As GameTime
         Dim settings = Session.Current.Settings
-        ' Named phases such as START-2 take the first branch. Numeric clock text, and any input
-        ' while the highest recorded value is BREAK, take the second.
-        If getHighestGametimeValue() <> "BREAK" And IsNumeric(livetimeStr) = False Then
+        ' Named phases such as START-2 take the first branch. Numeric clock text and BREAK take
+        ' the second.
+        If livetimeStr <> "BREAK" And IsNumeric(livetimeStr) = False Then
             parsedGametime = IcehockeyHelper.ConvertMMSS_String_ToGameTime(livetimeStr, Session.Current.Data.Gamereport.gamedata, getHighestGametimeValue())
             ' Reset here because only END-OT sets a non-zero position among the named phases.
             Me.TimelineBar.SecondsInCurrentPart = 0

@@ -159,6 +159,7 @@ Partial Public Module Steps
     ''' <summary>
     ''' "Beginn 2." and "Ende 2." of the live-time menu write their markers: the live time shows
     ''' them, the timeline stands on the second period and its end, the real start is stamped.
+    ''' A break puts the timeline on the highest goal time.
     ''' </summary>
     Public Sub MarkerMovesLiveTimeAndTimeline()
         Dim main As Form1 = Launch("en")
@@ -186,6 +187,14 @@ Partial Public Module Steps
         Assert.Equal(TimelineParts.PeriodEnd, main.TimelineBar.ActivePart)
         Assert.Equal(1, main.TimelineBar.ActivePartNumber)
         Assert.NotEqual("", main.txtE2.Text)
+
+        ' A break keeps the bar at the highest goal time: 27:12 is 432 seconds into the second period.
+        main.dgvGoPeA(1, 0).Value = "2712"
+        main.AusserordentlicheUnterbrechungToolStripMenuItem.PerformClick()
+        Assert.Equal("BREAK", main.txtLiveTime.Text)
+        Assert.Equal(TimelineParts.Period, main.TimelineBar.ActivePart)
+        Assert.Equal(1, main.TimelineBar.ActivePartNumber)
+        Assert.Equal(432, main.TimelineBar.SecondsInCurrentPart)
     End Sub
 
     ''' <summary>
