@@ -97,7 +97,7 @@ Partial Public Class Form1
                 ' leaves the time at 00:00.
                 Dim tbSplit As List(Of String) = txtGameStart.Text.Trim().Split(":"c).ToList()
                 hours = Convert.ToInt32(tbSplit.First().Trim())
-                minutes = Convert.ToInt32(tbSplit.Last().Trim())
+                minutes = If(tbSplit.Count > 1, Convert.ToInt32(tbSplit.Last().Trim()), 0)
             Catch ex As Exception
             End Try
 

@@ -219,7 +219,7 @@ Partial Public Class Form1
                 ' A failed conversion is swallowed. Both parts stay 0 if the hour fails, or only
                 ' the minutes stay 0 if the minutes fail, and that time is still written below.
                 hour = Convert.ToInt32(timeParts.First.Trim)
-                minutes = Convert.ToInt32(timeParts.Last.Trim)
+                minutes = If(timeParts.Count > 1, Convert.ToInt32(timeParts.Last.Trim), 0)
             Catch ex As Exception
             End Try
 
