@@ -107,9 +107,9 @@ Public Class Splash
             Form1.CheckForSupplementaryFile()
             Form1.PrepareForm()
             Form1.Show()
+            btnLaunchEgrep.Visible = False
+            Me.Hide()
         End If
-        btnLaunchEgrep.Visible = False
-        Me.Hide()
     End Sub
 
     Private Sub btnSearchForSettings_Click(sender As Object, e As EventArgs) Handles btnSearchForSettings.Click
@@ -121,8 +121,14 @@ Public Class Splash
             Dim url As String = GetLosWebserviceUrl()
 
             Dim myWebClient As New System.Net.WebClient()
-            Dim webserviceUrl As String = String.Format("{0}/{1}?password={2}", url, "GetLeagueAccessCodes", accessCode)
-            Dim compressed As String = myWebClient.DownloadString(webserviceUrl)
+            Dim webserviceUrl As String = String.Format("{0}/{1}?password={2}", url, "GetLeagueAccessCodes", Uri.EscapeDataString(accessCode))
+            Dim compressed As String
+            Try
+                compressed = myWebClient.DownloadString(webserviceUrl)
+            Catch ex As System.Net.WebException
+                MessageBox.Show("Webservice not reachable / Webservice nicht erreichbar" & vbCrLf & ex.Message, "Hinweis", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Return
+            End Try
 
             Dim c = New HDCryptTools.clsCompressedString(Encoding.UTF8, "HD")
             c.Compressed = compressed

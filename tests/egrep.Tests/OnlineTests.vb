@@ -183,7 +183,8 @@ Partial Public Module Steps
 
     ''' <summary>
     ''' Splash, "search for settings": the access code STANDIN-2026 stores the league's settings file
-    ''' and lists it; a wrong code shows "No settings found" and stores nothing.
+    ''' and lists it; a wrong code shows "No settings found" and stores nothing; with the service
+    ''' down the search says so.
     ''' </summary>
     Public Sub OnlineSettingsSearch()
         Dim server = LosStandIn.Start()
@@ -213,6 +214,15 @@ Partial Public Module Steps
                 Assert.Contains("No settings found", boxes(0))
             End Using
             Assert.Equal(before, splash.lisSelectSettings.Items.Count)
+
+            server.Stop()
+            Using d As New DialogDriver()
+                d.Answer("PasswordInputForm", DialogDriver.Typing("STANDIN-2026"))
+                splash.btnSearchForSettings.PerformClick()
+                Dim boxes = d.Boxes()
+                Assert.Equal(1, boxes.Count)
+                Assert.Contains("Webservice not reachable", boxes(0))
+            End Using
             splash.Close()
         Finally
             server.Stop()
