@@ -286,6 +286,8 @@ Public Class frmLineup
                 spieler = AwayListe.Where(Function(x) x.LineupLine = label.Tag.ToString.Substring(0, 1) And x.Position = label.Tag.ToString.Substring(1)).Select(Function(x) x).FirstOrDefault
             End If
 
+            If Not (If(homeIsSelected, HomeListe, AwayListe)).Any(Function(x) x.Id = Me.lblId.Text) Then Return
+
             ' ab da wird es anders - anstelle die entsprechende Nummer im Grid zu löschen, lösche ich hier die Ziffer in der Aufstellung
             If spieler IsNot Nothing Then
                 ' The occupant keeps its jersey number. Only the line and the roster flags are
@@ -537,6 +539,10 @@ Public Class frmLineup
     ''' integers, so "07" and "7" count as the same number.
     ''' </summary>
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
+        ' Redrawing both teams refreshes IsOnRoster in both lists before they are checked, counted
+        ' and written back.
+        ShowHome()
+        ShowAway()
         ' --- aufstellung nur speichern, wenn keine spielernummer doppelt !!!
         Dim jnLiegtDrin As New List(Of Integer)
         For Each entry As LineupEntry In HomeListe
@@ -563,10 +569,6 @@ Public Class frmLineup
             End If
         Next
 
-        ' Redrawing both teams refreshes IsOnRoster in both lists before they are counted and
-        ' written back.
-        ShowHome()
-        ShowAway()
         ' --- Bestätigungsdialog zeigen
         frmLineupConfirmation.cbxHome.Text = Session.Current.Data.Gamereport.HomeTeam.teamName
         frmLineupConfirmation.cbxAway.Text = Session.Current.Data.Gamereport.AwayTeam.teamName

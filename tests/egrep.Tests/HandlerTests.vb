@@ -68,6 +68,12 @@ Public Class HandlerTests
     End Sub
 
     <Fact>
+    Public Sub Quick_lineup_refuses_a_number_given_twice_in_the_team_not_shown()
+        If ProgramRun.InChild Then Return
+        ProgramRun.RunSteps(NameOf(Steps.QuickLineupRefusesADoubleNumberOfTheTeamNotShown))
+    End Sub
+
+    <Fact>
     Public Sub A_double_press_of_Ctrl_alone_starts_the_clock()
         If ProgramRun.InChild Then Return
         ProgramRun.RunSteps(NameOf(Steps.CtrlDoublePressStartsTheClock))
@@ -442,6 +448,33 @@ Partial Public Module Steps
         ' All home players stand in no line (all were in line 1, which the wizard resets), so they lose their numbers.
         Assert.All(main.dgvTeamA.GetOrderedPlayers(), Sub(p) Assert.Equal("", p.playerJerseyNr))
         Assert.Equal({"30", "4", "9"}, main.dgvTeamB.GetOrderedPlayers().Select(Function(p) p.playerJerseyNr).ToArray())
+    End Sub
+
+    ''' <summary>
+    ''' Quick lineup saved while only the home team was shown: the away goalkeepers share #30, so
+    ''' the save is refused with a message and the wizard stays open.
+    ''' </summary>
+    Public Sub QuickLineupRefusesADoubleNumberOfTheTeamNotShown()
+        Dim main As Form1 = Launch("en")
+        main.SetRoster(False, PlayersXml(Player(201, "30", "Goalie", "Gus", "G", 1), Player(204, "30", "Backup", "Bob", "G", 2)))
+        Dim saveClicked As Boolean = False
+        Using d As New DialogDriver()
+            d.Answer("frmLineup", Function(f)
+                                      If Not saveClicked Then
+                                          saveClicked = True
+                                          DialogDriver.Click(f, "btnSave")
+                                          Return False
+                                      End If
+                                      If d.Boxes().Count = 0 Then Return False
+                                      DialogDriver.Click(f, "btnCancel")
+                                      Return True
+                                  End Function)
+            d.Answer("frmLineupConfirmation", DialogDriver.Clicking("btnSave"))
+            main.QuickLineupToolStripMenuItem.PerformClick()
+            Pump()
+            Assert.Equal({"frmLineup"}, d.Seen.Where(Function(s) Not s.StartsWith("box: ")))
+            Assert.Contains("Invalid multiple assignment for JerseyNo. #30", Assert.Single(d.Boxes()))
+        End Using
     End Sub
 
     ''' <summary>
