@@ -286,7 +286,14 @@ Public Class frmLineup
                 spieler = AwayListe.Where(Function(x) x.LineupLine = label.Tag.ToString.Substring(0, 1) And x.Position = label.Tag.ToString.Substring(1)).Select(Function(x) x).FirstOrDefault
             End If
 
-            If Not (If(homeIsSelected, HomeListe, AwayListe)).Any(Function(x) x.Id = Me.lblId.Text) Then Return
+            Dim selectedEntry As LineupEntry
+            If homeIsSelected = True Then
+                selectedEntry = HomeListe.Where(Function(x) x.Id = Me.lblId.Text).Select(Function(x) x).FirstOrDefault
+            Else
+                selectedEntry = AwayListe.Where(Function(x) x.Id = Me.lblId.Text).Select(Function(x) x).FirstOrDefault
+            End If
+            ' With no player selected, the slot and its occupant stay as they are.
+            If selectedEntry Is Nothing Then Return
 
             ' ab da wird es anders - anstelle die entsprechende Nummer im Grid zu löschen, lösche ich hier die Ziffer in der Aufstellung
             If spieler IsNot Nothing Then
@@ -295,13 +302,6 @@ Public Class frmLineup
                 spieler.LineupLine = 0
                 spieler.IsOnRoster = False
                 spieler.IsStartingPlayer = False
-            End If
-
-            Dim selectedEntry As LineupEntry
-            If homeIsSelected = True Then
-                selectedEntry = HomeListe.Where(Function(x) x.Id = Me.lblId.Text).Select(Function(x) x).FirstOrDefault
-            Else
-                selectedEntry = AwayListe.Where(Function(x) x.Id = Me.lblId.Text).Select(Function(x) x).FirstOrDefault
             End If
 
             If selectedEntry IsNot Nothing Then
