@@ -205,24 +205,22 @@ Partial Public Module Steps
             Assert.Contains("<customername>STANDIN</customername>", c.UnCompressed)
             Assert.Contains("STANDIN-settings.xml", splash.lisSelectSettings.Items.Cast(Of String)())
 
+            ' A search with the code that ends in exactly one message box, which holds the text.
+            Dim searchShowsOneBox = Sub(code As String, message As String)
+                                        Using d As New DialogDriver()
+                                            d.Answer("PasswordInputForm", DialogDriver.Typing(code))
+                                            splash.btnSearchForSettings.PerformClick()
+                                            Dim boxes = d.Boxes()
+                                            Assert.Equal(1, boxes.Count)
+                                            Assert.Contains(message, boxes(0))
+                                        End Using
+                                    End Sub
             Dim before As Integer = splash.lisSelectSettings.Items.Count
-            Using d As New DialogDriver()
-                d.Answer("PasswordInputForm", DialogDriver.Typing("WRONG-CODE"))
-                splash.btnSearchForSettings.PerformClick()
-                Dim boxes = d.Boxes()
-                Assert.Equal(1, boxes.Count)
-                Assert.Contains("No settings found", boxes(0))
-            End Using
+            searchShowsOneBox("WRONG-CODE", "No settings found")
             Assert.Equal(before, splash.lisSelectSettings.Items.Count)
 
             server.Stop()
-            Using d As New DialogDriver()
-                d.Answer("PasswordInputForm", DialogDriver.Typing("STANDIN-2026"))
-                splash.btnSearchForSettings.PerformClick()
-                Dim boxes = d.Boxes()
-                Assert.Equal(1, boxes.Count)
-                Assert.Contains("Webservice not reachable", boxes(0))
-            End Using
+            searchShowsOneBox("STANDIN-2026", "Webservice not reachable")
             splash.Close()
         Finally
             server.Stop()
