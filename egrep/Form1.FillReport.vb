@@ -276,7 +276,7 @@ Partial Public Class Form1
                 Case "END-OVT" : cgr.gamedata.currentGameTime = Gamereport.GameTime.SecToMMSS(cgr.gamedata.periodNum * cgr.gamedata.periodLengthSec + cgr.gamedata.overtimeLengthSec, "")
                 Case "END-GAME" : cgr.gamedata.currentGameTime = Gamereport.GameTime.SecToMMSS(cgr.gamedata.gameEndTimeSeconds, "")
                 Case "BREAK"
-                    cgr.gamedata.currentGameTime = Gamereport.GameTime.SecToMMSS(CInt(getHighestGametimeValue), "")
+                    cgr.gamedata.currentGameTime = Gamereport.GameTime.SecToMMSS(getSecFromTimeAbs(getHighestGametimeValue()), "")
                 Case Else
                     cgr.gamedata.currentGameTime = "0000"
             End Select
@@ -466,7 +466,7 @@ Partial Public Class Form1
         ' Goal times are compared as integers, but the text is returned as entered. Indexes that
         ' cannot be read come back as "" from getDGVvalue. With no larger value, the result stays
         ' "-1".
-        For i As Integer = 0 To dgvGoPeA.RowCount
+        For i As Integer = 0 To Math.Max(dgvGoPeA.RowCount, dgvGoPeB.RowCount)
             If CastInt(getDGVvalue(dgvGoPeA, 1, i)) > CastInt(t) Then
                 t = getDGVvalue(dgvGoPeA, 1, i)
             End If

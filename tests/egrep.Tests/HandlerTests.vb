@@ -201,6 +201,15 @@ Partial Public Module Steps
         Assert.Equal(TimelineParts.Period, main.TimelineBar.ActivePart)
         Assert.Equal(1, main.TimelineBar.ActivePartNumber)
         Assert.Equal(432, main.TimelineBar.SecondsInCurrentPart)
+
+        ' An away goal at 28:50, in a row past the home team's rows, is the highest time; the report
+        ' stores it as the current game time of the break.
+        While main.dgvGoPeB.RowCount < main.dgvGoPeA.RowCount + 3
+            main.dgvGoPeB.Rows.Add()
+        End While
+        main.dgvGoPeB(1, main.dgvGoPeB.RowCount - 2).Value = "2850"
+        HandlerUi.InvokePrivate(main, "FillGamereport")
+        Assert.Equal("2850", Session.Current.Data.Gamereport.gamedata.currentGameTime)
     End Sub
 
     ''' <summary>
