@@ -40,12 +40,13 @@ Partial Public Class Form1
                 xmlstring = compressor.UnCompressed
             End If
 
-            ' Clear runs before Deserialize, so if the XML fails to parse, the session list is
-            ' left empty while the grid still shows the old rows.
+            ' Deserialize runs before Clear, so XML that fails to parse leaves the session list
+            ' and the grid as they were.
             Dim reader As XmlSerializer = New XmlSerializer(GetType(List(Of clsSinglePlayer)))
             Dim xmlStringReader As StringReader = New StringReader(xmlstring)
+            Dim players As List(Of clsSinglePlayer) = CType(reader.Deserialize(xmlStringReader), List(Of clsSinglePlayer))
             Session.Current.Data.Gamereport.playersHome.Clear()
-            Session.Current.Data.Gamereport.playersHome.AddRange(CType(reader.Deserialize(xmlStringReader), List(Of clsSinglePlayer)))
+            Session.Current.Data.Gamereport.playersHome.AddRange(players)
 
             ' The grid is rebuilt from the session list, so the rows match the list exactly.
             dgvTeamA.Rows.Clear()
@@ -64,8 +65,9 @@ Partial Public Class Form1
 
             Dim reader As XmlSerializer = New XmlSerializer(GetType(List(Of clsSinglePlayer)))
             Dim xmlStringReader As StringReader = New StringReader(xmlstring)
+            Dim players As List(Of clsSinglePlayer) = CType(reader.Deserialize(xmlStringReader), List(Of clsSinglePlayer))
             Session.Current.Data.Gamereport.playersAway.Clear()
-            Session.Current.Data.Gamereport.playersAway.AddRange(CType(reader.Deserialize(xmlStringReader), List(Of clsSinglePlayer)))
+            Session.Current.Data.Gamereport.playersAway.AddRange(players)
 
             dgvTeamB.Rows.Clear()
             For Each nextPlayer As clsSinglePlayer In Session.Current.Data.Gamereport.playersAway

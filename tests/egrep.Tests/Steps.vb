@@ -279,6 +279,10 @@ Public Module Steps
         Assert.Equal(3, main.dgvTeamB.RowCount)
         Assert.Equal("17", Cell(main.dgvTeamB, 0, 2))
         Assert.Equal(imported.Count, Session.Current.Data.Gamereport.playersAway.Count)
+
+        ' Text that is not a roster is refused and leaves the team's players as they were.
+        Assert.ThrowsAny(Of InvalidOperationException)(Sub() main.SetRoster(False, "<ArrayOfClsSinglePlayer>"))
+        Assert.Equal(imported.Count, Session.Current.Data.Gamereport.playersAway.Count)
     End Sub
 
     ''' <summary>The quick settings chosen are written when the program closes.</summary>
