@@ -289,7 +289,7 @@ namespace LOS6Connector
                 var serializedReportText = Encoding.UTF8.GetString(serializedReport);
 
                 var encodedSerializedReport = WebUtility.UrlEncode(serializedReportText);
-                string formData = string.Format("gameId={0}&serializedData={1}&status={2}&uploadUsername={3}&uploadedFileString={4}&egrepVersion={5}&blueCode={6}&redCode={7}&jsonEnabled=1", savedata.gamedata.gameid, xmlstring, status, user, encodedSerializedReport, savedata.gamedata.createdBy, this.txtBlueConfirmation.Text, this.txtRedConfirmation.Text);
+                string formData = string.Format("gameId={0}&serializedData={1}&status={2}&uploadUsername={3}&uploadedFileString={4}&egrepVersion={5}&blueCode={6}&redCode={7}&jsonEnabled=1", savedata.gamedata.gameid, WebUtility.UrlEncode(xmlstring), status, WebUtility.UrlEncode(user), encodedSerializedReport, WebUtility.UrlEncode(savedata.gamedata.createdBy), WebUtility.UrlEncode(this.txtBlueConfirmation.Text), WebUtility.UrlEncode(this.txtRedConfirmation.Text));
                 byte[] byteArray = Encoding.UTF8.GetBytes(formData);
 
                 // Set the ContentType property of the WebRequest.

@@ -237,10 +237,9 @@ namespace LosServer
     }
 
     /// <summary>
-    /// The DoGameReportUpload body. The client writes it unencoded except uploadedFileString, in a
-    /// fixed order: gameId, serializedData (raw report XML, which may hold '&amp;'), status,
+    /// The DoGameReportUpload body, a URL-encoded form: gameId, serializedData (report XML), status,
     /// uploadUsername, uploadedFileString (BinaryFormatter bytes, URL-encoded twice), egrepVersion,
-    /// blueCode, redCode, jsonEnabled. The fields after serializedData are cut off from the end.
+    /// blueCode, redCode, jsonEnabled.
     /// </summary>
     public sealed class UploadForm
     {
@@ -250,41 +249,17 @@ namespace LosServer
 
         public static UploadForm Parse(string body)
         {
+            var form = HttpUtility.ParseQueryString(body, Encoding.UTF8);
             var f = new UploadForm();
-            string[] tail = { "jsonEnabled", "redCode", "blueCode", "egrepVersion", "uploadedFileString", "uploadUsername", "status" };
-            var values = new Dictionary<string, string>();
-            int end = body.Length;
-            foreach (string key in tail)
-            {
-                int at = end > 0 ? body.LastIndexOf("&" + key + "=", end - 1, StringComparison.Ordinal) : -1;
-                if (at < 0) break;
-                values[key] = body.Substring(at + key.Length + 2, end - at - key.Length - 2);
-                end = at;
-            }
-            const string head = "gameId=";
-            int xmlAt = body.IndexOf("&serializedData=", StringComparison.Ordinal);
-            if (values.Count == tail.Length && body.StartsWith(head) && xmlAt > 0 && xmlAt < end)
-            {
-                f.GameId = Server.Int(body.Substring(head.Length, xmlAt - head.Length));
-                f.Xml = body.Substring(xmlAt + 16, end - xmlAt - 16);
-                if (f.Xml.StartsWith("%3C", StringComparison.OrdinalIgnoreCase)) f.Xml = HttpUtility.UrlDecode(f.Xml, Encoding.UTF8);
-            }
-            else
-            {
-                // A properly encoded form.
-                var form = HttpUtility.ParseQueryString(body, Encoding.UTF8);
-                foreach (string key in tail) values[key] = HttpUtility.UrlEncode(form[key] ?? "");
-                f.GameId = Server.Int(form["gameId"]);
-                f.Xml = form["serializedData"] ?? "";
-            }
-            f.Status = Server.Int(values["status"], 3);
-            f.User = values["uploadUsername"];
-            f.EgrepVersion = values["egrepVersion"];
-            f.BlueCode = HttpUtility.UrlDecode(values["blueCode"]);
-            f.RedCode = HttpUtility.UrlDecode(values["redCode"]);
-            // First the form decoding, then the bytes themselves ('+' is 0x20).
-            string once = HttpUtility.UrlDecode(values["uploadedFileString"], Encoding.UTF8);
-            f.Binary = HttpUtility.UrlDecodeToBytes(Encoding.ASCII.GetBytes(once));
+            f.GameId = Server.Int(form["gameId"]);
+            f.Xml = form["serializedData"] ?? "";
+            f.Status = Server.Int(form["status"], 3);
+            f.User = form["uploadUsername"] ?? "";
+            f.EgrepVersion = form["egrepVersion"] ?? "";
+            f.BlueCode = form["blueCode"] ?? "";
+            f.RedCode = form["redCode"] ?? "";
+            // The form decoding leaves the first encoding of the bytes ('+' is 0x20).
+            f.Binary = HttpUtility.UrlDecodeToBytes(Encoding.ASCII.GetBytes(form["uploadedFileString"] ?? ""));
             return f;
         }
     }

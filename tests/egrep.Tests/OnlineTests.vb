@@ -335,7 +335,7 @@ Partial Public Module Steps
 
             ' F4: quick save + live score upload.
             main.txtComments.Text = "live from the test"
-            main.txtMyName.Text = "Test Scorer"
+            main.txtMyName.Text = "Test & Scorer"
             Using d As New DialogDriver()
                 main.ExportQuickGameReportToolStripMenuItem.PerformClick()
                 Pump()
@@ -346,7 +346,7 @@ Partial Public Module Steps
             Assert.Contains("Ritter", LosStandIn.StoredReport(1001, 1))
             Assert.Contains("<teamseasonid>1126</teamseasonid>", LosStandIn.StoredReport(1001, 1))
             Assert.Contains("<teamseasonid>1226</teamseasonid>", LosStandIn.StoredReport(1001, 1))
-            Assert.Contains("""User"": ""Test Scorer""", IO.File.ReadAllText(Path.Combine(Application.StartupPath, "los-data", "games", "1001", "uploads", "status1.json")))
+            Assert.Contains("""User"": ""Test & Scorer""", IO.File.ReadAllText(Path.Combine(Application.StartupPath, "los-data", "games", "1001", "uploads", "status1.json")))
 
             ' Ctrl+Shift+F4: quick save + pre-game upload.
             main.txtComments.Text = "pre-game from the test"
